@@ -1,0 +1,224 @@
+Option Strict On
+Imports Microsoft.VisualBasic
+Imports System
+Imports System.Collections.Generic
+
+Imports Geometry
+Imports CommonClasses
+
+''' <summary>
+''' A drawable frame node that owns its loads (one entry per case), its supports and its lumped
+''' masses. Coordinates and masses are stored in the units of its Units field.
+''' </summary>
+<Serializable()> _
+Public Class Node
+    Inherits CommonClasses.DrawingEntity
+    Implements GeneralTools.IDeepEquals(Of Node)
+
+
+    Friend Supports_Color As System.Drawing.Color
+    Friend NodalLoadArrow_Color As System.Drawing.Color
+    Friend NodalLoadText_Color As System.Drawing.Color
+    Friend NodeTextColor As System.Drawing.Color
+    Friend SupportsFont As System.Drawing.Font
+    Friend NodeTextFont As System.Drawing.Font
+    Friend NodalLoadFont As System.Drawing.Font
+
+    Public Units As New CommonClasses.Units
+
+    Public AnalysisModelNode As Frame3D.SuperNode
+    Public Loads As New List(Of NodalLoads)
+    Public Supports As New NodalSupports
+
+    Private _ID As Integer
+    Private _x As Double
+    Private _y As Double
+    Public CurrentLoadCase As AnalysisCase  'Nodal loads for this case are displayed. Supports are always displayed
+    Public CurrentResults As ResultsCaseorCombo 'Results from this case or combo are displayed in case they exist
+    Public showLoads As Boolean = True
+    Public showLoadValues As Boolean = True
+    Public showSupports As Boolean = True
+    Public showElementNames As Boolean = True
+    Public Node_Color As System.Drawing.Color
+    Public Selected_Node_Color As System.Drawing.Color
+    Public viewWireFrame As Boolean
+    Public Node_CircleDiameter As Integer
+    Public MassHorizontal As Double = 0.0#  'in X direction
+    Public MassVertical As Double = 0.0#    'in Y direction
+
+    Public Property ID() As Integer
+        Get
+            Return _ID
+        End Get
+        Set(ByVal value As Integer)
+            _ID = value
+            MyBase.OnPropertyChanged("ID")
+        End Set
+    End Property
+    Public Property x() As Double
+        Get
+            Return _x
+        End Get
+        Set(ByVal value As Double)
+            _x = value
+            MyBase.OnPropertyChanged("x")
+        End Set
+    End Property
+    Public Property y() As Double
+        Get
+            Return _y
+        End Get
+        Set(ByVal value As Double)
+            _y = value
+            MyBase.OnPropertyChanged("y")
+        End Set
+    End Property
+    ''' <summary>
+    ''' Returns a new point on each call, built from the current x and y.
+    ''' </summary>
+    Public Function getPoint() As Geometry.Point
+        Return New Geometry.Point(x, y)
+    End Function
+
+    Public ReadOnly Property Details() As String
+        Get
+            Return "x= " & Units.ConvertToString(x, CommonClasses.Units.ValueType.Length) & " " & Units.Length_string & _
+                                  ", y= " & Units.ConvertToString(y, CommonClasses.Units.ValueType.Length) & " " & Units.Length_string
+        End Get
+    End Property
+
+    Public Sub New()
+    End Sub
+
+    'Drawing: Coordinates of extreme points
+    Public Overrides Function HitTest(ByVal p As System.Drawing.PointF, ByVal delta As Double) As Boolean
+        ' A click counts as a hit only when strictly closer than delta. p must be in the same
+        ' coordinate space as x and y.
+        Return Geometry.Tools.DistanceBetweenPoints( _
+                New Geometry.Point(p.X, p.Y), _
+                New Geometry.Point(x, y)) < delta
+    End Function
+    ''' <summary>
+    ''' A node has no extent, so all four bounds collapse to its position.
+    ''' </summary>
+    Public Overrides ReadOnly Property xmin() As Double
+        Get
+            Return x
+        End Get
+    End Property
+    Public Overrides ReadOnly Property xmax() As Double
+        Get
+            Return x
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ymin() As Double
+        Get
+            Return y
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ymax() As Double
+        Get
+            Return y
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Every load and the supports are converted with the same unit pair. Units is assigned
+    ''' last so Details switches only after all values are rescaled.
+    ''' </summary>
+    Public Sub ConvertData(ByVal oldUnits As CommonClasses.Units, ByVal newUnits As CommonClasses.Units)
+        For Each l As NodalLoads In Loads
+            l.ConvertData(oldUnits, newUnits)
+        Next
+        Supports.ConvertData(oldUnits, newUnits)
+        ' Coordinates use the geometry length unit, not the displacement unit used for the
+        ' initial displacements.
+        x = CommonClasses.UnitsConverter.ConvertLength(x, oldUnits.Length, newUnits.Length)
+        y = CommonClasses.UnitsConverter.ConvertLength(y, oldUnits.Length, newUnits.Length)
+        MassHorizontal = CommonClasses.UnitsConverter.ConvertMass(MassHorizontal, oldUnits.Mass, newUnits.Mass)
+        MassVertical = CommonClasses.UnitsConverter.ConvertMass(MassVertical, oldUnits.Mass, newUnits.Mass)
+        Units = newUnits
+    End Sub
+
+    ''' <summary>
+    ''' Loads is rebuilt from cloned entries, so editing the copy's loads leaves this node
+    ''' untouched. Colours, fonts, show flags, CurrentResults and the display settings are not
+    ''' copied. CurrentLoadCase must be set, because it is cloned.
+    ''' </summary>
+    Public Function Clone() As Node
+        Dim res As New Node
+        With res
+            .AnalysisModelNode = AnalysisModelNode
+            .CanBeSelected = CanBeSelected
+            .CanInteractWhenMouseIsOn = CanInteractWhenMouseIsOn
+            .CurrentLoadCase = CurrentLoadCase.Clone
+            .ID = ID
+            .IsMouseOn = IsMouseOn
+            .Loads = New List(Of NodalLoads)
+            For Each l As NodalLoads In Loads
+                .Loads.Add(l.Clone)
+            Next
+            .Selected = Selected
+            .Supports = Supports.Clone
+            .Units = Units.Clone
+            .x = x
+            .y = y
+            .MassHorizontal = MassHorizontal
+            .MassVertical = MassVertical
+        End With
+        Return res
+    End Function
+
+    ''' <summary>
+    ''' Copies the same fields as Clone onto an existing node; keep the two lists in step. n
+    ''' receives a new Loads list, so anything holding n's old list stops seeing its loads.
+    ''' </summary>
+    Public Sub CopyTo(ByVal n As Node)
+        With n
+            .AnalysisModelNode = AnalysisModelNode
+            .CanBeSelected = CanBeSelected
+            .CanInteractWhenMouseIsOn = CanInteractWhenMouseIsOn
+            .CurrentLoadCase = CurrentLoadCase.Clone
+            .ID = ID
+            .IsMouseOn = IsMouseOn
+            .Loads = New List(Of NodalLoads)
+            For Each l As NodalLoads In Loads
+                .Loads.Add(l.Clone)
+            Next
+            .Selected = Selected
+            .Supports = Supports.Clone
+            .Units = Units.Clone
+            .x = x
+            .y = y
+            .MassHorizontal = MassHorizontal
+            .MassVertical = MassVertical
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Compares ID, loads, supports, position and masses only. Units, the current case and the
+    ''' display settings are ignored. Position uses Geometry.Point equality rather than the
+    ''' 1e-10 tolerance.
+    ''' </summary>
+    Public Function DeepEquals(v As Node) As Boolean Implements GeneralTools.IDeepEquals(Of Node).DeepEquals
+        Dim tol As Double = 0.0000000001
+        With v
+            If .ID <> ID OrElse _
+                    Not GeneralTools.Tools.CompareLists(Of NodalLoads)(.Loads, Loads) OrElse _
+                    Not .Supports.DeepEquals(Supports) OrElse _
+                    Not .getPoint.Equals(getPoint) OrElse _
+                    Math.Abs(.MassHorizontal - MassHorizontal) >= tol OrElse _
+                    Math.Abs(.MassVertical - MassVertical) >= tol Then Return False
+        End With
+        Return True
+    End Function
+    ''' <summary>
+    ''' Uses the same position test as DeepEquals, so two nodes with different IDs can still be
+    ''' coincident.
+    ''' </summary>
+    Public Function Coincident(v As Node) As Boolean
+        With v
+            Return .getPoint.Equals(getPoint)
+        End With
+    End Function
+End Class

@@ -1,0 +1,51 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem40 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem41 As ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Friend WithEvents GroupBox8 As GroupBox
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents GroupBox9 As GroupBox
+    Friend WithEvents DataGridView3 As DataGridView
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents TextBox2 As TextBox
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents DrawLinearDimensionLineToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DrawRadialDimensionLineToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem44 As ToolStripSeparator
+    Friend WithEvents DrawLabelToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem45 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem46 As ToolStripSeparator
+    Friend WithEvents AnalysisReportToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem42 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem47 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem48 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As ToolStripSeparator
+    Friend WithEvents ResetToFactoryDefaultSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem52 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem53 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem54 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem55 As ToolStripMenuItem
+    Friend WithEvents TabControl2 As TabControl
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents UserControl11 As DrawControl.UserControl1
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents TableLayoutPanel5 As TableLayoutPanel
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents DataGridView7 As DataGridView
+End Class

@@ -1,0 +1,50 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents DataGridView6 As DataGridView
+    Friend WithEvents ToolStripComboBox1 As ToolStripComboBox
+    Friend WithEvents ToolStripComboBox2 As ToolStripComboBox
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents ToolStripButton66 As ToolStripButton
+    Friend WithEvents ToolStripButton67 As ToolStripButton
+    Friend WithEvents ToolStripComboBox3 As ToolStripComboBox
+    Friend WithEvents ToolStripDropDownButton2 As ToolStripDropDownButton
+    Friend WithEvents SdfsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DfToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GfhToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As ToolStripSeparator
+    Friend WithEvents ToolStripButton45 As ToolStripButton
+    Friend WithEvents TableLayoutPanel6 As TableLayoutPanel
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents DataGridView8 As DataGridView
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents TableLayoutPanel8 As TableLayoutPanel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents TableLayoutPanel7 As TableLayoutPanel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button1 As Button
+    Friend WithEvents DataGridView2 As DataGridView
+    Friend WithEvents Button3 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents Button6 As Button
+    Friend WithEvents ToolStripButton68 As ToolStripButton
+    Friend WithEvents Button7 As Button
+    Friend WithEvents ToolStripButton70 As ToolStripDropDownButton
+    Friend WithEvents XSpringToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents YSpringToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ZSpringToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel9 As TableLayoutPanel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Button8 As Button
+    Friend WithEvents Button9 As Button
+    Friend WithEvents Button10 As Button
+    Friend WithEvents TableLayoutPanel10 As TableLayoutPanel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button11 As Button
+    Friend WithEvents Button12 As Button
+    Friend WithEvents TableLayoutPanel11 As TableLayoutPanel
+    Friend WithEvents Panel5 As Panel
+End Class

@@ -1,0 +1,53 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button13 As Button
+    Friend WithEvents ContextMenuStrip2 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem8 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem56 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem57 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem58 As ToolStripMenuItem
+    Friend WithEvents Button14 As Button
+    Friend WithEvents Button15 As Button
+    Friend WithEvents Button16 As Button
+    Friend WithEvents TableLayoutPanel12 As TableLayoutPanel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents TableLayoutPanel13 As TableLayoutPanel
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents TableLayoutPanel14 As TableLayoutPanel
+    Friend WithEvents DataGridView4 As DataGridView
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents Button17 As Button
+    Friend WithEvents Button18 As Button
+    Friend WithEvents Button19 As Button
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents TableLayoutPanel15 As TableLayoutPanel
+    Friend WithEvents DataGridView5 As DataGridView
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Button20 As Button
+    Friend WithEvents Button21 As Button
+    Friend WithEvents Button22 As Button
+    Friend WithEvents ContextMenuStrip3 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem60 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem61 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem62 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem63 As ToolStripMenuItem
+    Friend WithEvents SawtoothToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem64 As ToolStripMenuItem
+    Friend WithEvents TriangularToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip4 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem65 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem67 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem68 As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel16 As TableLayoutPanel
+    Friend WithEvents UserControl12 As DrawControl.UserControl1
+    Friend WithEvents TableLayoutPanel17 As TableLayoutPanel
+    Friend WithEvents TrackBar1 As TrackBar
+    Friend WithEvents NumericUpDown1 As NumericUpDown
+    Friend WithEvents ToolStrip9 As ToolStrip
+    Friend WithEvents ToolStripLabel3 As ToolStripLabel
+    Friend WithEvents ToolStripComboBox6 As ToolStripComboBox
+    Friend WithEvents ToolStripButton106 As ToolStripButton
+    Friend WithEvents ToolStripButton105 As ToolStripButton
+End Class
