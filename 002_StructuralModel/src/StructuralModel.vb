@@ -155,15 +155,15 @@ Public Parameters As New ParametersData
         ' Specific weights are 490 lb/ft³ or 78.5 kN/m³ for steel. They are rounded to the
         ' display precision of the model units.
         If units.SpecificWeight_Force = CommonClasses.UnitsEnums.Force.lb Or units.SpecificWeight_Force = CommonClasses.UnitsEnums.Force.kip Then
-            steel.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(490, CommonClasses.UnitsEnums.Force.lb, CommonClasses.UnitsEnums.Length3.ft, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces)
+            steel.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(490, CommonClasses.UnitsEnums.Force.lb, CommonClasses.UnitsEnums.Length3.ft3, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces)
         Else
-            steel.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(78.5, CommonClasses.UnitsEnums.Force.kN, CommonClasses.UnitsEnums.Length3.m, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces) 'kN/m3
+            steel.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(78.5, CommonClasses.UnitsEnums.Force.kN, CommonClasses.UnitsEnums.Length3.m3, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces) 'kN/m3
         End If
 
         ' The expansion coefficient of 1e-5 per °C cannot be converted directly. Its
         ' reciprocal, 100000 °C, is converted as a temperature and inverted back on the next
         ' line.
-        Dim temp As Double = CommonClasses.UnitsConverter.ConvertTemperature(1 / 0.00001, CommonClasses.UnitsEnums.Temperature.degrees_Celsius, units.Temperature)
+        Dim temp As Double = CommonClasses.UnitsConverter.ConvertTemperature(1 / 0.00001, CommonClasses.UnitsEnums.Temperature.C, units.Temperature)
         steel.aTemp = 1 / temp
         Materials.Add(steel)
 
@@ -174,11 +174,11 @@ Public Parameters As New ParametersData
         ' Dividing by 2.4 gives ν = 0.2 for concrete, so 29.5 GPa becomes about 12.3 GPa.
         concrete.G = Math.Round(concrete.E / 2.4, units.ElastisityModulusDisplay.DecimalPlaces)
         If units.SpecificWeight_Force = CommonClasses.UnitsEnums.Force.lb Or units.SpecificWeight_Force = CommonClasses.UnitsEnums.Force.kip Then
-            concrete.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(150, CommonClasses.UnitsEnums.Force.lb, CommonClasses.UnitsEnums.Length3.ft, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces)
+            concrete.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(150, CommonClasses.UnitsEnums.Force.lb, CommonClasses.UnitsEnums.Length3.ft3, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces)
         Else
-            concrete.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(25, CommonClasses.UnitsEnums.Force.kN, CommonClasses.UnitsEnums.Length3.m, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces) 'kN/m3
+            concrete.gama = Math.Round(CommonClasses.UnitsConverter.ConvertSpecificWeight(25, CommonClasses.UnitsEnums.Force.kN, CommonClasses.UnitsEnums.Length3.m3, units.SpecificWeight_Force, units.SpecificWeight_Length), units.SpecificWeightDisplay.DecimalPlaces) 'kN/m3
         End If
-        temp = CommonClasses.UnitsConverter.ConvertTemperature(1 / 0.00001, CommonClasses.UnitsEnums.Temperature.degrees_Celsius, units.Temperature)
+        temp = CommonClasses.UnitsConverter.ConvertTemperature(1 / 0.00001, CommonClasses.UnitsEnums.Temperature.C, units.Temperature)
         concrete.aTemp = 1 / temp
         Materials.Add(concrete)
 

@@ -271,6 +271,36 @@ Public Class Class1
 
     End Sub
 
+    ''' <summary>
+    ''' A force arrow of lengthPixels pixels whose tip is at the point (device coordinates). The
+    ''' arrow points in the direction angleDeg, counterclockwise from the x axis with y upwards, so
+    ''' -90 points down and its tail, with the text, lies above the point.
+    ''' </summary>
+    Public Shared Sub DrawArrow(ByVal g As Graphics, ByVal AtPointDevice As Point, ByVal angleDeg As Single, _
+                                ByVal pen As Pen, ByVal text As String, ByVal TextBrush As Brush, _
+                                ByVal lengthPixels As Integer, ByVal Font As Font)
+
+        Dim TransformationMatrix As System.Drawing.Drawing2D.Matrix = g.Transform.Clone()
+        g.Transform = New System.Drawing.Drawing2D.Matrix()
+        g.TranslateTransform(CSng(AtPointDevice.X), CSng(AtPointDevice.Y))
+        ' Screen y points down, so the angle is negated; the arrow is drawn along x to the tip.
+        g.RotateTransform(-angleDeg)
+
+        pen.Width = 2
+        g.DrawLine(pen, -lengthPixels, 0, 0, 0)
+        g.DrawLine(pen, 0, 0, -8, -5)
+        g.DrawLine(pen, 0, 0, -8, 5)
+
+        If text <> "" AndAlso Font IsNot Nothing Then
+            g.Transform = New System.Drawing.Drawing2D.Matrix()
+            Dim a As Double = angleDeg * Math.PI / 180
+            g.DrawString(text, Font, TextBrush, CSng(AtPointDevice.X - lengthPixels * Math.Cos(a)), CSng(AtPointDevice.Y + lengthPixels * Math.Sin(a)))
+        End If
+
+        g.Transform = TransformationMatrix.Clone()
+
+    End Sub
+
     '********************************************************************************************************************************************
 
     Public Shared Sub DrawFrameElementLoady(ByVal g As System.Drawing.Graphics, ByVal py_el As Double, ByVal point As PointF, ByVal angle As Single, ByVal c As System.Drawing.Color)

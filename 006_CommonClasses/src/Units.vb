@@ -151,6 +151,14 @@ Public Class Units
         ElastisityModulus
         SpecificWeight
         Mass
+        ''' <summary>A load per length (force/length), as on a frame or cable.</summary>
+        distributed_load
+        Fz = distributed_load
+        A = Acceleration
+        Load = Force
+        Scalar = UnitlessValues
+        Displacement = Length_Displacements
+        Rotation = Angle
     End Enum
 
 
@@ -545,7 +553,7 @@ Public Class Units
         End Select
     End Function
     ''' <summary>
-    ''' Only the two ton units have labels here. Any other Mass value is shown with an empty label.
+    ''' The label of each Mass unit; an unknown value is shown with an empty label.
     ''' </summary>
     Private Function MassUnits_string(ByVal u As UnitsEnums.Mass) As String
         Select Case u
@@ -553,6 +561,8 @@ Public Class Units
                 Return "tons (imperial)"
             Case UnitsEnums.Mass.MetricTon
                 Return "tons (metric)"
+            Case UnitsEnums.Mass.kg
+                Return "kg"
             Case Else
                 Return ""
         End Select
@@ -954,6 +964,8 @@ Public Class Units
                 displayed = SpecificWeightDisplay
             Case ValueType.Mass
                 displayed = MassDisplay
+            Case ValueType.distributed_load
+                displayed = ForceDisplay
         End Select
 
         ' Every ValueType member needs a Case in the Select above. For a value with no matching
@@ -971,6 +983,10 @@ Public Class Units
         If supressTrailingZeros Then st = Number.TrimZeros(st)
 
         Return st
+    End Function
+    ''' <summary>A unitless value, as UnitlessValuesDisplay says.</summary>
+    Public Function ConvertToString(ByVal value As Double) As String
+        Return ConvertToString(value, ValueType.UnitlessValues)
     End Function
     Public Function ConvertToStringInteger(ByVal value As Double) As String
         ' CType from Double to Integer rounds to the nearest integer, with halves going to the

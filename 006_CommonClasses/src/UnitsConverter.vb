@@ -481,6 +481,8 @@ Public Class UnitsConverter
                 convFactorFrom = 1.01604691
             Case UnitsEnums.Mass.MetricTon
                 convFactorFrom = 1.0
+            Case UnitsEnums.Mass.kg
+                convFactorFrom = 0.001
         End Select
 
         ' Factors out of metric tons. For example, 1 metric ton is 0.984207 imperial tons.
@@ -490,6 +492,8 @@ Public Class UnitsConverter
                 convFactorTo = 0.9842065264486656
             Case UnitsEnums.Mass.MetricTon
                 convFactorTo = 1.0
+            Case UnitsEnums.Mass.kg
+                convFactorTo = 1000.0
         End Select
 
         ConvertMass = convFactorFrom * convFactorTo * val

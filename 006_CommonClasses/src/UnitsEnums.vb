@@ -66,6 +66,7 @@ Public Class UnitsEnums
     Public Enum Mass
         MetricTon
         ImperialTon
+        kg
     End Enum
 
     Public Enum Angle
