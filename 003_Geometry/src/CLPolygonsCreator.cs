@@ -175,8 +175,8 @@ namespace Geometry
                 }
             }
             // segmentsToRemove and SegmentCOunts are filled in step, one entry per split arc.
-            // count walks newSegments, taking 2 or 3 pieces per entry. The pieces are appended at
-            // the end of the list and do not go back in the arc's old position.
+            // count walks newSegments, taking 2 or 3 pieces per entry. The pieces take the arc's
+            // place in the list, so the outline keeps its order.
             int count = 0;
             int j2 = 0;
             foreach (Segment s in segmentsToRemove)
@@ -187,7 +187,7 @@ namespace Geometry
                     rotated.Segments.RemoveAt(i);
                     for (int k = 1; k <= SegmentCOunts[j2]; k++)
                     {
-                        rotated.Segments.Add(newSegments[count]);
+                        rotated.Segments.Insert(i + k - 1, newSegments[count]);
                         count += 1;
                     }
                 }

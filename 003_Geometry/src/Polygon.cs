@@ -4,7 +4,13 @@ using System.Linq;
 
 namespace Geometry
 {
-    public enum PolygonType {Normal, InvertedArc, DoubleArc}   
+    /// <summary>
+    /// The members after the first three are the names the section shapes use for them.
+    /// </summary>
+    public enum PolygonType {Normal, InvertedArc, DoubleArc,
+        Primitive = Normal, ConcretePolygon = Normal, Main = Normal, solid = Normal, Rebar = Normal, Polygon = Normal,
+        Fillet = InvertedArc, ReinforcementPolygon = InvertedArc, In = InvertedArc, arc_void = InvertedArc, @void = InvertedArc,
+        MainPolygon = DoubleArc}   
     [Serializable]
     public class Polygon
     {

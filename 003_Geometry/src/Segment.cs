@@ -17,6 +17,10 @@ namespace Geometry
             Type = _Type;
             if (_ArcCenter != null) ArcCenter = _ArcCenter.Clone();
         }
+        public Segment(Point _P1, Point _P2) : this(_P1, _P2, SegmentType.Straight, null)
+        { }
+        public Segment(Point _P1, Point _P2, SegmentType _Type) : this(_P1, _P2, _Type, null)
+        { }
 
         #region Basic Properties
         /// <summary>
