@@ -1,9 +1,7 @@
 using System;
 using System.Collections.Generic;
 using MathLib;
-using fyVeriLibrary;
-using MathLib.Geometry;
-using OpenSees;
+using static MathLib.Geometry;
 
 namespace Frame3D
 {
@@ -529,6 +527,17 @@ namespace Frame3D
             return new FrameElementSectionModifiers { AMod = this.AMod, ItMod = this.ItMod, IyMod = this.IyMod, IzMod = this.IzMod, VyMod = this.VyMod, VzMod = this.VzMod };
         }
     }
+    [Serializable]
+    public class CableElementSection
+    {
+        public string Name;
+        public double A;
+
+        public CableElementSection Clone()
+        {
+            return new CableElementSection { Name = Name, A = A };
+        }
+    }
     #region Auxilliary Structs and Classes
     /// <summary>
     /// This is a struct, so copies are independent, and changing a copy inside a list or array does
@@ -565,7 +574,8 @@ namespace Frame3D
         WIND,
         QUAKE,
         CRANE,
-        OTHER
+        OTHER,
+        General
     }
 
     public enum LoadCombinationItem_Type { LoadCase, LoadCombo }
@@ -581,7 +591,14 @@ namespace Frame3D
         /// ABS and SRSS discard the sign of each item.
         /// </summary>
         ABS,       // Max( |L1|, |L2| ) 
-        SRSS       // Sqrt( L1^2 + L2^2 )
+        SRSS,      // Sqrt( L1^2 + L2^2 )
+        // Kinds of combination named by the user that the program asks about; no combination
+        // built here has them.
+        LinearAddition_UserComboName,
+        EnvelopeAddition_UserComboName,
+        AbsoluteAddition_UserComboName,
+        Absolute = ABS,
+        Envelope = ENVE
 
     }
     public enum ModeComboType
@@ -598,6 +615,8 @@ namespace Frame3D
         UX = 0,
         UY = 1,
         UZ = 2,
+        X = UX,
+        Y = UY,
     }
     /// <summary>
     /// Only STATIC and GeometricNonLinear skip modal combination; every other type goes through
@@ -609,11 +628,13 @@ namespace Frame3D
         ResponseSpectrum = 1,
         TimeHistory = 2,
         GeometricNonLinear = 3,
+        Static = STATIC,
+        Linear = STATIC,
     }
     [Serializable]
-    public enum LoadDefinitionFromStartingNode { Absolutely, Relatively }//To be used for displacement loads. Rotations are always relatively!    
+    public enum LoadDefinitionFromStartingNode { Absolutely, Relatively, Absolute = Absolutely, Relative = Relatively }//To be used for displacement loads. Rotations are always relatively!    
     [Serializable]
-    public enum LoadCordinateSystem { Local, Global, GlobalProjectionForUniformLoadsOnly}
+    public enum LoadCordinateSystem { Local, Global, GlobalProjectionForUniformLoadsOnly, GlobalProjected = GlobalProjectionForUniformLoadsOnly }
     #endregion
 
 }

@@ -1,4 +1,4 @@
-using MathLib.Geometry;
+using static MathLib.Geometry;
 using System;
 using System.Collections.Generic;
 

@@ -913,7 +913,7 @@ namespace Frame3D
                     MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
                 }
             }
-            if (comb.Type == LoadCombinationType.Max)
+            if (comb.Type == ComboType.ENVE)
             {
                 double rrr;
                 GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
@@ -1061,6 +1061,45 @@ namespace Frame3D
             }
         }
         #endregion
+
+        /// <summary>
+        /// The super element is never assembled directly; its sub-elements carry the analysis, so
+        /// each assembly hook throws if it is called.
+        /// </summary>
+        internal override void CalculateElementMatrices()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override void CalculateLssfMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalMassMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override Matrix2d CalculateGlobalMatrix(SparseMatrix LocalMatrix)
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override void CalculateEquivalentNodalActions()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalStiffnessMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalGeometricStiffnessMatrix(double T)
+        {
+            throw new NotSupportedException();
+        }
     }
     #endregion
 }

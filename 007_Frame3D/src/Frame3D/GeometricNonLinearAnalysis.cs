@@ -743,6 +743,8 @@ namespace Frame3D
             AfterEachIterationInLoadStep,   // 0
             AfterEachLoadStep,              // 1
             KeepConstant,                   // 2
+            AfterEachIteration = AfterEachIterationInLoadStep,
+            NoUpdate = KeepConstant,
         }
     }
 }

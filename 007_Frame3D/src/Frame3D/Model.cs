@@ -1010,7 +1010,7 @@ namespace Frame3D
                                             // load of step j.
                                             CableSubElement tempElm = new CableSubElement(1, N1, N2, cElm.Material, cElm.Section, cElm.LumpedMassMatrix, new CableSubElementLoad[] { cElm.Load[j - 1] }, 1) { CalculatedUnstressedLength = cElm.Length };
                                             bool stable1;
-                                            Matrix2d kt = MatrixCreation.CreateK_ccc(tempElm, 1, out cElm.Results.f_deformedConfig[j - 1], 1e-07, out stable1);
+                                            SparseMatrix kt = MatrixCreation.CreateK_ccc(tempElm, 1, out cElm.Results.f_deformedConfig[j - 1], 1e-07, out stable1);
                                         }
                                     }
                                 }
@@ -3167,7 +3167,8 @@ namespace Frame3D
 
         public enum ResultsInfo
         {
-            ok, unstable, NonLinearAnalysisDidNotConverge, CouldNotCalculateUnstressedCableLength, ModesNotFound
+            ok, unstable, NonLinearAnalysisDidNotConverge, CouldNotCalculateUnstressedCableLength, ModesNotFound,
+            Nothing = ok // the name the program checks for a solve without problems
         };
     }
 }

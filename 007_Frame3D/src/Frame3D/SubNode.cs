@@ -1,5 +1,5 @@
 using MathLib;
-using MathLib.Geometry;
+using static MathLib.Geometry;
 using System;
 
 namespace Frame3D

@@ -143,7 +143,7 @@ namespace MathLib
         /// factoring goes on and an exact zero pivot is replaced by -10e-17 so later divisions stay
         /// finite.
         /// </summary>
-        public Boolean LDLDecomposition(Int32 ISH)
+        public Boolean LDLDecomposition(Int32 ISH = 0)
         {
             Int32 I;
             Int32 J;
