@@ -593,6 +593,8 @@ namespace Frame3D
 
 				K.InsertColumnAt(i + NumberOfConnectedDOFs - 2, new MathLib.Matrix1d(tempArray));
 				K.InsertRowAt(i + NumberOfConnectedDOFs - 2, new MathLib.Matrix1d(tempArray));
+				// The column insert left -k below the diagonal only; its mirror keeps K symmetric.
+				K.matrix[i + NumberOfConnectedDOFs - 2, i + NumberOfConnectedDOFs - 1] = -KspringV;
 
 				// The original dof, now one further down, gains +k on its diagonal, and the new
 				// dof gets k. With k = 0 the two are disconnected.

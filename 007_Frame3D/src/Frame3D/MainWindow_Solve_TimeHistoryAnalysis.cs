@@ -95,14 +95,16 @@ namespace Frame3D
 
                 for (int j = 1; j <= steps; j++)
                 {
-                    double U1 = acc[j - 1];
-                    Matrix1d NodalDisplTimesMasses = Lphi * U1;
+                    // The modal displacement q, spread over the model as M * phi * q; times the
+                    // modal stiffness omega^2 it is the static load that gives phi * q.
+                    double U1 = d[j - 1];
+                    Matrix1d NodalDisplTimesMasses = M * modei * U1;
 
                     // Only the first free_dofs entries are filled; the rest of nodala stays zero
                     // from its creation.
                     for (int k = 1; k <= free_dofs; k++)
                     {
-                        nodala.matrix[k - 1] = NodalDisplTimesMasses.matrix[k - 1] * U1;
+                        nodala.matrix[k - 1] = NodalDisplTimesMasses.matrix[k - 1] * kti;
                     }
 
                     // Cloned because nodala is reused for every step; storing it directly would

@@ -331,12 +331,6 @@ namespace Frame3D
                 modes[i - 1, i - 1] = 1.0;
             }
 
-            // A 1x1 pair is already diagonal; vectors stay unscaled identity.
-            if (n == 1)
-            {
-                return;
-            }
-
             int iter = 0;
             int limit = n - 1;
             double eps1 = 0.0;
