@@ -195,7 +195,7 @@ public class Frame3DTests
         double L = 3, weight = 98.1;
         var m = new Model { NrOfModesToFind = 1 };
         var tip = Node(m, 0, L, false, false, false);
-        Frame(m, Node(m, 0, 0, true, true, true), tip);
+        var column = Frame(m, Node(m, 0, 0, true, true, true), tip);
         NodalLoad(tip, "MASS", 0, -weight);
         m.MassSourceCombination = Combination(ComboType.ADD, ("MASS", 1));
         m.ResponseSpectrumCases.Add(Spectrum(1));
@@ -204,6 +204,12 @@ public class Frame3DTests
         Assert.Equal(1, m.ModesFound);
         AssertClose(2 * Math.PI * Math.Sqrt(weight / g / (3 * E * I / (L * L * L))), m.Periods[0]);
         AssertClose(weight / g, m.EffectiveMassUX[0]);
+        // The mass-normalised shape is 1/√m at the tip and, as under a tip load, 5/16 of that at
+        // mid-height.
+        tip.GetModalDisplacements(out double[] min, out double[] shape, 1);
+        AssertClose(1 / Math.Sqrt(weight / g), Math.Abs(shape[0]));
+        column.GetModalDisplacements(L / 2, out min, out double[] mid, 1);
+        AssertClose(5.0 / 16 * shape[0], mid[2]);
     }
 
     // Two cantilever columns whose tops are linked by a pinned beam: in sway it is one mass on
