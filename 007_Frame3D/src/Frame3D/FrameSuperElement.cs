@@ -885,9 +885,7 @@ namespace Frame3D
             }
         }
         /// <summary>
-        /// 2D combination for one DOF. Only a Max combination goes through Superposition. Every
-        /// other combination type takes the first item alone, so the combination must hold at least
-        /// one item.
+        /// 2D combination for one DOF, superposed by the combination's type.
         /// </summary>
         private void GetDisplacementsForLoadCombination_2DFA(Double Loc, LoadCombination comb, out double MinValue, out double MaxValue, int dof)
         {
@@ -913,19 +911,9 @@ namespace Frame3D
                     MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
                 }
             }
-            if (comb.Type == LoadCombinationType.Max)
-            {
-                double rrr;
-                GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
-                GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
-            }
-            else
-            {
-                // The swapped lists still apply here: MaxVal[0] is the factored minimum of the
-                // first item.
-                MinValue = MaxVal[0];
-                MaxValue = MinVal[0];
-            }
+            double rrr;
+            GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
+            GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
         }
         /// <summary>
         /// Fills all six components of the 2D combination result, one DOF at a time.
@@ -1061,6 +1049,45 @@ namespace Frame3D
             }
         }
         #endregion
+
+        /// <summary>
+        /// The super element is never assembled directly; its sub-elements carry the analysis, so
+        /// each assembly hook throws if it is called.
+        /// </summary>
+        internal override void CalculateElementMatrices()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override void CalculateLssfMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalMassMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override Matrix2d CalculateGlobalMatrix(SparseMatrix LocalMatrix)
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override void CalculateEquivalentNodalActions()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalStiffnessMatrix()
+        {
+            throw new NotSupportedException();
+        }
+
+        internal override SparseMatrix CreateLocalGeometricStiffnessMatrix(double T)
+        {
+            throw new NotSupportedException();
+        }
     }
     #endregion
 }
