@@ -2,7 +2,7 @@ Imports Geometry
 Imports Parameters
 
 ''' <summary>
-''' Interaction curves for one load case. Type defaults to MM when it is not set.
+''' Interaction curves for one load case. Type defaults to MyMz when it is not set.
 ''' </summary>
 <Serializable()> _
 Public Class InteractionResults
@@ -16,7 +16,7 @@ Public Class InteractionResults
         End Set
     End Property
 
-    Private _Type As LoadCaseInteraction.InteractionType = LoadCaseInteraction.InteractionType.MM
+    Private _Type As LoadCaseInteraction.InteractionType = LoadCaseInteraction.InteractionType.MyMz
     Public Property Type() As LoadCaseInteraction.InteractionType
         Get
             Return _Type

@@ -11,7 +11,7 @@ Imports GeneralTools
     ''' <summary> Holds the units type of the material and should be used when the material 
     ''' values are printed to the user
     ''' </summary>
-    Public units As Units
+    Public units As New Units
 
 #Region "..properties..."
 

@@ -1,0 +1,148 @@
+Imports GeneralTools
+
+''' <summary>
+''' Material whose curve is a straight line through the origin on each side: out to
+''' (emax, StressAt_emax) in tension and (emin, StressAt_emin) in compression. Every setter
+''' rebuilds Segments, so the curve always reflects the latest values.
+''' </summary>
+<Serializable()> Public Class LinearMaterial
+    Inherits Parameters.OtherMaterial
+    Implements GeneralTools.IDeepEquals(Of Parameters.LinearMaterial)
+
+#Region "Properties"
+
+    Private _isSymmetric As Boolean = True
+    Public Property isSymmetric() As Boolean
+        Get
+            Return Me._isSymmetric
+        End Get
+        Set(ByVal value As Boolean)
+            Me._isSymmetric = value
+            Me.OnPropertyChanged("isSymmetric")
+            ' Turning symmetry on forces both branches on and copies the positive side, negated,
+            ' onto the negative side. Turning it off leaves the negative values as they are.
+            If value = True Then
+                Me.canTakeTension = True
+                Me.canTakeCompression = True
+                Me.emin = -Me.emax
+                Me.StressAt_emin = -Me.StressAt_emax
+            End If
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _canTakeTension As Boolean = True
+    Public Property canTakeTension() As Boolean
+        Get
+            Return Me._canTakeTension
+        End Get
+        Set(ByVal value As Boolean)
+            Me._canTakeTension = value
+            Me.OnPropertyChanged("canTakeTension")
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _canTakeCompression As Boolean = True
+    Public Property canTakeCompression() As Boolean
+        Get
+            Return Me._canTakeCompression
+        End Get
+        Set(ByVal value As Boolean)
+            Me._canTakeCompression = value
+            Me.OnPropertyChanged("canTakeCompression")
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _emax As Double
+    Public Property emax() As Double
+        Get
+            Return Me._emax
+        End Get
+        Set(ByVal value As Double)
+            Me._emax = value
+            Me.OnPropertyChanged("emax")
+            If Me.isSymmetric = True Then Me.emin = -Me.emax
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _StressAt_emax As Double
+    Public Property StressAt_emax() As Double
+        Get
+            Return Me._StressAt_emax
+        End Get
+        Set(ByVal value As Double)
+            Me._StressAt_emax = value
+            Me.OnPropertyChanged("StressAt_emax")
+            If Me.isSymmetric = True Then Me.StressAt_emin = -Me.StressAt_emax
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _emin As Double
+    Public Property emin() As Double
+        Get
+            Return Me._emin
+        End Get
+        Set(ByVal value As Double)
+            Me._emin = value
+            Me.OnPropertyChanged("emin")
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+    Private _StressAt_emin As Double
+    Public Property StressAt_emin() As Double
+        Get
+            Return Me._StressAt_emin
+        End Get
+        Set(ByVal value As Double)
+            Me._StressAt_emin = value
+            Me.OnPropertyChanged("StressAt_emin")
+            Me.CreateStressStrainCurve()
+        End Set
+    End Property
+
+#End Region
+
+#Region "Methods"
+
+    Public Function Clone() As Parameters.LinearMaterial
+        Dim mat As New Parameters.LinearMaterial
+        Me.CopyTo(mat)
+        With mat
+            .isSymmetric = Me.isSymmetric
+            .canTakeCompression = Me.canTakeCompression
+            .canTakeTension = Me.canTakeTension
+            .emax = Me.emax
+            .StressAt_emax = Me.StressAt_emax
+            .emin = Me.emin
+            .StressAt_emin = Me.StressAt_emin
+        End With
+        Return mat
+    End Function
+
+    Public Overrides Sub CreateStressStrainCurve()
+        ' Clearing first means a disabled branch loses its segments. With both branches off,
+        ' Segments stays empty.
+        Me.Segments.Clear()
+        If Me.canTakeCompression = True Then Me.AddLinearSegments(Me.emin, Me.StressAt_emin, 0, 0)
+        If Me.canTakeTension = True Then Me.AddLinearSegments(0, 0, Me.emax, Me.StressAt_emax)
+    End Sub
+
+    Public Overloads Function DeepEquals(ByVal v As Parameters.LinearMaterial) As Boolean Implements IDeepEquals(Of LinearMaterial).DeepEquals
+        If MyBase.DeepEquals(v) = False Then Return False
+        If v.isSymmetric <> Me.isSymmetric OrElse v.canTakeTension <> Me.canTakeTension OrElse
+           v.canTakeCompression <> Me.canTakeCompression Then Return False
+        If v.emax <> Me.emax OrElse
+           v.StressAt_emax <> Me.StressAt_emax OrElse
+           v.emin <> Me.emin OrElse
+           v.StressAt_emin <> Me.StressAt_emin Then Return False
+        Return True
+    End Function
+
+#End Region
+
+End Class
