@@ -4,6 +4,7 @@ using Parameters;
 using Geometry;
 using GeneralTools;
 using Results;
+using Tools = Geometry.Tools;
 using System.Diagnostics;
 
 

@@ -97,9 +97,9 @@ namespace SectionAnalysis
                 double e = e0 + phi * CLPol.RightArcCenter.y;
                 double sigma = Materials[CLPol.MaterialIndex].FindStressAtStrain(e);
                 double Nsd = sigma * Math.PI * CLPol.RightSegment.Radius * CLPol.RightSegment.Radius;
-                // The negative sign makes Mz positive for compression on the negative-x side,
-                // matching the row-1 integrals below.
-                return -Nsd * CLPol.RightArcCenter.x;
+                // Mz = ∫σ x dA, as the row-1 integrals below: positive for compression on the
+                // negative-x side.
+                return Nsd * CLPol.RightArcCenter.x;
             }
             return b0 * CLPol.Integrations[1, 0] + b1 * CLPol.Integrations[1, 1] + b2 * CLPol.Integrations[1, 2] + b3 * CLPol.Integrations[1, 3]; ;
         }
