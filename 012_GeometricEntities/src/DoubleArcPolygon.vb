@@ -229,4 +229,8 @@ Public Class DoubleArcPolygon
         Return ArcSector
     End Function
 
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
+
 End Class

@@ -161,8 +161,8 @@ Public Class GeometricData
     End Property
 
     ''' <summary>
-    ''' Leaves out reinforcement circles, ReinforcementLine and ReinforcementCircle figures. The
-    ''' polygons of every other figure are included.
+    ''' Leaves out reinforcement circles, ReinforcementLine, ReinforcementCircle and
+    ''' ReinforcementRectangle figures. The polygons of every other figure are included.
     ''' </summary>
     Public ReadOnly Property PolygonsForCLCreatorHoles_NonReinforcement() As List(Of Geometry.Polygon)
         Get
@@ -173,6 +173,8 @@ Public Class GeometricData
                 ElseIf TypeOf Figure Is ReinforcementLine Then
                     Continue For
                 ElseIf TypeOf Figure Is ReinforcementCircle Then
+                    Continue For
+                ElseIf TypeOf Figure Is ReinforcementRectangle Then
                     Continue For
                 Else
                     polys.AddRange(Figure.polygons)
@@ -190,6 +192,8 @@ Public Class GeometricData
                 ElseIf TypeOf Figure Is ReinforcementLine Then
                     polys.AddRange(Figure.polygons)
                 ElseIf TypeOf Figure Is ReinforcementCircle Then
+                    polys.AddRange(Figure.polygons)
+                ElseIf TypeOf Figure Is ReinforcementRectangle Then
                     polys.AddRange(Figure.polygons)
                 End If
             Next

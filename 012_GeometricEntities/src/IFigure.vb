@@ -38,10 +38,10 @@ Imports SectionAnalysis
         Set(value As Integer)
             _MaterialIndexProperty = value
 
-            'set material index to all polygons
+            'set material index to all polygons but the voids (-1)
             If Polygons IsNot Nothing Then
                 For Each pol In Polygons
-                    pol.MaterialIndexProperty = _MaterialIndexProperty
+                    If pol.MaterialIndexProperty <> -1 Then pol.MaterialIndexProperty = _MaterialIndexProperty
                 Next
             End If
         End Set
@@ -60,7 +60,15 @@ Imports SectionAnalysis
     Public Function CreateCLPols(ByVal thetaRad As Double) As List(Of CurviLinearPolygon)
         Dim clpc As New CLPolygonsCreator
 
-        clpc.Polygons = Polygons
+        ' A void (material index -1) goes in with the figure's material as its background: the
+        ' creator then gives its strips as background, which the integrator counts negative.
+        For Each pol As Polygon In Polygons
+            If pol.MaterialIndexProperty = -1 Then
+                pol = pol.Clone
+                pol.BackgroundMaterialIndexProperty = MaterialIndexProperty
+            End If
+            clpc.Polygons.Add(pol)
+        Next
         clpc.Create(thetaRad, False, True)
 
         Return New List(Of CurviLinearPolygon)(clpc.CLPolygons)
@@ -77,8 +85,8 @@ Imports SectionAnalysis
                 ' Entry (0, 0) of the integrator result is summed as the area.
                 Dim r(,) As Double = Integrator.I(clp, False)
 
-                ' Polygons with material index -1 are voids and their area is subtracted, e.g.
-                ' 5000 solid and 800 void give 4200.
+                ' Voids come as background strips, whose integrals are negative, e.g. 5000 solid
+                ' and 800 void give 4200.
                 If clp.MaterialIndex = -1 Then
                     total -= r(0, 0)
                 Else
@@ -205,6 +213,52 @@ Imports SectionAnalysis
 #Region "ICloneable Members"
 
     Public MustOverride Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+
+    ''' <summary>
+    ''' The shapes' Draw: the polygons filled with Brush, then the edges (EdgeSegments, or all
+    ''' Segments when there are none) drawn with Pen. The polygons are filled as one path, so a
+    ''' void (material index -1) inside a polygon cuts it out and a polygon inside a void fills
+    ''' again.
+    ''' </summary>
+    Protected Sub DrawPolygonsAndEdges(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        Using path As New System.Drawing.Drawing2D.GraphicsPath(System.Drawing.Drawing2D.FillMode.Alternate)
+            For Each pol As Polygon In Polygons
+                path.AddPolygon(OutlinePoints(pol))
+            Next
+            g.FillPath(Brush, path)
+        End Using
+        For Each seg As Segment In If(EdgeSegments, Segments)
+            Call New SingleSegment(seg).Draw(g, Pen)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The outline of a polygon as points, arcs in steps of at most 5 degrees. A segment that runs
+    ''' the other way round is turned to start where the one before it ended.
+    ''' </summary>
+    Private Shared Function OutlinePoints(ByVal pol As Polygon) As System.Drawing.PointF()
+        Dim pts As New List(Of System.Drawing.PointF)
+        Dim last As Point = Nothing
+        For Each seg As Segment In pol.Segments
+            Dim along As New List(Of Point)
+            If seg.Type = SegmentType.CircleArc Then
+                Dim n As Integer = Math.Max(2, CInt(Math.Ceiling(seg.TotalAngle / 5)))
+                For i As Integer = 0 To n
+                    Dim a As Double = (seg.theta1 + seg.TotalAngle * i / n) * Math.PI / 180
+                    along.Add(New Point(seg.ArcCenter.x + seg.Radius * Math.Cos(a), seg.ArcCenter.y + seg.Radius * Math.Sin(a)))
+                Next
+            Else
+                along.Add(seg.P1)
+                along.Add(seg.P2)
+            End If
+            If last IsNot Nothing AndAlso Not seg.P1.Equals(last) AndAlso seg.P2.Equals(last) Then along.Reverse()
+            For Each p As Point In along
+                pts.Add(New System.Drawing.PointF(CSng(p.x), CSng(p.y)))
+            Next
+            last = along(along.Count - 1)
+        Next
+        Return pts.ToArray()
+    End Function
 
     Public MustOverride Sub Translate(ByVal dx As Double, ByVal dy As Double)
 

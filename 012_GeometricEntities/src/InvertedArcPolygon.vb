@@ -139,4 +139,8 @@ Partial Public Class InvertedArcPolygon
         Return Pol
     End Function
 
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
+
 End Class

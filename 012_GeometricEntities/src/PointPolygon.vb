@@ -179,4 +179,9 @@ Partial Public Class PointPolygon
         pointpol.width = Me.width
         Return pointpol
     End Function
+
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
+
 End Class

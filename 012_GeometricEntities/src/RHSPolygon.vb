@@ -80,8 +80,8 @@ Public Class RHSPolygon
         ' Direction of the bottom edge from corner 0 to corner 3, which is the local x axis in
         ' global coordinates. When b is zero the length is zero and both ratios are NaN.
         Dim part As New Point(Points(3).x - Points(0).x, Points(3).y - Points(0).y)
-        Dim length As Double = Tools.DistanceBetweenPoints(Points(0), Points(3))
-        Return Tools.GetAngleInDegrees(part.y / length, part.x / length)
+        Dim length As Double = Geometry.Tools.DistanceBetweenPoints(Points(0), Points(3))
+        Return Geometry.Tools.GetAngleInDegrees(part.y / length, part.x / length)
     End Function
 
     ''' <summary>
@@ -528,7 +528,7 @@ Public Class RHSPolygon
         For i As Integer = 1 To Me.Points.Count
             ' Mirroring reverses the sign tested by IsMirror, so the rebuild swaps the arc
             ' endpoints.
-            Points(i - 1) = Tools.MirrorPointAboutAxis(Points(i - 1), aboutAxis.Seg)
+            Points(i - 1) = Geometry.Tools.MirrorPointAboutAxis(Points(i - 1), aboutAxis.Seg)
         Next
         CreateSegmentsAndPolygons()
     End Sub
@@ -551,5 +551,8 @@ Public Class RHSPolygon
         Return new_RHSPolygon
     End Function
 
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
 
 End Class

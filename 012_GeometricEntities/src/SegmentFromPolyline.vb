@@ -153,7 +153,7 @@ Imports System.ComponentModel
                     Dim isColinear As Boolean
                     Dim intersPoint1, intersPoint2 As Point
                     Dim possibleOverlap As Boolean
-                    haveIntersections = Tools.SegmentLineIntersection(SegA, SegB, intersPoint1, intersPoint2, isColinear, True, True, False, possibleOverlap)
+                    haveIntersections = Geometry.Tools.SegmentLineIntersection(SegA, SegB, intersPoint1, intersPoint2, isColinear, True, True, False, possibleOverlap)
                     If haveIntersections And Not isColinear Then
                         If intersPoint1 IsNot Nothing Then
                             If Not (intersPoint1.Equals(SegA.P1) Or intersPoint1.Equals(SegA.P2) Or intersPoint1.Equals(SegB.P1) Or intersPoint1.Equals(SegB.P2)) Then
@@ -205,7 +205,7 @@ Imports System.ComponentModel
     End Sub
     Public Overrides Sub Mirror(ByVal aboutAxis As SingleSegment)
         For i As Integer = 1 To Pts.Count
-            Pts(i - 1) = Tools.MirrorPointAboutAxis(Pts(i - 1), aboutAxis.Seg)
+            Pts(i - 1) = Geometry.Tools.MirrorPointAboutAxis(Pts(i - 1), aboutAxis.Seg)
         Next
         CreateSegmentsAndPolygons()
     End Sub
@@ -224,4 +224,9 @@ Imports System.ComponentModel
         nf._isClosed = _isClosed
         Return nf
     End Function
+
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
+
 End Class

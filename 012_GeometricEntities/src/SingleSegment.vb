@@ -49,7 +49,11 @@ Imports System.Drawing
             ' For a line, the centre and corner stay at (0, 0); only indices 0 and 1 are used.
             AllPointsF(3) = circleboxLeftUpCornerF
 
-            g.TransformPoints(System.Drawing.Drawing2D.CoordinateSpace.Device, System.Drawing.Drawing2D.CoordinateSpace.World, AllPointsF)
+            ' World to device is the world transform (the page transform left at its default);
+            ' Mono's GDI+ has no Graphics.TransformPoints, but does transform through the matrix.
+            Using worldToDevice As System.Drawing.Drawing2D.Matrix = g.Transform
+                worldToDevice.TransformPoints(AllPointsF)
+            End Using
             Dim originalState As System.Drawing.Drawing2D.GraphicsState = g.Save()
             g.ResetTransform()
 

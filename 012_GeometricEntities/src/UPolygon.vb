@@ -305,4 +305,8 @@ Imports Geometry
         Return obj
     End Function
 
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics, ByVal Pen As System.Drawing.Pen, ByVal Brush As System.Drawing.Brush)
+        DrawPolygonsAndEdges(g, Pen, Brush)
+    End Sub
+
 End Class
