@@ -100,4 +100,18 @@ Public Class CommonClassesTests
         Assert.False(provider.HasErrors(box2))
         Assert.Equal({True, False, True, False}, changes.ToArray())
     End Sub
+    <Fact>
+    Public Sub SupportSymbols_AreDrawnAtTheTransformedPoint()
+        Using bmp As New Bitmap(100, 100), g = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            g.TranslateTransform(60, 40)
+            g.ScaleTransform(10, -10)
+            Class1.DrawFixed(g, New PointF(0, 0), 0, New Pen(Color.Black))
+            Class1.DrawArrow(g, New Point(20, 80), -90, New Pen(Color.Red), "", Brushes.Red, 30, Nothing)
+            Dim inked = Function(x0 As Integer, y0 As Integer) Enumerable.Range(x0 - 12, 25).Any(Function(x) Enumerable.Range(y0, 12).Any(Function(y) bmp.GetPixel(x, y).ToArgb() <> Color.White.ToArgb()))
+            Assert.True(inked(60, 40))
+            Assert.False(inked(12, 2))
+            Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(20, 65).ToArgb())
+        End Using
+    End Sub
 End Class
