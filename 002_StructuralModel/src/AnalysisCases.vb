@@ -1,6 +1,4 @@
-Imports STRUCTURALCALCULATIONS
 Imports System.Windows
-Imports System.Windows.Media.Media3D
 Imports System.ComponentModel
 Imports GeneralTools
 Imports CommonClasses
@@ -85,6 +83,22 @@ Public MustInherit Class AnalysisCase
     ''' <summary>
     ''' Display text. A type not listed gives an empty string.
     ''' </summary>
+    ''' <summary>
+    ''' The steps whose results the case holds: 1 to maxStep (the program sets maxStep before each
+    ''' analysis).
+    ''' </summary>
+    Public ReadOnly Property Steps As IEnumerable(Of Integer)
+        Get
+            Return Enumerable.Range(1, maxStep)
+        End Get
+    End Property
+
+    Public ReadOnly Property AnalysisType As AnalysisCaseType
+        Get
+            Return Type
+        End Get
+    End Property
+
     Public ReadOnly Property Type_string As String
         Get
             Select Case Type

@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
-Imports StructuralModel.loading
 Imports GeneralTools 'for deepequals
 Imports CommonClasses
 Imports Frame3D
@@ -40,6 +39,16 @@ Public Class Cable
 
 
 #End Region
+
+    ''' <summary>
+    ''' Predicates that find the cable's end nodes in the analysis model by exact position.
+    ''' </summary>
+    Public Function AnalysisNodeFrom(ByVal n As SuperNode) As Boolean
+        Return n.x = startingNode.x And n.y = startingNode.y
+    End Function
+    Public Function AnalysisNodeTo(ByVal n As SuperNode) As Boolean
+        Return n.x = endingNode.x And n.y = endingNode.y
+    End Function
 
 #Region "2. Constructor"
     ''' <summary>
@@ -184,6 +193,90 @@ Public Class Cable
             Next
         End If
         g.Restore(gs)
+    End Sub
+
+    ''' <summary>
+    ''' Draws the cable as a line in its Pen's colour (dashed when selected), its loads of
+    ''' CurrentLoadCase through DrawElementLoad (the self weight case with the custom load symbol),
+    ''' then its two nodes with the node colours and flags the cable carries.
+    ''' </summary>
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics)
+        Dim p1 As PointF = DevicePoint(g, startingNode.x, startingNode.y)
+        Dim p2 As PointF = DevicePoint(g, endingNode.x, endingNode.y)
+        L_pixels = CSng(Math.Sqrt((p2.X - p1.X) ^ 2 + (p2.Y - p1.Y) ^ 2))
+        If showLoads AndAlso CurrentLoadCase IsNot Nothing AndAlso CurrentLoadCase.isReadonlySelfWeight Then
+            Class1.DrawFrameElementLoadCustom(g, New PointF(CSng((startingNode.x + endingNode.x) / 2), CSng((startingNode.y + endingNode.y) / 2)), Pen.Color, SystemFonts.DefaultFont)
+        End If
+
+        Dim gs As GraphicsState = g.Save()
+        g.ResetTransform()
+        g.TranslateTransform(p1.X, p1.Y)
+        g.RotateTransform(-CSng(Angle()))
+        Dim linePen As New Pen(Pen.Color, If(IsMouseOn, 3, 2))
+        If Selected Then linePen.DashStyle = DashStyle.Dash
+        g.DrawLine(linePen, 0, 0, L_pixels, 0)
+        If showLoads AndAlso CurrentLoadCase IsNot Nothing Then
+            Dim ld As CableLoads = Loads.Find(Function(l) l.CorrespondingAnalyisCase IsNot Nothing AndAlso l.CorrespondingAnalyisCase.Name = CurrentLoadCase.Name)
+            If ld IsNot Nothing Then
+                DrawElementLoad(g, False, 0, L_pixels, ld.UniformLoadGlobalX.load, ld.UniformLoadGlobalX.load)
+                DrawElementLoad(g, True, 0, L_pixels, ld.UniformLoadGlobalY.load, ld.UniformLoadGlobalY.load)
+            End If
+        End If
+        g.Restore(gs)
+
+        For Each n As Node In New Node() {startingNode, endingNode}
+            PassNodeSettings(n)
+            n.Draw(g)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The cable's results hold global displacements (dy, dz, dx); they are turned into the
+    ''' components along the cable and to its left for DrawCurve.
+    ''' </summary>
+    Private Sub DrawDisplacements(ByVal g As System.Drawing.Graphics, ByVal locs As List(Of Double), ByVal pts As List(Of Double()), ByVal factor As Double, ByVal c As Color)
+        Dim a As Double = Angle() * Math.PI / 180
+        Dim along(pts.Count - 1), across(pts.Count - 1) As Double
+        For i = 0 To pts.Count - 1
+            along(i) = (pts(i)(2) * Math.Cos(a) + pts(i)(0) * Math.Sin(a)) * factor
+            across(i) = (-pts(i)(2) * Math.Sin(a) + pts(i)(0) * Math.Cos(a)) * factor
+        Next
+        DrawCurve(g, locs, along, across, New System.Drawing.Pen(c, 2), False)
+    End Sub
+
+    Public Overrides Sub DrawDeformed(ByVal g As System.Drawing.Graphics, ByVal scale As Single)
+        Dim s As DiagramPointSet = CurrentResultsSet(diagramPts_Deformed)
+        If s Is Nothing Then Return
+        Dim consistent As New Units
+        consistent.CreateConsistentMetricUnits()
+        Dim factor As Double = UnitsConverter.ConvertLength(1, consistent.Length_Displacements, Units.Length_Displacements) * scale
+        For Each pts In ShownExtremes(s)
+            DrawDisplacements(g, s.Locs, pts, factor, Pen.Color)
+        Next
+    End Sub
+
+    Public Overrides Sub DrawMode(ByVal g As System.Drawing.Graphics, ByVal modeNr As Integer, ByVal scale As Single)
+        Dim s As DiagramPointSet = diagramPts_Modes.Find(Function(m) m.case_or_combo.StepNr = modeNr)
+        If s Is Nothing Then Return
+        DrawDisplacements(g, s.Locs, s.pts_max, scale, Pen.Color)
+    End Sub
+
+    ''' <summary>
+    ''' A cable carries axial force only: the other diagrams draw nothing.
+    ''' </summary>
+    Public Overrides Sub DrawDiagram(ByVal g As System.Drawing.Graphics, ByVal type As diagramType, ByVal scale As Single)
+        If type <> diagramType.AxialForce Then Return
+        Dim s As DiagramPointSet = CurrentResultsSet(diagramPts_AxialForce)
+        If s Is Nothing Then Return
+        Dim consistent As New Units
+        consistent.CreateConsistentMetricUnits()
+        For Each pts In ShownExtremes(s)
+            Dim along(pts.Count - 1), across(pts.Count - 1) As Double
+            For i = 0 To pts.Count - 1
+                across(i) = UnitsConverter.ConvertForce(pts(i)(0), consistent.Force, Units.Force) * scale
+            Next
+            DrawCurve(g, s.Locs, along, across, New System.Drawing.Pen(Pen.Color, 2), True)
+        Next
     End Sub
 
     ''' <summary>

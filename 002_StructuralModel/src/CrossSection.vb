@@ -20,6 +20,16 @@ Imports Frame3D
 
 #Region "The section Name"
     Public Property Name As String
+
+    ''' <summary>
+    ''' A section is identified by its name, which is unique in a model; the model's Clone relinks
+    ''' elements to the cloned sections through it.
+    ''' </summary>
+    Public ReadOnly Property ID As String
+        Get
+            Return Name
+        End Get
+    End Property
 #End Region 'The section Name
 
 #Region "Section analysis model - needed for transformations"

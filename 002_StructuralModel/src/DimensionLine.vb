@@ -173,6 +173,58 @@ Imports GeneralTools
     End Function
 
     ''' <summary>
+    ''' Draws, in pixels, the extension lines from the measured points to the drawn line
+    ''' (ShowExtendLines), the drawn line from Pstart_dimLine to Pend_dimLine with arrowheads of
+    ''' capSize pixels, and DimensionText at its middle, over or below it and turned as
+    ''' text_rotation (plus TextRotationDegrees) asks.
+    ''' </summary>
+    Public Overrides Sub Draw(ByVal g As Graphics)
+        Dim a As PointF = Element.DevicePoint(g, Pstart_dimLine.x, Pstart_dimLine.y)
+        Dim b As PointF = Element.DevicePoint(g, Pend_dimLine.x, Pend_dimLine.y)
+        Dim ma As PointF = Element.DevicePoint(g, xStart, yStart)
+        Dim mb As PointF = Element.DevicePoint(g, xEnd, yEnd)
+        Dim penColor As Color = If(Selected, SelectedLineColor, LineColor)
+        Dim state As GraphicsState = g.Save()
+        g.ResetTransform()
+        If ShowExtendLines Then
+            Dim extendPen As New Pen(penColor, ExtendLineWidthPixels)
+            g.DrawLine(extendPen, ma, a)
+            g.DrawLine(extendPen, mb, b)
+        End If
+        Dim pen As New Pen(penColor, PenWidthPixels)
+        g.DrawLine(pen, a, b)
+        ' the line's direction on screen, in degrees clockwise from the x axis
+        Dim angle As Double = Atan2(b.Y - a.Y, b.X - a.X) * 180 / PI
+        If showStartArrow Then DrawArrowHead(g, pen, a, angle + 180)
+        If showEndArrow Then DrawArrowHead(g, pen, b, angle)
+
+        g.TranslateTransform((a.X + b.X) / 2, (a.Y + b.Y) / 2)
+        Dim textAngle As Double = 0
+        If text_rotation = TextRotation.AlignWithDimLine Then textAngle = angle
+        If text_rotation = TextRotation.VerticalToDimLine Then textAngle = angle - 90
+        textAngle += TextRotationDegrees
+        ' text is kept readable: never upside down
+        If textAngle > 90 Then textAngle -= 180
+        If textAngle < -90 Then textAngle += 180
+        g.RotateTransform(CSng(textAngle))
+        Dim size As SizeF = g.MeasureString(DimensionText, Font)
+        Dim y As Single = If(text_placement = TextPlacement.OverDimLine, -size.Height - textOffsetPixels, textOffsetPixels)
+        g.DrawString(DimensionText, Font, New SolidBrush(If(Selected, SelectedTextColor, TextColor)), -size.Width / 2, y)
+        g.Restore(state)
+    End Sub
+
+    ''' <summary>
+    ''' Two strokes of capSize pixels meeting at tip, for a line arriving at tip in the direction
+    ''' angleDeg (screen degrees).
+    ''' </summary>
+    Private Sub DrawArrowHead(ByVal g As Graphics, ByVal pen As Pen, ByVal tip As PointF, ByVal angleDeg As Double)
+        For Each side As Double In {-25, 25}
+            Dim r As Double = (angleDeg + 180 + side) * PI / 180
+            g.DrawLine(pen, tip, New PointF(CSng(tip.X + capSize * Cos(r)), CSng(tip.Y + capSize * Sin(r))))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Only the measured coordinates count. Text, colors, styles and the drawn line position are
     ''' ignored.
     ''' </summary>
@@ -288,7 +340,7 @@ Imports GeneralTools
         xEnd = UnitsConverter.ConvertLength(xEnd, oldUnits.Length, newUnits.Length) '        #Length xEnd
         yEnd = UnitsConverter.ConvertLength(yEnd, oldUnits.Length, newUnits.Length) '        #Length yEnd
         extendDistance = UnitsConverter.ConvertLength(extendDistance, oldUnits.Length, newUnits.Length) '        #Length extendDistance
-        If IsNumeric(DimensionText) Then DimensionText = CStr(UnitsConverter.ConvertLength(CDbl(DimensionText), oldUnits.Length, newUnits.Length))
+        If Microsoft.VisualBasic.Information.IsNumeric(DimensionText) Then DimensionText = CStr(UnitsConverter.ConvertLength(CDbl(DimensionText), oldUnits.Length, newUnits.Length))
         ' Units is updated last, after all values are in the new system.
         Me.Units = newUnits
     End Sub

@@ -67,9 +67,105 @@ Public MustInherit Class Element
     Private L_pixels As Single 'pixels
 
 #Region "Draw"
+    ''' <summary>
+    ''' Draw paints the element under the canvas's world transform (y upwards), with the colours,
+    ''' fonts and show flags the canvas has set on it. DrawDeformed and DrawMode draw the deformed
+    ''' shape of CurrentResults and a mode shape from the diagram points; DrawDiagram draws the
+    ''' axial force, shear force or moment diagram of CurrentResults. scale is in pixels per user
+    ''' displacement or force unit (pixels per solver length unit for modes), as the
+    ''' Estimate*Scale functions of the model return it.
+    ''' </summary>
     Public MustOverride Overrides Sub Draw(ByVal g As Graphics)
     Public MustOverride Overloads Sub DrawDeformed(ByVal g As Graphics, ByVal scale As Single)
     Public MustOverride Overloads Sub DrawMode(ByVal g As Graphics, ByVal modeNr As Integer, ByVal scale As Single)
+    Public MustOverride Sub DrawDiagram(ByVal g As Graphics, ByVal type As diagramType, ByVal scale As Single)
+
+    ''' <summary>
+    ''' The node colours, size and flags an element passes on to its end nodes before drawing them.
+    ''' </summary>
+    Friend Sub PassNodeSettings(ByVal n As Node)
+        n.Node_Color = Node_Color
+        n.Selected_Node_Color = Selected_Node_Color
+        n.Node_CircleDiameter = Node_CircleDiameter
+        n.viewWireFrame = viewWireFrame
+        n.showElementNames = Node_DrawLabel
+        n.showSupports = showSupports
+        n.showLoads = showLoads
+        n.showLoadValues = showLoadValues
+        n.CurrentLoadCase = CurrentLoadCase
+        n.CurrentResults = CurrentResults
+    End Sub
+
+    ''' <summary>
+    ''' The device (pixel) position of a world point under g's current transform (through the
+    ''' transform's matrix: Graphics.TransformPoints is not implemented under Mono).
+    ''' </summary>
+    Friend Shared Function DevicePoint(ByVal g As Graphics, ByVal x As Double, ByVal y As Double) As PointF
+        Dim pts() As PointF = {New PointF(CSng(x), CSng(y))}
+        g.Transform.TransformPoints(pts)
+        Return pts(0)
+    End Function
+
+    ''' <summary>
+    ''' The diagram set of CurrentResults in one of the element's lists (matched by the case or
+    ''' combination name, and the step of a case), or Nothing.
+    ''' </summary>
+    Protected Function CurrentResultsSet(ByVal sets As List(Of DiagramPointSet)) As DiagramPointSet
+        If CurrentResults Is Nothing Then Return Nothing
+        Return sets.Find(Function(s) s.case_or_combo.type = CurrentResults.type AndAlso
+                             s.case_or_combo.NameOfCaseOrCombo = CurrentResults.NameOfCaseOrCombo AndAlso
+                             (CurrentResults.type <> ResultsCaseorCombo.ResultsType.AnalysisCase OrElse s.case_or_combo.StepNr = CurrentResults.StepNr))
+    End Function
+
+    ''' <summary>
+    ''' The point lists CurrentResults asks for: the maximum, the minimum, or both.
+    ''' </summary>
+    Protected Function ShownExtremes(ByVal s As DiagramPointSet) As List(Of List(Of Double()))
+        Dim res As New List(Of List(Of Double()))
+        If CurrentResults.minmaxType <> ResultsCaseorCombo.MinMax_Type.showMin Then res.Add(s.pts_max)
+        If CurrentResults.minmaxType <> ResultsCaseorCombo.MinMax_Type.showMax Then res.Add(s.pts_min)
+        Return res
+    End Function
+
+    ''' <summary>
+    ''' Draws, in device pixels, the curve through the points at locs (consistent length units
+    ''' from the starting node) moved along(i) pixels along the element and across(i) pixels to
+    ''' its left. A force diagram (closeToAxis) is closed to the element axis and lightly filled.
+    ''' Returns the curve's points.
+    ''' </summary>
+    Protected Function DrawCurve(ByVal g As Graphics, ByVal locs As List(Of Double), ByVal along() As Double, ByVal across() As Double,
+                                 ByVal pen As Pen, ByVal closeToAxis As Boolean) As PointF()
+        Dim p1 As PointF = DevicePoint(g, startingNode.x, startingNode.y)
+        Dim p2 As PointF = DevicePoint(g, endingNode.x, endingNode.y)
+        Dim consistent As New CommonClasses.Units
+        consistent.CreateConsistentMetricUnits()
+        Dim L As Double = CommonClasses.UnitsConverter.ConvertLength(Length, Units.Length, consistent.Length)
+        Dim lp As Double = Math.Sqrt((p2.X - p1.X) ^ 2 + (p2.Y - p1.Y) ^ 2)
+        If L = 0 Or lp = 0 Then Return New PointF() {}
+        ' unit vector along the element and its left normal, in device pixels (y downwards)
+        Dim ex As Double = (p2.X - p1.X) / lp, ey As Double = (p2.Y - p1.Y) / lp
+        Dim curve(locs.Count - 1) As PointF
+        For i = 0 To locs.Count - 1
+            Dim t As Double = locs(i) / L * lp + along(i)
+            curve(i) = New PointF(CSng(p1.X + ex * t + ey * across(i)), CSng(p1.Y + ey * t - ex * across(i)))
+        Next
+        Dim state As Drawing2D.GraphicsState = g.Save()
+        g.ResetTransform()
+        If curve.Length > 1 Then
+            If closeToAxis Then
+                Dim outline As New List(Of PointF)
+                outline.Add(New PointF(CSng(p1.X + ex * locs(0) / L * lp), CSng(p1.Y + ey * locs(0) / L * lp)))
+                outline.AddRange(curve)
+                outline.Add(New PointF(CSng(p1.X + ex * locs(locs.Count - 1) / L * lp), CSng(p1.Y + ey * locs(locs.Count - 1) / L * lp)))
+                g.FillPolygon(New SolidBrush(Color.FromArgb(60, pen.Color)), outline.ToArray)
+                g.DrawPolygon(pen, outline.ToArray)
+            Else
+                g.DrawLines(pen, curve)
+            End If
+        End If
+        g.Restore(state)
+        Return curve
+    End Function
 #End Region
 
 
@@ -100,6 +196,13 @@ Public MustInherit Class Element
     End Property
 
     Public MustOverride ReadOnly Property Details() As String
+
+    ''' <summary>
+    ''' True when n is one of the two end nodes (the same instance).
+    ''' </summary>
+    Public Function ContainsNode(ByVal n As Node) As Boolean
+        Return startingNode Is n OrElse endingNode Is n
+    End Function
 
     Enum diagramType
         AxialForce

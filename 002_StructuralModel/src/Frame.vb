@@ -1,6 +1,5 @@
 Imports System.Math
 Imports System.Drawing.Drawing2D
-Imports Frame3DDBase
 Imports Frame3D
 Imports CommonClasses
 Imports System.Xml.Serialization
@@ -54,6 +53,23 @@ Partial Public Class Frame
 
 #Region "Analysis Model Element"
     Public AnalysisModelFrame As Frame3D.FrameSuperElement
+
+    ''' <summary>
+    ''' Predicates that find this frame's end nodes, section and material in the analysis model
+    ''' and the model lists: nodes by exact position, section and material by name.
+    ''' </summary>
+    Public Function AnalysisNodeFrom(ByVal n As Frame3D.SuperNode) As Boolean
+        Return n.x = startingNode.x And n.y = startingNode.y
+    End Function
+    Public Function AnalysisNodeTo(ByVal n As Frame3D.SuperNode) As Boolean
+        Return n.x = endingNode.x And n.y = endingNode.y
+    End Function
+    Public Function HasCorrespondingSection(ByVal s As ElementSection) As Boolean
+        Return s.Name = Section.Name
+    End Function
+    Public Function HasCorrespondingMaterial(ByVal m As Material) As Boolean
+        Return m.Name = Material.Name
+    End Function
 #End Region
 
 #Region "Loads"
@@ -760,6 +776,221 @@ Partial Public Class Frame
 
 #End Region
 
+#Region "Draw"
+    ''' <summary>
+    ''' Draws the frame under the canvas's world transform (y upwards): the member as a band of the
+    ''' fill colours (one line in wire frame view), its rigid offsets, end releases and local axes,
+    ''' its loads of CurrentLoadCase, its number, material and section texts, then its two nodes,
+    ''' which get the node colours, fonts and flags the frame carries. Symbols keep their pixel
+    ''' size at any zoom.
+    ''' </summary>
+    Public Overrides Sub Draw(ByVal g As Graphics)
+        Dim p1 As PointF = DevicePoint(g, startingNode.x, startingNode.y)
+        Dim p2 As PointF = DevicePoint(g, endingNode.x, endingNode.y)
+        L_pixels = CSng(Math.Sqrt((p2.X - p1.X) ^ 2 + (p2.Y - p1.Y) ^ 2))
+        Dim ld As FrameLoads = Nothing
+        If showLoads AndAlso CurrentLoadCase IsNot Nothing Then
+            ld = Loads.Find(Function(l) l.CorrespondingAnalyisCase IsNot Nothing AndAlso l.CorrespondingAnalyisCase.Name = CurrentLoadCase.Name)
+            ' the self weight case shows its loads, which come from the material, with the custom load symbol
+            If CurrentLoadCase.isReadonlySelfWeight Then
+                Class1.DrawFrameElementLoadCustom(g, New PointF(CSng((startingNode.x + endingNode.x) / 2), CSng((startingNode.y + endingNode.y) / 2)), FrameLoadArrowColor, FrameLoadFont)
+            End If
+        End If
+
+        Dim state As GraphicsState = g.Save()
+        g.ResetTransform()
+        ' the frame's own axes in pixels: x from the starting node to the ending node, y to its right
+        g.TranslateTransform(p1.X, p1.Y)
+        g.RotateTransform(-CSng(Angle()))
+
+        Dim lineColor As Color = FrameElementBorderColor
+        If IsMouseOn Then lineColor = MouseOverFrameColor
+        If Selected Then lineColor = SelectedFrameColor
+        Dim halfBand As Single = 4
+        If viewWireFrame Then
+            g.DrawLine(New Pen(lineColor, If(Selected, 3, 2)), 0, 0, L_pixels, 0)
+        Else
+            Dim band As New RectangleF(0, -halfBand, L_pixels, 2 * halfBand)
+            g.FillRectangle(New LinearGradientBrush(New PointF(0, -halfBand - 1), New PointF(0, halfBand + 1), FrameElementFillColor1, FrameElementFillColor2), band)
+            g.DrawRectangle(New Pen(lineColor, If(Selected, 2, 1)), band.X, band.Y, band.Width, band.Height)
+            If DrawFrameAxis Then g.DrawLine(New Pen(FrameElementAxisColor, 1) With {.DashStyle = DashStyle.Dash}, 0, 0, L_pixels, 0)
+        End If
+
+        If showRigidOffsets AndAlso Length > 0 Then
+            Dim offsetPen As New Pen(RigidOffsetsColor, 2 * halfBand)
+            If EndLengthOffsetStart > 0 Then g.DrawLine(offsetPen, 0, 0, CSng(EndLengthOffsetStart / Length * L_pixels), 0)
+            If EndLengthOffsetEnd > 0 Then g.DrawLine(offsetPen, CSng(L_pixels - EndLengthOffsetEnd / Length * L_pixels), 0, L_pixels, 0)
+        End If
+
+        If showEndReleases Then
+            DrawRelease(g, 10, Releases.StartTx, Releases.StartTy, Releases.StartRz)
+            DrawRelease(g, L_pixels - 10, Releases.EndTx, Releases.EndTy, Releases.EndRz)
+        End If
+
+        If ld IsNot Nothing Then DrawLoads(g, ld)
+        g.Restore(state)
+
+        If ld IsNot Nothing Then DrawSpanLoads(g, ld, p1, p2)
+
+        Dim mid As New PointF((p1.X + p2.X) / 2, (p1.Y + p2.Y) / 2)
+        If showLocalAxes AndAlso L_pixels > 0 Then
+            ' local axis 1 along the frame, axis 2 to its left, as arrows of 30 pixels from mid span
+            Dim ex As Single = (p2.X - p1.X) / L_pixels, ey As Single = (p2.Y - p1.Y) / L_pixels
+            Dim axesPen As New Pen(FrameLocalAxesColor, 2)
+            Dim axesBrush As New SolidBrush(FrameLocalAxesColor)
+            Class1.DrawArrow(g, System.Drawing.Point.Round(New PointF(mid.X + 30 * ex, mid.Y + 30 * ey)), CSng(Angle()), axesPen, "1", axesBrush, 30, FrameLocalAxesFont)
+            Class1.DrawArrow(g, System.Drawing.Point.Round(New PointF(mid.X + 30 * ey, mid.Y - 30 * ex)), CSng(Angle() + 90), axesPen, "2", axesBrush, 30, FrameLocalAxesFont)
+        End If
+
+        Dim texts As New List(Of String)
+        If showElementNames Then texts.Add(ID.ToString)
+        If showMaterial Then texts.Add(Material.Name)
+        If showSection Then texts.Add(Section.Name)
+        If texts.Count > 0 Then
+            state = g.Save()
+            g.ResetTransform()
+            g.DrawString(String.Join(", ", texts), FrameTextFont, New SolidBrush(FrameTextColor), mid.X + halfBand, mid.Y + halfBand)
+            g.Restore(state)
+        End If
+
+        For Each n As Node In New Node() {startingNode, endingNode}
+            n.Supports_Color = Supports_Color
+            n.NodalLoadArrow_Color = NodalLoadArrow_Color
+            n.NodalLoadText_Color = NodalLoadText_Color
+            n.NodeTextColor = NodeTextColor
+            n.SupportsFont = SupportsFont
+            n.NodeTextFont = NodeTextFont
+            n.NodalLoadFont = NodalLoadFont
+            PassNodeSettings(n)
+            n.Draw(g)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A released rotation is a hinge circle at x pixels along the frame, released translations
+    ''' are named beside it.
+    ''' </summary>
+    Private Sub DrawRelease(ByVal g As Graphics, ByVal x As Single, ByVal tx As Boolean, ByVal ty As Boolean, ByVal rz As Boolean)
+        If rz Then
+            g.FillEllipse(Brushes.White, x - 4, -4, 8, 8)
+            g.DrawEllipse(New Pen(FrameReleasesColor, 2), x - 4, -4, 8, 8)
+        End If
+        Dim txt As String = If(tx, "Tx ", "") & If(ty, "Ty", "")
+        If txt <> "" Then g.DrawString(txt.Trim, FrameReleasesFont, New SolidBrush(FrameReleasesColor), x - 8, 6)
+    End Sub
+
+    ''' <summary>
+    ''' The distributed loads, drawn by DrawElementLoad in the frame's own pixel axes, and the
+    ''' temperature loads as text.
+    ''' </summary>
+    Private Sub DrawLoads(ByVal g As Graphics, ByVal ld As FrameLoads)
+        With ld.UniformLoad
+            DrawElementLoad(g, .loadType, .loadDirection = Load_Direction.Y, 0, L_pixels, CSng(.load), CSng(.load))
+        End With
+        With ld.TrapezoidalLoad
+            Dim xs As Single = CSng(If(.distanceType = distance_Type.Relative, .distanceStart, .distanceStart / Length) * L_pixels)
+            Dim xe As Single = CSng(If(.distanceType = distance_Type.Relative, .distanceEnd, .distanceEnd / Length) * L_pixels)
+            DrawElementLoad(g, .loadType, .loadDirection = Load_Direction.Y, xs, xe, CSng(.loadStarting), CSng(.loadEnding))
+        End With
+        If ld.TemperatureDT <> 0 Or ld.TemperatureGradient <> 0 Then
+            Dim txt As String = "ΔT= " & Units.ConvertToString(ld.TemperatureDT, Units.ValueType.Temperature) & " " & Units.Temperature_string &
+                                ", ∇T= " & Units.ConvertToString(ld.TemperatureGradient, Units.ValueType.Temperature) & " " & Units.Temperature_string & "/" & Units.Length_string
+            g.DrawString(txt, FrameLoadFont, New SolidBrush(FrameLoadTextColor), L_pixels / 2, 6)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Span loads: the forces as arrows pointing at their point (global or in the frame's axes),
+    ''' the moment as a turning arrow.
+    ''' </summary>
+    Private Sub DrawSpanLoads(ByVal g As Graphics, ByVal ld As FrameLoads, ByVal p1 As PointF, ByVal p2 As PointF)
+        Dim pen As New Pen(FrameLoadArrowColor, 2)
+        Dim br As New SolidBrush(FrameLoadTextColor)
+        For Each sl As SpanLoad In ld.SpanLoads
+            Dim t As Double = If(sl.distanceType = distance_Type.Relative, sl.distance, sl.distance / Length)
+            Dim at As System.Drawing.Point = System.Drawing.Point.Round(New PointF(CSng(p1.X + (p2.X - p1.X) * t), CSng(p1.Y + (p2.Y - p1.Y) * t)))
+            Dim baseAngle As Single = If(sl.loadType = Load_Type._Local, CSng(Angle()), 0)
+            If sl.Px <> 0 Then Class1.DrawArrow(g, at, baseAngle + If(sl.Px > 0, 0, 180), pen, SpanLoadText(sl.Px, Units.ValueType.Force, Units.Force_string), br, 40, FrameLoadFont)
+            If sl.Py <> 0 Then Class1.DrawArrow(g, at, baseAngle + If(sl.Py > 0, 90, -90), pen, SpanLoadText(sl.Py, Units.ValueType.Force, Units.Force_string), br, 40, FrameLoadFont)
+            If sl.Mz <> 0 Then Class1.DrawRotationalArrow(g, at, pen, SpanLoadText(sl.Mz, Units.ValueType.Moment, Units.Moment_string), br, sl.Mz > 0, FrameLoadFont)
+        Next
+    End Sub
+
+    Private Function SpanLoadText(ByVal value As Double, ByVal type As Units.ValueType, ByVal unit As String) As String
+        If Not showLoadValues Then Return ""
+        Return Units.ConvertToString(Math.Abs(value), type) & " " & unit
+    End Function
+
+    ''' <summary>
+    ''' The deformed shape: local component 0 along the frame, component 2 across it.
+    ''' </summary>
+    Public Overrides Sub DrawDeformed(ByVal g As Graphics, ByVal scale As Single)
+        Dim s As DiagramPointSet = CurrentResultsSet(diagramPts_Deformed)
+        If s Is Nothing Then Return
+        Dim consistent As New Units
+        consistent.CreateConsistentMetricUnits()
+        For Each pts As List(Of Double()) In ShownExtremes(s)
+            Dim along(pts.Count - 1), across(pts.Count - 1) As Double
+            For i = 0 To pts.Count - 1
+                along(i) = UnitsConverter.ConvertLength(pts(i)(0), consistent.Length_Displacements, Units.Length_Displacements) * scale
+                across(i) = UnitsConverter.ConvertLength(pts(i)(2), consistent.Length_Displacements, Units.Length_Displacements) * scale
+            Next
+            DrawCurve(g, s.Locs, along, across, New Pen(If(pts Is s.pts_max, DiagramMaxValuesColor, DiagramMinValuesColor), DeformedShapeThickness), False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Mode modeNr, in the solver's units, with the components of the deformed shape.
+    ''' </summary>
+    Public Overrides Sub DrawMode(ByVal g As Graphics, ByVal modeNr As Integer, ByVal scale As Single)
+        Dim s As DiagramPointSet = diagramPts_Modes.Find(Function(m) m.case_or_combo.StepNr = modeNr)
+        If s Is Nothing Then Return
+        Dim along(s.pts_max.Count - 1), across(s.pts_max.Count - 1) As Double
+        For i = 0 To s.pts_max.Count - 1
+            along(i) = s.pts_max(i)(0) * scale
+            across(i) = s.pts_max(i)(2) * scale
+        Next
+        DrawCurve(g, s.Locs, along, across, New Pen(DiagramMaxValuesColor, DeformedShapeThickness), False)
+    End Sub
+
+    ''' <summary>
+    ''' The axial force (component 0), shear force (2) or moment (4) of CurrentResults, plotted
+    ''' across the frame on the side positiveDiagram gives to positive values, with the largest and
+    ''' smallest values written when showValuesElementResultDiagrams is set.
+    ''' </summary>
+    Public Overrides Sub DrawDiagram(ByVal g As Graphics, ByVal type As diagramType, ByVal scale As Single)
+        Dim s As DiagramPointSet = CurrentResultsSet(If(type = diagramType.AxialForce, diagramPts_AxialForce, If(type = diagramType.ShearForce, diagramPts_ShearForce, diagramPts_Moment)))
+        If s Is Nothing Then Return
+        Dim component As Integer = If(type = diagramType.AxialForce, 0, If(type = diagramType.ShearForce, 2, 4))
+        Dim valueType As Units.ValueType = If(type = diagramType.Moment, Units.ValueType.Moment, Units.ValueType.Force)
+        Dim side As Integer = If(positiveDiagram = UserViewOptions.DrawPositiveDiagram.Above, 1, -1)
+        Dim consistent As New Units
+        consistent.CreateConsistentMetricUnits()
+        For Each pts As List(Of Double()) In ShownExtremes(s)
+            Dim values(pts.Count - 1), along(pts.Count - 1), across(pts.Count - 1) As Double
+            For i = 0 To pts.Count - 1
+                If type = diagramType.Moment Then
+                    values(i) = UnitsConverter.ConvertMoment(pts(i)(component), consistent.Moment_Force, consistent.Moment_Length, Units.Moment_Force, Units.Moment_Length)
+                Else
+                    values(i) = UnitsConverter.ConvertForce(pts(i)(component), consistent.Force, Units.Force)
+                End If
+                across(i) = side * values(i) * scale
+            Next
+            Dim c As Color = If(pts Is s.pts_max, DiagramMaxValuesColor, DiagramMinValuesColor)
+            Dim curve As PointF() = DrawCurve(g, s.Locs, along, across, New Pen(c, ForceDiagramThickness), True)
+            If showValuesElementResultDiagrams AndAlso curve.Length > 0 Then
+                Dim state As GraphicsState = g.Save()
+                g.ResetTransform()
+                For Each i As Integer In New Integer() {Array.IndexOf(values, values.Max), Array.IndexOf(values, values.Min)}.Distinct
+                    g.DrawString(Units.ConvertToString(values(i), valueType), FrameValuesFont, New SolidBrush(c), curve(i))
+                Next
+                g.Restore(state)
+            End If
+        Next
+    End Sub
+
+#End Region
+
 #Region "Draw Element Loads"
     ''' <summary>
     ''' Draws a linearly varying distributed load between x1_pixels and x2_pixels with intensities
@@ -1148,7 +1379,7 @@ Partial Public Class Frame
             .EndLengthOffsetEnd = Me.EndLengthOffsetEnd
             .Material = Me.Material
             .Selected = Me.Selected
-            .Loads = New List(Of CommonClasses.FrameLoads)
+            .Loads = New List(Of FrameLoads)
             For Each ld As FrameLoads In Me.Loads
                 .Loads.Add(ld.Clone)
             Next
@@ -1163,24 +1394,24 @@ Partial Public Class Frame
             .ConsiderConnectionWithNodesAlongElementLength = ConsiderConnectionWithNodesAlongElementLength
             .Units = Units.Clone
 
-            .diagramPts_Modes = New List(Of CommonClasses.DiagramPointSet)
+            .diagramPts_Modes = New List(Of DiagramPointSet)
             For Each d As DiagramPointSet In Me.diagramPts_Modes
                 ' deepCopyDiagramData is passed through to each diagram set's Clone.
                 .diagramPts_Modes.Add(d.Clone(deepCopyDiagramData))
             Next
-            .diagramPts_Deformed = New List(Of CommonClasses.DiagramPointSet)
+            .diagramPts_Deformed = New List(Of DiagramPointSet)
             For Each d As DiagramPointSet In Me.diagramPts_Deformed
                 .diagramPts_Deformed.Add(d.Clone(deepCopyDiagramData))
             Next
-            .diagramPts_AxialForce = New List(Of CommonClasses.DiagramPointSet)
+            .diagramPts_AxialForce = New List(Of DiagramPointSet)
             For Each d As DiagramPointSet In Me.diagramPts_AxialForce
                 .diagramPts_AxialForce.Add(d.Clone(deepCopyDiagramData))
             Next
-            .diagramPts_ShearForce = New List(Of CommonClasses.DiagramPointSet)
+            .diagramPts_ShearForce = New List(Of DiagramPointSet)
             For Each d As DiagramPointSet In Me.diagramPts_ShearForce
                 .diagramPts_ShearForce.Add(d.Clone(deepCopyDiagramData))
             Next
-            .diagramPts_Moment = New List(Of CommonClasses.DiagramPointSet)
+            .diagramPts_Moment = New List(Of DiagramPointSet)
             For Each d As DiagramPointSet In Me.diagramPts_Moment
                 .diagramPts_Moment.Add(d.Clone(deepCopyDiagramData))
             Next

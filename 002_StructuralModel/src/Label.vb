@@ -49,7 +49,7 @@ Public Class Label
     ''' <summary>
     ''' Unlike Equals, this also compares LabelText. Colors, font and Units are not compared.
     ''' </summary>
-    Public Function DeepEquals(ByVal v As StructuralModel.Label) As Boolean Implements Global.GeneralTools.IDeepEquals(Of Global.StructuralModel.Label).DeepEquals
+    Public Function DeepEquals(ByVal v As Global.StructuralModel.Label) As Boolean Implements Global.GeneralTools.IDeepEquals(Of Global.StructuralModel.Label).DeepEquals
         Dim y = v
         If Not y.ArrowPoint.Equals(Me.ArrowPoint) Then Return False
         If Not y.LabelCenterPoint.Equals(Me.LabelCenterPoint) Then Return False
@@ -65,6 +65,41 @@ Public Class Label
             Return True
         End If
     End Function
+
+    ''' <summary>
+    ''' Draws, in pixels, the leader line to ArrowPoint with an arrowhead of capSize pixels, then
+    ''' LabelText centred on LabelCenterPoint in a box textOffsetToBox pixels wider than the text.
+    ''' The box and the arrow point, in world units, become the label's bounds.
+    ''' </summary>
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics)
+        Dim c As PointF = Element.DevicePoint(g, LabelCenterPoint.x, LabelCenterPoint.y)
+        Dim a As PointF = Element.DevicePoint(g, ArrowPoint.x, ArrowPoint.y)
+        Dim toWorld As Drawing2D.Matrix = g.Transform.Clone()
+        toWorld.Invert()
+        Dim penColor As Color = If(Selected, SelectedLineColor, LineColor)
+        Dim state As Drawing2D.GraphicsState = g.Save()
+        g.ResetTransform()
+        Dim pen As New Pen(penColor, 1)
+        g.DrawLine(pen, c, a)
+        Dim r As Double = Math.Atan2(c.Y - a.Y, c.X - a.X)
+        For Each side As Double In {-0.4, 0.4}
+            g.DrawLine(pen, a, New PointF(CSng(a.X + capSize * Math.Cos(r + side)), CSng(a.Y + capSize * Math.Sin(r + side))))
+        Next
+        Dim size As SizeF = g.MeasureString(LabelText, Font)
+        Dim box As New RectangleF(c.X - size.Width / 2 - textOffsetToBox, c.Y - size.Height / 2 - textOffsetToBox,
+                                  size.Width + 2 * textOffsetToBox, size.Height + 2 * textOffsetToBox)
+        g.FillRectangle(Brushes.White, box)
+        g.DrawRectangle(pen, box.X, box.Y, box.Width, box.Height)
+        g.DrawString(LabelText, Font, New SolidBrush(If(Selected, SelectedTextColor, TextColor)), box.X + textOffsetToBox, box.Y + textOffsetToBox)
+        g.Restore(state)
+
+        Dim corners() As PointF = {box.Location, New PointF(box.Right, box.Bottom)}
+        toWorld.TransformPoints(corners)
+        _xmin = Math.Min(Math.Min(corners(0).X, corners(1).X), ArrowPoint.x)
+        _xmax = Math.Max(Math.Max(corners(0).X, corners(1).X), ArrowPoint.x)
+        _ymin = Math.Min(Math.Min(corners(0).Y, corners(1).Y), ArrowPoint.y)
+        _ymax = Math.Max(Math.Max(corners(0).Y, corners(1).Y), ArrowPoint.y)
+    End Sub
 
     ''' <summary>
     ''' Runs from the (xmin, ymin) corner to the (xmax, ymax) corner of the bounding box.

@@ -33,6 +33,16 @@ Public Class Material
         End Set
     End Property
 
+    ''' <summary>
+    ''' A material is identified by its name, which is unique in a model; the model's Clone relinks
+    ''' elements to the cloned materials through it.
+    ''' </summary>
+    Public ReadOnly Property ID() As String
+        Get
+            Return Name
+        End Get
+    End Property
+
     Public ReadOnly Property Details() As String
         Get
             Return "E= " & Units.ConvertToString(E, CommonClasses.Units.ValueType.ElastisityModulus) & " " & Units.ElastisityModulus_string & _

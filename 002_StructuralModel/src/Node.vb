@@ -76,6 +76,14 @@ Public Class Node
     ''' <summary>
     ''' Returns a new point on each call, built from the current x and y.
     ''' </summary>
+    ''' <summary>
+    ''' The node's name is its number, as the text file writes it ("Starting node: 3").
+    ''' </summary>
+    Public ReadOnly Property Name() As String
+        Get
+            Return ID.ToString()
+        End Get
+    End Property
     Public Function getPoint() As Geometry.Point
         Return New Geometry.Point(x, y)
     End Function
@@ -89,6 +97,81 @@ Public Class Node
 
     Public Sub New()
     End Sub
+
+#Region "Draw"
+    ''' <summary>
+    ''' Draws, under the canvas's world transform (y upwards), the node's supports and springs
+    ''' (showSupports), its loads of CurrentLoadCase (showLoads, values with showLoadValues), the
+    ''' node as a circle of Node_CircleDiameter pixels and its number (showElementNames). The
+    ''' colours and fonts are the ones the frames pass on to their nodes.
+    ''' </summary>
+    Public Overrides Sub Draw(ByVal g As System.Drawing.Graphics)
+        Dim p As PointF = Element.DevicePoint(g, x, y)
+        If showSupports Then DrawSupports(g, p)
+        If showLoads AndAlso CurrentLoadCase IsNot Nothing Then DrawLoads(g, p)
+
+        Dim state As Drawing2D.GraphicsState = g.Save()
+        g.ResetTransform()
+        Dim r As Single = Node_CircleDiameter / 2.0F
+        g.FillEllipse(New SolidBrush(If(Selected, Selected_Node_Color, Node_Color)), p.X - r, p.Y - r, 2 * r, 2 * r)
+        If IsMouseOn Then g.DrawEllipse(New Pen(Selected_Node_Color, 2), p.X - r - 2, p.Y - r - 2, 2 * r + 4, 2 * r + 4)
+        If showElementNames Then g.DrawString(Name, NodeTextFont, New SolidBrush(NodeTextColor), p.X + r, p.Y + r)
+        g.Restore(state)
+    End Sub
+
+    ''' <summary>
+    ''' Both translations fixed: a fixed support, with a hinge circle when the rotation is free.
+    ''' One translation fixed: a roller (below the node for Ty, left of it for Tx). A fixed
+    ''' rotation with a free translation, or a translational spring: the special support. A
+    ''' rotational spring adds its spring symbol with its stiffness.
+    ''' </summary>
+    Private Sub DrawSupports(ByVal g As Graphics, ByVal p As PointF)
+        Dim pen As New Pen(Supports_Color, 2)
+        Dim world As New PointF(CSng(x), CSng(y))
+        With Supports
+            If .supportTx AndAlso .supportTy Then
+                Class1.DrawFixed(g, world, 0, pen)
+                If Not .supportRz Then
+                    Dim state As Drawing2D.GraphicsState = g.Save()
+                    g.ResetTransform()
+                    g.DrawEllipse(pen, p.X - Node_CircleDiameter, p.Y - Node_CircleDiameter, 2 * Node_CircleDiameter, 2 * Node_CircleDiameter)
+                    g.Restore(state)
+                End If
+            ElseIf .supportRz OrElse .springTx <> 0 OrElse .springTy <> 0 Then
+                Class1.DrawSpecialSupport(g, world, 0, pen, SupportsFont)
+            ElseIf .supportTy Then
+                Class1.DrawFixedRoller(g, world, 0, pen)
+            ElseIf .supportTx Then
+                Class1.DrawFixedRoller(g, world, -90, pen)
+            End If
+            If .springRz <> 0 Then
+                Class1.DrawRotationalSpring(g, world, pen, showLoadValues,
+                                            Units.ConvertToString(.springRz, CommonClasses.Units.ValueType.Stiffness) & " " & Units.RotationalStiffness_string,
+                                            SupportsFont, Supports_Color)
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Forces as arrows pointing at the node, the moment as a turning arrow (counterclockwise when
+    ''' positive).
+    ''' </summary>
+    Private Sub DrawLoads(ByVal g As Graphics, ByVal p As PointF)
+        Dim ld As NodalLoads = Loads.Find(Function(l) l.CorrespondingAnalyisCase IsNot Nothing AndAlso l.CorrespondingAnalyisCase.Name = CurrentLoadCase.Name)
+        If ld Is Nothing Then Return
+        Dim pen As New Pen(NodalLoadArrow_Color, 2)
+        Dim br As New SolidBrush(NodalLoadText_Color)
+        Dim at As New System.Drawing.Point(CInt(p.X), CInt(p.Y))
+        If ld.Px <> 0 Then Class1.DrawArrow(g, at, If(ld.Px > 0, 0, 180), pen, LoadText(ld.Px, CommonClasses.Units.ValueType.Force, Units.Force_string), br, 40, NodalLoadFont)
+        If ld.Py <> 0 Then Class1.DrawArrow(g, at, If(ld.Py > 0, 90, -90), pen, LoadText(ld.Py, CommonClasses.Units.ValueType.Force, Units.Force_string), br, 40, NodalLoadFont)
+        If ld.Mz <> 0 Then Class1.DrawRotationalArrow(g, at, pen, LoadText(ld.Mz, CommonClasses.Units.ValueType.Moment, Units.Moment_string), br, ld.Mz > 0, NodalLoadFont)
+    End Sub
+
+    Private Function LoadText(ByVal value As Double, ByVal type As CommonClasses.Units.ValueType, ByVal unit As String) As String
+        If Not showLoadValues Then Return ""
+        Return Units.ConvertToString(Math.Abs(value), type) & " " & unit
+    End Function
+#End Region
 
     'Drawing: Coordinates of extreme points
     Public Overrides Function HitTest(ByVal p As System.Drawing.PointF, ByVal delta As Double) As Boolean

@@ -30,7 +30,7 @@ Imports Geometry
     End Sub
 
     Public Overrides Function Clone() As ResponseSpectrumFunction
-        Dim rsf As ResponseSpectrumFunctionFromFile = New StructuralModel.ResponseSpectrumFunctionFromFile()
+        Dim rsf As ResponseSpectrumFunctionFromFile = New Global.StructuralModel.ResponseSpectrumFunctionFromFile()
         With rsf
             .Name = Me.Name
             ' A fresh list of cloned points keeps edits to the copy from reaching this curve.
@@ -46,7 +46,7 @@ Imports Geometry
     Public Overrides Function DeepEquals(v As ResponseSpectrumFunction) As Boolean
         With v
             If .Type <> Me.Type OrElse .Name <> Me.Name _
-            OrElse (Not Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
+            OrElse (Not GeneralTools.Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
             OrElse (Not .Units.DeepEquals(Me.Units)) Then Return False
         End With
         Return True

@@ -68,7 +68,7 @@ Imports GeneralTools
             ' Type is checked first, so a curve of another kind is never equal to this one,
             ' even with identical points.
             If .Type <> Me.Type OrElse .Name <> Me.Name _
-            OrElse (Not Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
+            OrElse (Not GeneralTools.Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
             OrElse (Not .Units.DeepEquals(Me.Units)) Then Return False
         End With
         Return True

@@ -33,7 +33,7 @@ Imports Geometry
     End Sub
 
     Public Overrides Function Clone() As ResponseSpectrumFunction
-        Dim rsf As ResponseSpectrumFunctionUserDefined = New StructuralModel.ResponseSpectrumFunctionUserDefined()
+        Dim rsf As ResponseSpectrumFunctionUserDefined = New Global.StructuralModel.ResponseSpectrumFunctionUserDefined()
         With rsf
             .Name = Me.Name
             ' A new list of cloned points, so the copy shares no point objects with this
@@ -50,7 +50,7 @@ Imports Geometry
     Public Overrides Function DeepEquals(v As ResponseSpectrumFunction) As Boolean
         With v
             If .Type <> Me.Type OrElse .Name <> Me.Name _
-            OrElse (Not Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
+            OrElse (Not GeneralTools.Tools.CompareLists(Of ResponseSpectrumPoint)(.Points, Me.Points)) _
             OrElse (Not .Units.DeepEquals(Me.Units)) Then Return False
         End With
         Return True

@@ -17,7 +17,7 @@ Imports GeneralTools
     End Sub
 
     Public Function Clone() As ResponseSpectrumPoint
-        Return New StructuralModel.ResponseSpectrumPoint(Period, Acceleration)
+        Return New Global.StructuralModel.ResponseSpectrumPoint(Period, Acceleration)
     End Function
 
     Public Function DeepEquals(v As ResponseSpectrumPoint) As Boolean Implements IDeepEquals(Of ResponseSpectrumPoint).DeepEquals

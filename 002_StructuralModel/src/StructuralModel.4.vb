@@ -475,11 +475,11 @@ Partial Class StructuralModel
         Return True
     End Function
     ''' <summary>
-    ''' Each call adds another subscription, so cb runs once per call for each units property
+    ''' Each call adds another subscription, so units_Changed runs once per call for each units property
     ''' change.
     ''' </summary>
     Public Sub Add_Handler()
-        AddHandler CType(units, NotifyPropertyChangedClass).PropertyChanged, AddressOf cb
+        AddHandler CType(units, NotifyPropertyChangedClass).PropertyChanged, AddressOf units_Changed
     End Sub
 #End Region
 #Region "Methods Private"

@@ -5,7 +5,6 @@ Imports System.IO
 Imports GeneralTools
 Imports Geometry
 Imports CommonClasses
-Imports Frame2D
 Imports System.Numerics
 Imports System.Xml.Serialization
 

@@ -9,7 +9,7 @@ Public Class Class1
         inPoint(0) = point
         ' Convert the anchor to device pixels first, because the world transform is dropped below.
         ' The symbol then keeps the same pixel size at any zoom.
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -58,7 +58,7 @@ Public Class Class1
     Public Shared Sub DrawFixed(ByVal g As System.Drawing.Graphics, ByVal point As System.Drawing.PointF, ByVal angle As Single, ByVal PenSupport As Drawing.Pen)
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -90,7 +90,7 @@ Public Class Class1
     Public Shared Sub DrawSpecialSupport(ByVal g As System.Drawing.Graphics, ByVal point As System.Drawing.PointF, ByVal angle As Single, ByVal PenSupport As Drawing.Pen, ByVal Font As System.Drawing.Font)
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -127,7 +127,7 @@ Public Class Class1
 
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -162,7 +162,7 @@ Public Class Class1
         'point co on the original coordinate
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(System.Drawing.Drawing2D.CoordinateSpace.Device, System.Drawing.Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         state = g.Save()
@@ -307,7 +307,7 @@ Public Class Class1
 
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -355,7 +355,7 @@ Public Class Class1
 
         Dim inPoint(0) As PointF
         inPoint(0) = point
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
@@ -396,7 +396,7 @@ Public Class Class1
         Dim inPoint(0) As PointF
         inPoint(0) = point
         ' Recomputed because the call above has restored the world transform.
-        g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, inPoint)
+        g.Transform.TransformPoints(inPoint)
 
         'save graphics state
         Dim state As System.Drawing.Drawing2D.GraphicsState
