@@ -480,7 +480,7 @@ Partial Public Class StructuralModel
                     stream.WriteLine("Load type: " & ld.TrapezoidalLoad.loadType.ToString)
                     stream.WriteLine("Distance start: " & ld.TrapezoidalLoad.distanceStart)
                     stream.WriteLine("Load start: " & ld.TrapezoidalLoad.loadStarting)
-                    stream.WriteLine("Distance end: " & ld.TrapezoidalLoad.distanceStart)
+                    stream.WriteLine("Distance end: " & ld.TrapezoidalLoad.distanceEnd)
                     stream.WriteLine("Load end: " & ld.TrapezoidalLoad.loadEnding)
                     stream.WriteLine("TRAPEZOIDAL LOAD - END")
                 Next

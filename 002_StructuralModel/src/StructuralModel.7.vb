@@ -265,7 +265,7 @@ Partial Public Class StructuralModel
                     dummy_Wel2y = CType(Stream.ReadLine().Replace("Welz: ", ""), Double)
                     dummy_shearCoefficient = CType(Stream.ReadLine().Replace("Shear coefficient: ", ""), Double)
 
-                    Dim dummyRectangleTubularSection As New RectangularSection(dummy_h, dummy_b)
+                    Dim dummyRectangleTubularSection As New RectangularSection(dummy_b, dummy_h)
                     dummyRectangleTubularSection.Name = dummySectionName
                     dummyRectangleTubularSection.A = dummy_A
                     dummyRectangleTubularSection.Iy = dummy_Iy
@@ -825,7 +825,7 @@ Partial Public Class StructuralModel
                     line = Stream.ReadLine()
                     ' Load cases are all loaded before nodes, so the case name can be matched. No
                     ' match is not reported.
-                    nodalLoads.CorrespondingAnalyisCase = AnalysisCases.Find(Function(x) x.Name = line)
+                    nodalLoads.CorrespondingAnalyisCase = AnalysisCases.Find(Function(x) x.Name = line.Replace("Load case: ", ""))
                     nodalLoads.Px = CType(Stream.ReadLine.Replace("Px: ", ""), Double)
                     nodalLoads.Py = CType(Stream.ReadLine.Replace("Py: ", ""), Double)
                     nodalLoads.Mz = CType(Stream.ReadLine.Replace("Mz: ", ""), Double)
@@ -857,22 +857,22 @@ Partial Public Class StructuralModel
             With dummyFrame
                 .ID = CType(Stream.ReadLine.Replace("Number: ", ""), Integer)
 
-                ' Four unlabelled lines follow: start node name, end node name, material name,
-                ' section name.
+                ' Four labelled lines follow: start node name, end node name, material name,
+                ' section name. The label is stripped before the name is matched.
                 line = Stream.ReadLine()
                 ' Nodes are matched by Name, so the node section must come before frames. A name
                 ' with no matching node leaves that frame end unresolved, and no error is raised
                 ' here.
-                .startingNode = Nodes.Find(Function(x) x.Name = line)
+                .startingNode = Nodes.Find(Function(x) x.Name = line.Replace("Starting node: ", ""))
 
                 line = Stream.ReadLine()
-                .endingNode = Nodes.Find(Function(x) x.Name = line)
+                .endingNode = Nodes.Find(Function(x) x.Name = line.Replace("Ending node: ", ""))
 
                 line = Stream.ReadLine()
-                .Material = Materials.Find(Function(x) x.Name = line)
+                .Material = Materials.Find(Function(x) x.Name = line.Replace("Material: ", ""))
 
                 line = Stream.ReadLine()
-                .Section = ElementSections.Find(Function(x) x.Name = line)
+                .Section = ElementSections.Find(Function(x) x.Name = line.Replace("Section: ", ""))
 
                 .SectionPlacement = CType([Enum].Parse(GetType(Frame.Section_Placement), Stream.ReadLine().Replace("Section placement: ", "")), Frame.Section_Placement)
                 .EndLengthOffsetStart = CType(Stream.ReadLine().Replace("End offset start: ", ""), Double)
@@ -900,7 +900,7 @@ Partial Public Class StructuralModel
                     frameLoads = New FrameLoads
                     line = Stream.ReadLine()
                     ' The load's analysis case is matched by name, as for nodal loads.
-                    frameLoads.CorrespondingAnalyisCase = AnalysisCases.Find(Function(x) x.Name = line)
+                    frameLoads.CorrespondingAnalyisCase = AnalysisCases.Find(Function(x) x.Name = line.Replace("Load case: ", ""))
                     frameLoads.TemperatureDT = CType(Stream.ReadLine.Replace("Temperature DT: ", ""), Double)
                     frameLoads.TemperatureGradient = CType(Stream.ReadLine.Replace("Temperature gradient: ", ""), Double)
 

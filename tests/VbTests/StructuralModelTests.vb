@@ -69,6 +69,92 @@ Public Class StructuralModelTests
         Assert.Equal(90 / 30, m.EstimateShearForceDiagramScale(CaseResults(m, 0), 90), 6)
     End Sub
 
+    ' The beam with a trapezoidal load from 1 to 4 m, a point load, an end release and a nodal load.
+    Private Shared Function LoadedBeam() As StructuralModel.StructuralModel
+        Dim m = Beam()
+        m.ProjectInfo._Date = New Date(2024, 5, 1, 10, 30, 0)
+        Dim f = DirectCast(m.Elements(0), Frame)
+        With f.Loads(0).TrapezoidalLoad
+            .distanceType = distance_Type.Absolute
+            .distanceStart = 1 : .distanceEnd = 4 : .loadStarting = -2 : .loadEnding = -6
+        End With
+        f.Loads(0).SpanLoads.Add(New SpanLoad With {.distance = 0.5, .distanceType = distance_Type.Relative, .Py = -8, .description = "P"})
+        f.Releases.EndRz = True
+        f.endingNode.Loads(0).Px = 5
+        Return m
+    End Function
+
+    <Fact>
+    Public Sub ExportImportTextFile_GivesAnEqualModel()
+        Dim m = LoadedBeam()
+        Dim file = IO.Path.GetTempFileName()
+        m.ExportToTextFile(file)
+        Dim imported As New StructuralModel.StructuralModel
+        Dim version As String = Nothing
+        imported.ImportTextFile(file, version)
+        IO.File.Delete(file)
+        Assert.True(imported.DeepEquals(m), imported.occuredChangeInModel.ToString)
+        Dim f = DirectCast(imported.Elements(0), Frame)
+        Assert.Equal(4, f.Loads(0).TrapezoidalLoad.distanceEnd)
+        Assert.Same(imported.Nodes(1), f.endingNode)
+        Assert.Same(imported.Materials(0), f.Material)
+        Assert.Same(imported.AnalysisCases(0), imported.Nodes(1).Loads(0).CorrespondingAnalyisCase)
+    End Sub
+
+    <Fact>
+    Public Sub CloneAndDeepEquals_SeeTheChangeOfOneLoad()
+        Dim m = LoadedBeam()
+        ' a second frame of the other material and section, so Clone must relink by name
+        Dim f2 = AddFrame(m, m.Nodes(1), AddNode(m, 6, 3))
+        f2.Material = m.Materials(1)
+        f2.Section = m.ElementSections(1)
+        Dim c = m.Clone()
+        Assert.True(c.DeepEquals(m))
+        Assert.Same(c.Materials(1), c.Elements(1).Material)
+        Assert.Same(c.ElementSections(1), c.Elements(1).Section)
+        Assert.Same(c.Nodes(1), c.Elements(1).startingNode)
+        DirectCast(c.Elements(0), Frame).Loads(0).UniformLoad.load = -11
+        Assert.False(c.DeepEquals(m))
+        Assert.Equal(StructuralModel.StructuralModel.occuredChange.Elements, c.occuredChangeInModel)
+    End Sub
+
+    <Fact>
+    Public Sub ConvertAllData_ToUsUnitsAndBack()
+        Dim m = LoadedBeam()
+        Dim before = m.Clone()
+        ' as the program changes the units: the old ones cloned, the model's units set in place
+        Dim oldUnits = m.units.Clone
+        m.units.Set_US_Units()
+        m.ConvertAllData(oldUnits, m.units)
+        Dim f = DirectCast(m.Elements(0), Frame)
+        Assert.Equal(6 / 0.3048, f.endingNode.x, 6)
+        Assert.Equal(-10 * 0.224809 * 0.3048, f.Loads(0).UniformLoad.load, 4)
+        Assert.Equal(210 * 145.0377, m.Materials(0).E, 1)
+        oldUnits = m.units.Clone
+        m.units.Set_Metric_Units()
+        m.ConvertAllData(oldUnits, m.units)
+        ' the view settings compare lengths exactly, and a length back from feet differs in the
+        ' last bits: they are checked here and then left out of the comparison
+        Assert.Equal(1.0, m.UserViewOptions.GridDistance, 12)
+        Assert.Equal(16.0, m.DrawingParamsResultsView.xmax, 12)
+        m.UserViewOptions = before.UserViewOptions
+        m.DrawingParamsModelView = before.DrawingParamsModelView
+        m.DrawingParamsResultsView = before.DrawingParamsResultsView
+        Assert.True(m.DeepEquals(before), m.occuredChangeInModel.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub SelectAllAndClearSelection_ReachEveryEntity()
+        Dim m = Beam()
+        m.DimensionLines.Add(New DimensionLine(0, 0, 6, 0, "6", Color.Green, Color.Green, Color.Red, Color.Red, 1, Nothing, 6, DimensionLine.DimensionLineType.Linear_Hor))
+        m.Labels.Add(New StructuralModel.Label("A", Color.Blue, Color.Blue, Color.Red, Color.Red, Nothing))
+        m.selectAll()
+        Assert.All(m.DrawingEntities, Sub(e) Assert.True(e.Selected))
+        Assert.Equal(5, m.DrawingEntities.Count)
+        m.clearSelection()
+        Assert.All(m.DrawingEntities, Sub(e) Assert.False(e.Selected))
+    End Sub
+
     ' The canvas's world transform: x from -1 to 7 m and y from -3 to 2 m on 400 x 250 pixels, y upwards.
     Private Shared Function Canvas(bmp As Bitmap) As Graphics
         Dim g = Graphics.FromImage(bmp)
