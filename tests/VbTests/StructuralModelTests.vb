@@ -69,6 +69,80 @@ Public Class StructuralModelTests
         Assert.Equal(90 / 30, m.EstimateShearForceDiagramScale(CaseResults(m, 0), 90), 6)
     End Sub
 
+    <Fact>
+    Public Sub Calculate_TwoBarTruss_GivesTheStaticReactionsAndAxialForces()
+        ' bars from (0,0) and (8,0) to (4,3), pinned at both ends, 100 kN down at the apex
+        Dim m As New StructuralModel.StructuralModel
+        m.AddDefaultData()
+        Dim a = AddNode(m, 0, 0), b = AddNode(m, 8, 0), c = AddNode(m, 4, 3)
+        For Each f In {AddFrame(m, a, c), AddFrame(m, c, b)}
+            f.Releases.StartRz = True
+            f.Releases.EndRz = True
+        Next
+        For Each n In {a, b}
+            n.Supports.supportTx = True
+            n.Supports.supportTy = True
+        Next
+        c.Loads(0).Py = -100
+        Analyse(m)
+        Assert.True(m.AnalysisComplete)
+        ' each bar: N = 100 / (2 · 3/5) = 83.33 kN compression; supports: 50 kN up, 66.67 kN inwards
+        Dim rMin(), rMax() As Double
+        a.AnalysisModelNode.GetReactionsForLoadCase("Load case 1", rMin, rMax, 1)
+        Assert.Equal(66.6667, rMax(0), 3)
+        Assert.Equal(50, rMax(1), 6)
+        b.AnalysisModelNode.GetReactionsForLoadCase("Load case 1", rMin, rMax, 1)
+        Assert.Equal(-66.6667, rMax(0), 3)
+        For Each f As Frame In m.Elements
+            Assert.All(f.diagramPts_AxialForce(0).pts_max, Sub(p) Assert.Equal(-83.3333, p(0), 3))
+            Assert.All(f.diagramPts_Moment(0).pts_max, Sub(p) Assert.Equal(0, p(4), 6))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_CablesHungFromTwoSupports_CarryTheLoadInTension()
+        ' the truss turned upside down in cables: 83.33 kN tension; the apex sinks N·L/(EA)/sinθ = 0.605 mm
+        Dim m As New StructuralModel.StructuralModel
+        m.AddDefaultData()
+        Dim a = AddNode(m, 0, 0), b = AddNode(m, 8, 0), c = AddNode(m, 4, -3)
+        For Each ends In {({a, c}), ({c, b})}
+            m.Elements.Add(New Cable With {.startingNode = ends(0), .endingNode = ends(1), .Units = m.units, .ID = m.Elements.Count + 1,
+                                           .Material = m.Materials(0), .Section = m.ElementSections(0)})
+        Next
+        m.SyncFramesCablesAndNodesWithLoads()
+        For Each n In m.Nodes
+            n.Supports.supportTx = n IsNot c
+            n.Supports.supportTy = n IsNot c
+            n.Supports.supportRz = True
+        Next
+        c.Loads(0).Py = -100
+        Analyse(m)
+        For Each cable As Cable In m.Elements
+            Assert.All(cable.diagramPts_AxialForce(0).pts_max, Sub(p) Assert.Equal(83.3333, p(0), 3))
+        Next
+        Assert.Equal(-0.000605, DirectCast(m.Elements(0), Cable).diagramPts_Deformed(0).pts_max.Last()(0), 6)
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_Combination_AddsTheFactoredCasesAndTheSelfWeight()
+        Dim m = Beam()
+        Dim combo As New LoadCombination With {.Name = "ULS", .Type = LoadCombination.LoadCombinationType.Add}
+        combo.Cases.Add(New LoadComboCase With {.lcase = m.AnalysisCases(0), .factor = 1.5})
+        combo.Cases.Add(New LoadComboCase With {.lcase = m.AnalysisCases(1), .factor = 1.0})
+        m.LoadCombinations.Add(combo)
+        Analyse(m)
+        ' self weight 78.5 kN/m3 · 54.68 cm2 = 0.4292 kN/m gives 1.9316 kNm; 1.5 · 45 + 1.9316 = 69.4316
+        Dim f = DirectCast(m.Elements(0), Frame)
+        Dim selfWeight = f.diagramPts_Moment.Find(Function(s) s.case_or_combo.NameOfCaseOrCombo = "Self weight")
+        Assert.Equal(1.9316, selfWeight.pts_max.Max(Function(p) p(4)), 4)
+        Dim uls = f.diagramPts_Moment.Find(Function(s) s.case_or_combo.type = ResultsCaseorCombo.ResultsType.LoadCombination)
+        Assert.Equal(69.4316, uls.pts_max.Max(Function(p) p(4)), 4)
+        ' the model's own data is back in its units after the analysis model was built in kN and m
+        Assert.Equal(6, f.endingNode.x)
+        Assert.Equal(54.681239802369085, f.Section.A, 9)
+        Assert.Equal(-10, f.Loads(0).UniformLoad.load)
+    End Sub
+
     ' The beam with a trapezoidal load from 1 to 4 m, a point load, an end release and a nodal load.
     Private Shared Function LoadedBeam() As StructuralModel.StructuralModel
         Dim m = Beam()
@@ -99,6 +173,17 @@ Public Class StructuralModelTests
         Assert.Same(imported.Nodes(1), f.endingNode)
         Assert.Same(imported.Materials(0), f.Material)
         Assert.Same(imported.AnalysisCases(0), imported.Nodes(1).Loads(0).CorrespondingAnalyisCase)
+    End Sub
+
+    <Fact>
+    Public Sub ImportTextFile_NodeWithoutFrame_IsInvalidGeometry()
+        Dim m = Beam()
+        AddNode(m, 3, 3)
+        Dim file = IO.Path.GetTempFileName()
+        m.ExportToTextFile(file)
+        Dim ex = Assert.Throws(Of Exception)(Sub() Call New StructuralModel.StructuralModel().ImportTextFile(file, ""))
+        IO.File.Delete(file)
+        Assert.Equal("Invalid geometry imported, please check model!", ex.Message)
     End Sub
 
     <Fact>
@@ -189,6 +274,8 @@ Public Class StructuralModelTests
             Assert.NotEqual(Color.White.ToArgb, bmp.GetPixel(200, 100).ToArgb)
             Assert.NotEqual(Color.White.ToArgb, bmp.GetPixel(200, 80).ToArgb)
             Assert.Equal(Color.White.ToArgb, bmp.GetPixel(200, 140).ToArgb)
+            ' the pinned support's line, 3 px below the left node, in the supports colour
+            Assert.Equal(m.UserViewOptions.Supports_Color.ToArgb, bmp.GetPixel(45, 103).ToArgb)
             ' 3.234 px/mm puts the deflected mid span 70 px below the member
             f.DrawDeformed(g, CSng(m.EstimateDeformedShapeScale(f.CurrentResults, 70)))
             Assert.NotEqual(Color.White.ToArgb, bmp.GetPixel(200, 170).ToArgb)
@@ -197,5 +284,30 @@ Public Class StructuralModelTests
             f.DrawDiagram(g, Element.diagramType.Moment, 2)
             Assert.Equal(m.UserViewOptions.DiagramMaxValuesColor.ToArgb, bmp.GetPixel(200, 190).ToArgb)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Draw_LabelAndDimensionLine_PaintInPixelsAndTheLabelTakesItsBounds()
+        Dim v As New UserViewOptions
+        Dim dimLine As New DimensionLine(0, 0, 6, 0, "6.00", Color.Green, Color.Green, Color.Red, Color.Red, 1, v.DimensionLineTextFont, 8,
+                                         DimensionLine.DimensionLineType.Linear_Hor, , , True, -1, 1)
+        dimLine.Pstart_dimLine = New Geometry.Point(0, -1)
+        dimLine.Pend_dimLine = New Geometry.Point(6, -1)
+        Dim lbl As New StructuralModel.Label("Beam", Color.Blue, Color.Blue, Color.Red, Color.Red, v.LabelTextFont)
+        lbl.ArrowPoint = New Geometry.Point(3, 0)
+        lbl.LabelCenterPoint = New Geometry.Point(4, 1)
+        Using bmp As New Bitmap(400, 250), g = Canvas(bmp)
+            dimLine.Draw(g)
+            lbl.Draw(g)
+            ' the dimension line along y = -1 m (device 150) and its extension line at x = 0 (device 50)
+            Assert.Equal(Color.Green.ToArgb, bmp.GetPixel(200, 150).ToArgb)
+            Assert.Equal(Color.Green.ToArgb, bmp.GetPixel(50, 125).ToArgb)
+            ' the leader runs from the box centre (250, 50) to the arrow point (200, 100)
+            Assert.Equal(Color.Blue.ToArgb, bmp.GetPixel(215, 85).ToArgb)
+        End Using
+        ' the label's bounds hold its box around (4, 1) and its arrow point
+        Assert.True(lbl.HitTest(New PointF(4, 1), 0))
+        Assert.True(lbl.HitTest(New PointF(3.2, 0.1), 0))
+        Assert.False(lbl.HitTest(New PointF(5, 0), 0))
     End Sub
 End Class
