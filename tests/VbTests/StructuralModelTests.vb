@@ -70,6 +70,22 @@ Public Class StructuralModelTests
     End Sub
 
     <Fact>
+    Public Sub Calculate_ReportsItsProgressThroughTheModelsEvents()
+        ' the analysis window's handlers: messages to its text box, steps to its progress bar
+        Dim messages As New List(Of String)
+        Dim steps As Integer
+        Dim m = Beam()
+        AddHandler m.Calc_mesg, Sub(msg) messages.Add(msg)
+        AddHandler m.Increment_ProgressBar, Sub(n) steps += n
+        For Each c In m.AnalysisCases : c.maxStep = 1 : Next
+        m.CreateAnalysisModel()
+        Dim progressBarMaximum = m.AnalysisModel.GetProgressBarSteps
+        m.Calculate()
+        Assert.Equal(progressBarMaximum, steps)
+        Assert.Equal("Analysis completed", messages.Last())
+    End Sub
+
+    <Fact>
     Public Sub Calculate_TwoBarTruss_GivesTheStaticReactionsAndAxialForces()
         ' bars from (0,0) and (8,0) to (4,3), pinned at both ends, 100 kN down at the apex
         Dim m As New StructuralModel.StructuralModel
