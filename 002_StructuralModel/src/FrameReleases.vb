@@ -183,12 +183,12 @@ Imports CommonClasses
     Public Sub ConvertData(oldUnits As Units, newUnits As Units)
         StartKx = UnitsConverter.ConvertStiffness(StartKx, oldUnits.Force, oldUnits.Length, newUnits.Force, newUnits.Length)
         StartKy = UnitsConverter.ConvertStiffness(StartKy, oldUnits.Force, oldUnits.Length, newUnits.Force, newUnits.Length)
-        StartRz = Not (UnitsConverter.ConvertRotationalStiffness(CDbl(StartRz), oldUnits.Stiffness_Force, oldUnits.Stiffness_Length,
-                                                               oldUnits.Angle, newUnits.Stiffness_Force, newUnits.Stiffness_Length, newUnits.Angle) = 0)
+        StartKz = UnitsConverter.ConvertRotationalStiffness(StartKz, oldUnits.Stiffness_Force, oldUnits.Stiffness_Length,
+                                                   oldUnits.Angle, newUnits.Stiffness_Force, newUnits.Stiffness_Length, newUnits.Angle)
         EndKx = UnitsConverter.ConvertStiffness(EndKx, oldUnits.Force, oldUnits.Length, newUnits.Force, newUnits.Length)
         EndKy = UnitsConverter.ConvertStiffness(EndKy, oldUnits.Force, oldUnits.Length, newUnits.Force, newUnits.Length)
-        EndRz = Not (UnitsConverter.ConvertRotationalStiffness(CDbl(EndRz), oldUnits.Stiffness_Force, oldUnits.Stiffness_Length,
-                                                               oldUnits.Angle, newUnits.Stiffness_Force, newUnits.Stiffness_Length, newUnits.Angle) = 0)
+        EndKz = UnitsConverter.ConvertRotationalStiffness(EndKz, oldUnits.Stiffness_Force, oldUnits.Stiffness_Length,
+                                                   oldUnits.Angle, newUnits.Stiffness_Force, newUnits.Stiffness_Length, newUnits.Angle)
     End Sub
 
     ''' <summary>

@@ -170,6 +170,7 @@ Public Class StructuralModelTests
         End With
         f.Loads(0).SpanLoads.Add(New SpanLoad With {.distance = 0.5, .distanceType = distance_Type.Relative, .Py = -8, .description = "P"})
         f.Releases.EndRz = True
+        f.Releases.EndKz = 1000
         f.endingNode.Loads(0).Px = 5
         Return m
     End Function
@@ -231,6 +232,7 @@ Public Class StructuralModelTests
         Assert.Equal(6 / 0.3048, f.endingNode.x, 6)
         Assert.Equal(-10 * 0.224809 * 0.3048, f.Loads(0).UniformLoad.load, 4)
         Assert.Equal(210 * 145.0377, m.Materials(0).E, 1)
+        Assert.Equal(1000 * 0.224809 / 0.3048, f.Releases.EndKz, 2)
         oldUnits = m.units.Clone
         m.units.Set_Metric_Units()
         m.ConvertAllData(oldUnits, m.units)
