@@ -3,7 +3,7 @@
 # runner (under xvfb-run, since the forms need a display). Ends with "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
-dotnet build FrameAnalysis.sln -nologo -v quiet || exit 1
+dotnet build FrameAnalysis.sln -nologo -v quiet -clp:ErrorsOnly || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
