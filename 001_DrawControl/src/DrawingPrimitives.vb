@@ -19,7 +19,7 @@ Public Class DrawingPrimitives
         mypoint1(0) = loadPoint
         ' TransformPoints converts the array in place from world to device coordinates, which is
         ' why the point goes through a one-element array.
-        g.TransformPoints(CoordinateSpace.Device, CoordinateSpace.World, mypoint1)
+        g.Transform.TransformPoints(mypoint1)
 
         Dim labelDistance As Integer = 30
 

@@ -50,7 +50,7 @@ Imports Geometry
 
             ' Points are mapped while the world transform is still set. C and D stay (0,0) for
             ' lines.
-            Call g.TransformPoints(Drawing2D.CoordinateSpace.Device, Drawing2D.CoordinateSpace.World, p)
+            Call g.Transform.TransformPoints(p)
             Dim gs As Drawing2D.GraphicsState
             gs = g.Save
             Call g.ResetTransform()

@@ -109,13 +109,13 @@ Public Class Transformations
     ''' No zero check: a zero scale gives Infinity or NaN, not an exception.
     ''' </summary>
     Friend Shared Function PixelsToWorldHorizontal(ByVal pxls As Double, _
-                       ByVal sx As Double) As Double
-        Return pxls / sx
+                       ByVal sx As Double) As Single
+        Return CSng(pxls / sx)
     End Function
 
     Friend Shared Function PixelsToWorldVertical(ByVal pxls As Double, _
-                       ByVal sy As Double) As Double
-        Return pxls / sy
+                       ByVal sy As Double) As Single
+        Return CSng(pxls / sy)
     End Function
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports GeneralTools
 Imports GeneralTools.StructuralAnalysis
-Imports CommonClasses.Transformations
+Imports DrawControl.Transformations
 Imports CommonClasses.Tools
 Imports Frame3DD
 Imports StructuralModel
@@ -376,7 +376,7 @@ Public Class UserControl1
 
         If TypeOf Me.ElementToShowOnly Is Frame Then
             With CType(ElementToShowOnly, Frame)
-                If CurrentResults.type = ResultsCaseorCombo.ResultsType.loadcase Then
+                If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase Then
                     .AnalysisModelFrame.GetDisplacementsForLoadCase_2DFA(p,
                                                                          Me.CurrentResults.AnalysisCase.Name,
                                                                          min,
@@ -408,7 +408,7 @@ Public Class UserControl1
                 ' returned to the caller.
                 Dim min_dist As Double()
                 Dim max_dist As Double()
-                If CurrentResults.type = ResultsCaseorCombo.ResultsType.loadcase Then
+                If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase Then
                     .AnalysisModelCable.GetElementDeformationForLoadCase(p, CurrentResults.AnalysisCase.Name, 1, min, max, CurrentResults.StepNr, min_dist, max_dist)
 
                 ElseIf CurrentResults.type = ResultsCaseorCombo.ResultsType.LoadCombination Then
@@ -442,7 +442,7 @@ Public Class UserControl1
         If TypeOf Me.ElementToShowOnly Is Frame Then
             With CType(ElementToShowOnly, Frame)
 
-                If CurrentResults.type = ResultsCaseorCombo.ResultsType.loadcase Then
+                If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase Then
                     .AnalysisModelFrame.GetInternalForcesForLoadCase_2DFA(p, CurrentResults.AnalysisCase.Name, min, max, CurrentResults.StepNr)
 
                 ElseIf CurrentResults.type = ResultsCaseorCombo.ResultsType.LoadCombination Then
@@ -466,7 +466,7 @@ Public Class UserControl1
                 Dim min_dist As Double
                 Dim max_dist As Double
 
-                If CurrentResults.type = ResultsCaseorCombo.ResultsType.loadcase Then
+                If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase Then
                     .AnalysisModelCable.GetAxialForceForLoadCase(p, CurrentResults.AnalysisCase.Name, min_dist, max_dist, CurrentResults.StepNr)
 
                 ElseIf CurrentResults.type = ResultsCaseorCombo.ResultsType.LoadCombination Then
@@ -584,6 +584,10 @@ Public Class UserControl1
         ' MouseSnap instead of the raw ones.
         MyBase.OnMouseMove(MouseSnap(e))
     End Sub
+
+    Private Function MouseSnap(ByVal e As MouseEventArgs) As MouseEventArgs
+        Return e
+    End Function
 
 #End Region
 
@@ -789,6 +793,12 @@ Public Class UserControl1
 
 
 #Region "Mouse Up/Down"
+    Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+
+    Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+
     Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         ' Panning ends only once a start point was recorded. A click in pan mode before that keeps
         ' bPan set.
@@ -826,6 +836,9 @@ Public Class UserControl1
 
         Me.draw(e.Graphics)
 
+    End Sub
+
+    Public Sub draw(ByVal g As Graphics)
     End Sub
 #End Region
 

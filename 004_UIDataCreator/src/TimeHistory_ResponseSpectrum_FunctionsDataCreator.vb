@@ -41,9 +41,8 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
         ' rather than add to it.
         myPane.CurveList.Clear()
 
-        myPane.cameraImage = My.Resources.cam
         ' The camera image shows only on screen, never in a report image.
-        myPane.showCameraImage = Not forReport
+        If Not forReport AndAlso Not myPane.GraphObjList.Exists(Function(o) TypeOf o Is ImageObj) Then myPane.GraphObjList.Add(New ImageObj(My.Resources.cam, New RectangleF(0.01F, 0.01F, 0, 0), CoordType.PaneFraction, AlignH.Left, AlignV.Top) With {.IsScaled = False})
         ZedGraphControl_local.IsEnableZoom = False
         ZedGraphControl_local.IsEnableVPan = False
         ZedGraphControl_local.IsEnableHPan = False
@@ -136,8 +135,7 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
         myPane = ZedGraphControl_local.GraphPane
         myPane.CurveList.Clear()
 
-        myPane.cameraImage = My.Resources.cam
-        myPane.showCameraImage = Not forReport
+        If Not forReport AndAlso Not myPane.GraphObjList.Exists(Function(o) TypeOf o Is ImageObj) Then myPane.GraphObjList.Add(New ImageObj(My.Resources.cam, New RectangleF(0.01F, 0.01F, 0, 0), CoordType.PaneFraction, AlignH.Left, AlignV.Top) With {.IsScaled = False})
         ZedGraphControl_local.IsEnableZoom = False
         ZedGraphControl_local.IsEnableVPan = False
         ZedGraphControl_local.IsEnableHPan = False
