@@ -200,7 +200,7 @@ Public Class DrawingPrimitives
                 ' Only write the unit number if it has enough space i.e. the string is not too long
                 Dim unitString As String = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                Dim unitStringSize As SizeF = g.MeasureString(unitString, local_RulerUnitsFont)
+                Dim unitStringSize As SizeF = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumWidthVerticalRulerValues = CInt(Math.Max(MaximumWidthVerticalRulerValues, unitStringSize.Width))
                 Dim newPositionWhereStringMustStart As Double = (position - unitStringSize.Width / 2)
                 ' A label is drawn only if its left edge clears the right edge of the last drawn
@@ -208,7 +208,7 @@ Public Class DrawingPrimitives
                 Dim drawUnitString As Boolean = newPositionWhereStringMustStart > lastUnitNumberStringDrawnmaxPosition
 
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -240,7 +240,7 @@ Public Class DrawingPrimitives
 
                 unitString = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                unitStringSize = g.MeasureString(unitString, local_RulerUnitsFont)
+                unitStringSize = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumWidthVerticalRulerValues = CInt(Math.Max(MaximumWidthVerticalRulerValues, unitStringSize.Width))
 
 
@@ -249,7 +249,7 @@ Public Class DrawingPrimitives
                 If drawUnitString Then
                     ' Offsetting by the full height puts the bottom label on the view side of its
                     ' tick end, mirroring the top label drawn at y = 0.
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -311,14 +311,14 @@ Public Class DrawingPrimitives
                 ' Only write the unit number if it has enough space i.e. the string is not too long
                 Dim unitString As String = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                Dim unitStringSize As SizeF = g.MeasureString(unitString, local_RulerUnitsFont)
+                Dim unitStringSize As SizeF = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumWidthVerticalRulerValues = CInt(Math.Max(MaximumWidthVerticalRulerValues, unitStringSize.Width))
                 Dim newPositionWhereStringMustStart As Double = (position + unitStringSize.Width / 2)
                 Dim drawUnitString As Boolean = newPositionWhereStringMustStart < lastUnitNumberStringDrawnmaxPosition
 
 
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -347,10 +347,10 @@ Public Class DrawingPrimitives
 
                 unitString = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                unitStringSize = g.MeasureString(unitString, local_RulerUnitsFont)
+                unitStringSize = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumWidthVerticalRulerValues = CInt(Math.Max(MaximumWidthVerticalRulerValues, unitStringSize.Width))
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -410,7 +410,7 @@ Public Class DrawingPrimitives
                 ' Only write the unit number if it has enough space i.e. the string is not too long
                 Dim unitString As String = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                Dim unitStringSize As SizeF = g.MeasureString(unitString, local_RulerUnitsFont)
+                Dim unitStringSize As SizeF = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumHeightHorizontalRulerValues = CInt(Math.Max(MaximumHeightHorizontalRulerValues, unitStringSize.Height))
                 Dim newPositionWhereStringMustStart As Double = (position - unitStringSize.Height / 2)
                 ' Besides the overlap test, no label is drawn within one grid_dist of the top
@@ -421,7 +421,7 @@ Public Class DrawingPrimitives
                 If drawUnitString Then
                     ' -Width right-aligns the label against the tick end so it stays inside the
                     ' right-hand border. The left ruler draws at 0 so its text starts at the tick.
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -451,11 +451,11 @@ Public Class DrawingPrimitives
 
                 unitString = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                unitStringSize = g.MeasureString(unitString, local_RulerUnitsFont)
+                unitStringSize = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumHeightHorizontalRulerValues = CInt(Math.Max(MaximumHeightHorizontalRulerValues, unitStringSize.Height))
 
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -511,7 +511,7 @@ Public Class DrawingPrimitives
                 ' Only write the unit number if it has enough space i.e. the string is not too long
                 Dim unitString As String = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                Dim unitStringSize As SizeF = g.MeasureString(unitString, local_RulerUnitsFont)
+                Dim unitStringSize As SizeF = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumHeightHorizontalRulerValues = CInt(Math.Max(MaximumHeightHorizontalRulerValues, unitStringSize.Height))
                 Dim newPositionWhereStringMustStart As Double = (position + unitStringSize.Height / 2)
                 ' Same rule at the bottom border: no label within one grid_dist of it, and spacing
@@ -520,7 +520,7 @@ Public Class DrawingPrimitives
                         Transformations.PixelsToWorldVertical(RulerOffsetPixels, sy) + grid_dist
 
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -550,11 +550,11 @@ Public Class DrawingPrimitives
 
                 unitString = rulerUnits.ConvertToString(position, Units.ValueType.Length)
 
-                unitStringSize = g.MeasureString(unitString, local_RulerUnitsFont)
+                unitStringSize = MeasureString(g, unitString, local_RulerUnitsFont)
                 MaximumHeightHorizontalRulerValues = CInt(Math.Max(MaximumHeightHorizontalRulerValues, unitStringSize.Height))
 
                 If drawUnitString Then
-                    g.DrawString( _
+                    DrawString(g, _
                         unitString, _
                         local_RulerUnitsFont, _
                         New SolidBrush(RulerUnitsColor), _
@@ -694,6 +694,31 @@ Public Class DrawingPrimitives
 
         g.Restore(mystate)
 
+    End Sub
+
+    ''' <summary>
+    ''' MeasureString and DrawString of a font sized in world units, done in pixels: libgdiplus
+    ''' lays text out on whole world units, so under the scaled world transform it would measure
+    ''' whole units and place the text up to a unit away. The size is returned in world units, and
+    ''' the text's top left corner is the world point (x, y).
+    ''' </summary>
+    Private Shared Function MeasureString(ByVal g As Graphics, ByVal text As String, ByVal worldFont As Font) As SizeF
+        Dim m() As Single = g.Transform.Elements
+        Dim state As GraphicsState = g.Save()
+        g.ResetTransform()
+        Dim size As SizeF = g.MeasureString(text, New Font(worldFont.FontFamily, worldFont.Size * Math.Abs(m(3)), worldFont.Style))
+        g.Restore(state)
+        Return New SizeF(size.Width / Math.Abs(m(0)), size.Height / Math.Abs(m(3)))
+    End Function
+
+    Private Shared Sub DrawString(ByVal g As Graphics, ByVal text As String, ByVal worldFont As Font, ByVal brush As Brush, ByVal x As Single, ByVal y As Single)
+        Dim p() As PointF = {New PointF(x, y)}
+        g.Transform.TransformPoints(p)
+        Dim pixelsPerUnit As Single = Math.Abs(g.Transform.Elements(3))
+        Dim state As GraphicsState = g.Save()
+        g.ResetTransform()
+        g.DrawString(text, New Font(worldFont.FontFamily, worldFont.Size * pixelsPerUnit, worldFont.Style), brush, p(0))
+        g.Restore(state)
     End Sub
 
 End Class

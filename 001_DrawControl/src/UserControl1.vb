@@ -585,8 +585,38 @@ Public Class UserControl1
         MyBase.OnMouseMove(MouseSnap(e))
     End Sub
 
+    ''' <summary>
+    ''' Records the mouse position in pixels and in world units, then snaps it, in this order, to
+    ''' the nearest node or element mid-point within EPSILON_Pixels (SnapToNodes,
+    ''' SnapToMidPoints), else to the nearest grid point (SnapToGrid). CurrentPoint is the snapped
+    ''' point; the returned args carry its pixel position.
+    ''' </summary>
     Private Function MouseSnap(ByVal e As MouseEventArgs) As MouseEventArgs
-        Return e
+        CurrentPointDeviceNoSnap = New PointF(e.X, e.Y)
+        If Model Is Nothing Then Return e
+        With DrawingParams
+            CurrentPointNoSnap = TransformToWorld(e.X, e.Y, .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+            CurrentPoint = CurrentPointNoSnap
+
+            Dim candidates As New List(Of PointF)
+            For Each el In Model.Elements
+                If .SnapToNodes Then candidates.Add(New PointF(el.startingNode.x, el.startingNode.y)) : candidates.Add(New PointF(el.endingNode.x, el.endingNode.y))
+                If .SnapToMidPoints Then candidates.Add(New PointF((el.startingNode.x + el.endingNode.x) / 2, (el.startingNode.y + el.endingNode.y) / 2))
+            Next
+            Dim nearest As Double = PixelsToWorldHorizontal(Model.UserViewOptions.EPSILON_Pixels, .sx)
+            Dim snapped As Boolean = False
+            For Each c In candidates
+                Dim d As Double = Math.Sqrt((c.X - CurrentPointNoSnap.X) ^ 2 + (c.Y - CurrentPointNoSnap.Y) ^ 2)
+                If d < nearest Then nearest = d : CurrentPoint = c : snapped = True
+            Next
+            Dim grid As Double = Model.UserViewOptions.GridDistance
+            If Not snapped AndAlso .SnapToGrid AndAlso grid > 0 Then
+                CurrentPoint = New PointF(Math.Round(CurrentPointNoSnap.X / grid) * grid, Math.Round(CurrentPointNoSnap.Y / grid) * grid)
+            End If
+
+            Dim p As Point = TransformToDevice(CurrentPoint, .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+            Return New MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta)
+        End With
     End Function
 
 #End Region
@@ -793,10 +823,498 @@ Public Class UserControl1
 
 
 #Region "Mouse Up/Down"
+    ''' <summary>
+    ''' The editor, driven by Flags, on the points MouseSnap recorded. Left button: the camera
+    ''' icon, pan, zoom window, adding frames, cables, labels and dimension lines by their points,
+    ''' modifying labels and dimension lines, moving the selection, then the actions on the node
+    ''' or element under the mouse (supports, springs, loads, clearing, copying assignments,
+    ''' deleting), else selecting and box selecting. A double click asks for the properties form
+    ''' of the node or frame under the mouse; in the results view a right click asks for its
+    ''' results form.
+    ''' </summary>
     Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If Model Is Nothing Then Exit Sub
+        MouseSnap(e)
+        HitTest(CurrentPointNoSnap)
+        Dim node As Node = Model.Nodes.Find(Function(n) n.IsMouseOn)
+        Dim el As Element = Model.Elements.Find(Function(x) x.IsMouseOn)
+
+        If e.Button = MouseButtons.Right Then
+            If Model.AnalysisComplete AndAlso CurrentResults IsNot Nothing Then
+                If node IsNot Nothing Then
+                    RaiseEvent showNodeResultsForm(node)
+                ElseIf TypeOf el Is Frame Then
+                    RaiseEvent showFrameResultsForm(DirectCast(el, Frame))
+                ElseIf TypeOf el Is Cable Then
+                    RaiseEvent showCableResultsForm(DirectCast(el, Cable))
+                End If
+            End If
+            Exit Sub
+        End If
+        If e.Button <> MouseButtons.Left Then Exit Sub
+
+        If e.Clicks = 2 AndAlso Flags.SingleSelection Then
+            If node IsNot Nothing Then
+                RaiseEvent showNodePropertiesForm(node)
+            ElseIf TypeOf el Is Frame Then
+                RaiseEvent showFramePropertiesForm(DirectCast(el, Frame), False)
+            End If
+            Exit Sub
+        End If
+
+        If DrawingParams.showCameraImage AndAlso rectCameraImage.Contains(e.Location) Then
+            SaveFileDialog1.Filter = "JPEG (*.jpg)|*.jpg|Bitmap (*.bmp)|*.bmp|GIF (*.gif)|*.gif"
+            If SaveFileDialog1.ShowDialog() = DialogResult.OK Then CreateSnapShot(SaveFileDialog1.FileName, True, SaveFileDialog1.FilterIndex)
+            Exit Sub
+        End If
+
+        Dim p As New Geometry.Point(CurrentPoint.X, CurrentPoint.Y)
+        With Flags
+            If .bPan Then
+                panStartPoint = CurrentPointDeviceNoSnap
+                panStartPointDefined = True
+
+            ElseIf .ZoomWindow Then
+                If Not .RubberStarted Then
+                    StartPointRubber = CurrentPointNoSnap
+                    .RubberStarted = True
+                ElseIf StartPointRubber.X <> CurrentPointNoSnap.X AndAlso StartPointRubber.Y <> CurrentPointNoSnap.Y Then
+                    DrawingParams.xmin = Math.Min(StartPointRubber.X, CurrentPointNoSnap.X) : DrawingParams.xmax = Math.Max(StartPointRubber.X, CurrentPointNoSnap.X)
+                    DrawingParams.ymin = Math.Min(StartPointRubber.Y, CurrentPointNoSnap.Y) : DrawingParams.ymax = Math.Max(StartPointRubber.Y, CurrentPointNoSnap.Y)
+                    NormalizeBoundsSameScale()
+                    .ZoomWindow = False
+                    .RubberStarted = False
+                End If
+
+            ElseIf .bAddingFrameFixed Or .bAddingFramePinnedFixed Or .bAddingFrameFixedPinned Or .bAddingFramePinnedPinned Then
+                If Not .bAddingFrame_FirstPointSpecified Then
+                    AddingFrame_FirstPoint = CurrentPoint
+                    .bAddingFrame_FirstPointSpecified = True
+                    RaiseEvent ShowUserInfo("Choose ending point of frame element.")
+                ElseIf AddingFrame_FirstPoint <> CurrentPoint Then
+                    Dim f As New Frame
+                    f.Releases.StartRz = .bAddingFramePinnedFixed Or .bAddingFramePinnedPinned
+                    f.Releases.EndRz = .bAddingFrameFixedPinned Or .bAddingFramePinnedPinned
+                    AddElement(f, AddingFrame_FirstPoint)
+                    .bAddingFrame_FirstPointSpecified = False
+                    RaiseEvent ShowUserInfo("Choose starting point of frame element.")
+                End If
+
+            ElseIf .bAddingCable Then
+                If Not .bAddingCable_FirstPointSpecified Then
+                    AddingCable_FirstPoint = CurrentPoint
+                    .bAddingCable_FirstPointSpecified = True
+                    RaiseEvent ShowUserInfo("Choose ending point of cable element.")
+                ElseIf AddingCable_FirstPoint <> CurrentPoint Then
+                    AddElement(New Cable, AddingCable_FirstPoint)
+                    .bAddingCable_FirstPointSpecified = False
+                    RaiseEvent ShowUserInfo("Choose starting point of cable element.")
+                End If
+
+            ElseIf .bAddingLabel Then
+                If Not .bAddingLabel_FirstPointSpecified Then
+                    AddingLabel_FirstPoint = CurrentPoint
+                    Dim v As UserViewOptions = Model.UserViewOptions
+                    TempLabel_WhileAdding = New Label("", v.LabelLineColor, v.LabelTextColor, v.LabelSelectedLineColor, v.LabelSelectedTextColor, v.LabelTextFont) With
+                        {.ArrowPoint = p, .LabelCenterPoint = p, .Units = Model.units}
+                    .bAddingLabel_FirstPointSpecified = True
+                    Flags_ShowInputForm(InputFormArgs.Label)
+                    RaiseEvent ShowUserInfo("Label: Specify text location.")
+                Else
+                    TempLabel_WhileAdding.LabelText = inputform1.valueTxt()
+                    TempLabel_WhileAdding.LabelCenterPoint = p
+                    Model.Labels.Add(TempLabel_WhileAdding)
+                    TempLabel_WhileAdding = Nothing
+                    .bAddingLabel_FirstPointSpecified = False
+                    inputform1.Visible = False
+                    RaiseEvent PossibleModelChange()
+                    RaiseEvent ShowUserInfo("Label: Specify arrow location.")
+                End If
+
+            ElseIf .InsertCustomDimensionLine_Linear_Horizontal Or .InsertCustomDimensionLine_Linear_Vertical Or .InsertCustomDimensionLine_Linear Or .InsertCustomDimensionLine_Radial Then
+                If Not FirstPointSpecified_dimLine Then
+                    FirstPoint_dimLine = p
+                    FirstPointSpecified_dimLine = True
+                    RaiseEvent ShowUserInfo(If(.InsertCustomDimensionLine_Radial, "Radial Dimension Line: Specify a point on the circle.", "Dimension Line: Specify end point."))
+                ElseIf Not SecondPointSpecified_dimLine AndAlso Not p.Equals(FirstPoint_dimLine) Then
+                    SecondPoint_dimLine = p
+                    SecondPointSpecified_dimLine = True
+                    RaiseEvent ShowUserInfo("Dimension Line: Specify its location.")
+                    If .InsertCustomDimensionLine_Radial Then AddDimensionLine()
+                ElseIf SecondPointSpecified_dimLine Then
+                    ThirdPoint_dimLine = p
+                    ThirdPointSpecified_dimLine = True
+                    AddDimensionLine()
+                End If
+
+            ElseIf .ModifyDimLine Then
+                Dim d As DimensionLine = Model.DimensionLines.Find(Function(x) x.IsMouseOn)
+                If ModifyingDimensionLine Then
+                    ModifyingDimensionLine = False
+                    DimensionLineBeingModified = Nothing
+                    RaiseEvent PossibleModelChange()
+                ElseIf d IsNot Nothing Then
+                    DimensionLineBeingModified = d
+                    ModifyingDimensionLine = True
+                    previousExtendDistance = d.extendDistance
+                    previousP2ForRadialDistanceX = d.xEnd
+                    previousP2ForRadialDistanceY = d.yEnd
+                End If
+
+            ElseIf .ModifyLabel_LabelLocation Or .ModifyLabel_ArrowLocation Or .ModifyLabel_LabelText Then
+                Dim l As Label = Model.Labels.Find(Function(x) x.IsMouseOn)
+                If LabelBeingModified IsNot Nothing Then
+                    If .ModifyLabel_LabelText Then LabelBeingModified.LabelText = inputform1.valueTxt() : inputform1.Visible = False
+                    LabelBeingModified = Nothing
+                    ModifyingLabelLocation_Label = False
+                    ModifyingArrowLocation_Label = False
+                    RaiseEvent PossibleModelChange()
+                ElseIf l IsNot Nothing Then
+                    LabelBeingModified = l
+                    InitialLabelLocation_Label = l.LabelCenterPoint
+                    InitialArrowLocation_Label = l.ArrowPoint
+                    ModifyingLabelLocation_Label = .ModifyLabel_LabelLocation
+                    ModifyingArrowLocation_Label = .ModifyLabel_ArrowLocation
+                    If .ModifyLabel_LabelText Then
+                        Flags_ShowInputForm(InputFormArgs.Label)
+                        inputform1.TextBox1.Text = l.LabelText
+                        inputform1.TextBox1.SelectAll()
+                    End If
+                End If
+
+            ElseIf .bMove AndAlso Model.Elements.Exists(Function(x) x.Selected) Then
+                If Not MoveStartingPointSpecified Then
+                    MoveStartingPoint = CurrentPoint
+                    MoveStartingPointSpecified = True
+                    RaiseEvent ShowUserInfo("Choose the point to move the selected elements to.")
+                Else
+                    Dim moved As New List(Of Node)
+                    For Each x In Model.Elements.Where(Function(y) y.Selected)
+                        For Each n In New Node() {x.startingNode, x.endingNode}
+                            If moved.Contains(n) Then Continue For
+                            n.x = RoundedWorld(n.x + CurrentPoint.X - MoveStartingPoint.X)
+                            n.y = RoundedWorld(n.y + CurrentPoint.Y - MoveStartingPoint.Y)
+                            moved.Add(n)
+                        Next
+                    Next
+                    MoveStartingPointSpecified = False
+                    .bMove = False
+                    RaiseEvent PossibleModelChange()
+                    RaiseEvent FrameCableAddedorModified()
+                End If
+
+            ElseIf .ActionHasStarted Then
+                ApplyToHovered(node, el)
+
+            ElseIf DrawingParams.can_Select Then
+                Dim hovered As DrawingEntity = If(CType(node, DrawingEntity), If(CType(Model.Labels.Find(Function(x) x.IsMouseOn), DrawingEntity),
+                                                   If(CType(Model.DimensionLines.Find(Function(x) x.IsMouseOn), DrawingEntity), el)))
+                If hovered IsNot Nothing AndAlso hovered.CanBeSelected Then
+                    hovered.Selected = Not hovered.Selected
+                Else
+                    StartPointRubber = CurrentPointNoSnap
+                    .DrawBoxedSelection = True
+                    .RubberStarted = True
+                End If
+                RaiseEvent SelectionChanged()
+            End If
+        End With
+
+        Me.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' The actions that work on the node or element under the mouse, and the second corner of a
+    ''' box selection (DrawBoxedSelection), which selects what the box encloses.
+    ''' </summary>
+    Private Sub ApplyToHovered(ByVal node As Node, ByVal el As Element)
+        With Flags
+            If .DrawBoxedSelection Then
+                If Not .RubberStarted Then
+                    StartPointRubber = CurrentPointNoSnap
+                    .RubberStarted = True
+                    Exit Sub
+                End If
+                Dim xmin = Math.Min(StartPointRubber.X, CurrentPointNoSnap.X), xmax = Math.Max(StartPointRubber.X, CurrentPointNoSnap.X)
+                Dim ymin = Math.Min(StartPointRubber.Y, CurrentPointNoSnap.Y), ymax = Math.Max(StartPointRubber.Y, CurrentPointNoSnap.Y)
+                For Each en In Model.DrawingEntities
+                    If TypeOf en Is DimensionLine AndAlso Not DrawingParams.showDimensionLines Then Continue For
+                    If TypeOf en Is Label AndAlso Not DrawingParams.showLabels Then Continue For
+                    If en.CanBeSelected AndAlso en.xmin >= xmin AndAlso en.xmax <= xmax AndAlso en.ymin >= ymin AndAlso en.ymax <= ymax Then en.Selected = True
+                Next
+                .DrawBoxedSelection = False
+                .RubberStarted = False
+                RaiseEvent SelectionChanged()
+                Exit Sub
+            End If
+
+            If .bDelete Then
+                Dim hovered As DrawingEntity = If(CType(Model.Labels.Find(Function(x) x.IsMouseOn), DrawingEntity), If(CType(Model.DimensionLines.Find(Function(x) x.IsMouseOn), DrawingEntity), el))
+                If hovered Is Nothing Then Exit Sub
+                Model.clearSelection()
+                hovered.Selected = True
+                DeleteSelected()
+                Exit Sub
+            End If
+
+            If .bCopyingAssignsNode AndAlso node IsNot Nothing Then
+                If Not .FoundSourceNodeCopyAssigns Then
+                    SourceNodeCopyAssigns = node
+                    setInputFormsLocation()
+                    .FoundSourceNodeCopyAssigns = nodeAssignsForm.ShowDialog() = DialogResult.OK
+                    If .FoundSourceNodeCopyAssigns Then RaiseEvent ShowUserInfo("Choose nodes to copy the assignments to.") Else .CancelActions()
+                ElseIf node IsNot SourceNodeCopyAssigns Then
+                    If nodeAssignsForm.CheckBox1.Checked Then node.Supports = SourceNodeCopyAssigns.Supports.Clone
+                    If nodeAssignsForm.CheckBox2.Checked Then
+                        For Each l In SourceNodeCopyAssigns.Loads
+                            Dim target As NodalLoads = node.Loads.Find(Function(x) x.CorrespondingAnalyisCase.Name = l.CorrespondingAnalyisCase.Name)
+                            If target Is Nothing Then Continue For
+                            target.Px = l.Px : target.Py = l.Py : target.Mz = l.Mz
+                            target.initialDx = l.initialDx : target.initialDy = l.initialDy : target.initialRz = l.initialRz
+                        Next
+                    End If
+                    If nodeAssignsForm.CheckBox3.Checked Then node.MassHorizontal = SourceNodeCopyAssigns.MassHorizontal : node.MassVertical = SourceNodeCopyAssigns.MassVertical
+                    RaiseEvent PossibleModelChange()
+                End If
+                Exit Sub
+            End If
+
+            If .bCopyingAssignsFrame AndAlso TypeOf el Is Frame Then
+                Dim f As Frame = DirectCast(el, Frame)
+                If Not .FoundSourceFrameCopyAssigns Then
+                    SourceFrameCopyAssigns = f
+                    setInputFormsLocation()
+                    .FoundSourceFrameCopyAssigns = frameAssignsForm.ShowDialog() = DialogResult.OK
+                    If .FoundSourceFrameCopyAssigns Then RaiseEvent ShowUserInfo("Choose frame elements to copy the assignments to.") Else .CancelActions()
+                ElseIf f IsNot SourceFrameCopyAssigns Then
+                    If frameAssignsForm.CheckBox1.Checked Then f.Material = SourceFrameCopyAssigns.Material
+                    If frameAssignsForm.CheckBox2.Checked Then f.Section = SourceFrameCopyAssigns.Section
+                    If frameAssignsForm.CheckBox3.Checked Then f.Loads = SourceFrameCopyAssigns.Loads.Select(Function(x) x.Clone()).ToList()
+                    If frameAssignsForm.CheckBox4.Checked Then f.Releases = SourceFrameCopyAssigns.Releases.Clone
+                    RaiseEvent PossibleModelChange()
+                    RaiseEvent FrameCableAddedorModified()
+                End If
+                Exit Sub
+            End If
+
+            If .bAddingCustomFrameLoad Then
+                If TypeOf el Is Frame Then RaiseEvent showFramePropertiesForm(DirectCast(el, Frame), True)
+                Exit Sub
+            End If
+
+            If node IsNot Nothing AndAlso .AddingPropertiesToNodes Then
+                With node.Supports
+                    If Flags.bAddingHorizontalRoller Or Flags.bAddingVerticalRoller Or Flags.bAddingHinged Or Flags.bAddingFixed Or Flags.bAddingHorizontalFixedRoller Or Flags.bAddingVerticalFixedRoller Then
+                        .supportTx = Flags.bAddingVerticalRoller Or Flags.bAddingHinged Or Flags.bAddingFixed Or Flags.bAddingVerticalFixedRoller
+                        .supportTy = Flags.bAddingHorizontalRoller Or Flags.bAddingHinged Or Flags.bAddingFixed Or Flags.bAddingHorizontalFixedRoller
+                        .supportRz = Flags.bAddingFixed Or Flags.bAddingHorizontalFixedRoller Or Flags.bAddingVerticalFixedRoller
+                    End If
+                    If Flags.bClearSupports Then node.Supports = New NodalSupports
+                    If Not inputform1.HasErros() Then
+                        If Flags.bAddingHorizontalSpring Then .springTx = inputform1.value1()
+                        If Flags.bAddingVerticalSpring Then .springTy = inputform1.value1()
+                        If Flags.bAddingRotationalSpring Then .springRz = inputform1.value1()
+                    End If
+                End With
+                Dim ld As NodalLoads = CaseLoads(node.Loads, Function(x) x.CorrespondingAnalyisCase)
+                If ld IsNot Nothing Then
+                    If .bClearFrameNodalLoads Then ld.Px = 0 : ld.Py = 0 : ld.Mz = 0
+                    If Not inputform1.HasErros() Then
+                        If .bAddingHorizontalNodalLoad Then ld.Px = inputform1.value1()
+                        If .bAddingVerticalNodalLoad Then ld.Py = inputform1.value1()
+                        If .bAddingNodalMoment Then ld.Mz = inputform1.value1()
+                    End If
+                End If
+                RaiseEvent PossibleModelChange()
+
+            ElseIf TypeOf el Is Frame Then
+                Dim frameLoads As List(Of FrameLoads) = DirectCast(el, Frame).Loads
+                Dim ld As FrameLoads = CaseLoads(frameLoads, Function(x) x.CorrespondingAnalyisCase)
+                If ld Is Nothing Then Exit Sub
+                If .bClearFrameNodalLoads Then
+                    frameLoads(frameLoads.IndexOf(ld)) = New FrameLoads With {.CorrespondingAnalyisCase = ld.CorrespondingAnalyisCase}
+                ElseIf (.bAddingVerticalUniformFrameLoad Or .bAddingHorizontalUniformFrameLoad) AndAlso Not inputform2.HasErros() Then
+                    ld.UniformLoad.loadType = Load_Type._Global
+                    ld.UniformLoad.loadDirection = If(.bAddingVerticalUniformFrameLoad, Load_Direction.Y, Load_Direction.X)
+                    ld.UniformLoad.load = inputform2.value1()
+                Else
+                    Exit Sub
+                End If
+                RaiseEvent PossibleModelChange()
+
+            ElseIf TypeOf el Is Cable Then
+                Dim cableLoads As List(Of CableLoads) = DirectCast(el, Cable).Loads
+                Dim ld As CableLoads = CaseLoads(cableLoads, Function(x) x.CorrespondingAnalyisCase)
+                If ld Is Nothing Then Exit Sub
+                If .bClearFrameNodalLoads Then
+                    cableLoads(cableLoads.IndexOf(ld)) = New CableLoads With {.CorrespondingAnalyisCase = ld.CorrespondingAnalyisCase}
+                ElseIf (.bAddingVerticalUniformCableLoad Or .bAddingHorizontalUniformCableLoad) AndAlso Not inputform1.HasErros() Then
+                    If .bAddingVerticalUniformCableLoad Then ld.UniformLoadGlobalY.load = inputform1.value1() Else ld.UniformLoadGlobalX.load = inputform1.value1()
+                Else
+                    Exit Sub
+                End If
+                RaiseEvent PossibleModelChange()
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The load set of CurrentLoadCase in a node's, frame's or cable's list, or Nothing.
+    ''' </summary>
+    Private Function CaseLoads(Of T)(ByVal loads As List(Of T), ByVal caseOf As Func(Of T, AnalysisCase)) As T
+        If CurrentLoadCase Is Nothing Then Return Nothing
+        Return loads.Find(Function(x) caseOf(x) IsNot Nothing AndAlso caseOf(x).Name = CurrentLoadCase.Name)
+    End Function
+
+    ''' <summary>
+    ''' A snapped coordinate as it reads: PointF holds Singles, whose seven digits are kept.
+    ''' </summary>
+    Private Shared Function RoundedWorld(ByVal value As Double) As Double
+        Return CDbl(CDec(CSng(value)))
+    End Function
+
+    ''' <summary>
+    ''' The node at p (within a pixel), or a new node there.
+    ''' </summary>
+    Private Function NodeAt(ByVal p As PointF) As Node
+        Dim n As Node = Model.Nodes.Find(Function(x) x.HitTest(p, PixelsToWorldHorizontal(1, DrawingParams.sx)))
+        If n IsNot Nothing Then Return n
+        n = New Node With {.x = RoundedWorld(p.X), .y = RoundedWorld(p.Y), .Units = Model.units, .ID = Model.Nodes.Count + 1,
+                           .CurrentLoadCase = CurrentLoadCase, .CurrentResults = CurrentResults}
+        Model.Nodes.Add(n)
+        Return n
+    End Function
+
+    ''' <summary>
+    ''' Adds a frame or cable from firstPoint to the current point with the current material,
+    ''' section and load case, and gives it and its nodes a load set of every case.
+    ''' </summary>
+    Private Sub AddElement(ByVal el As Element, ByVal firstPoint As PointF)
+        With el
+            .startingNode = NodeAt(firstPoint)
+            .endingNode = NodeAt(CurrentPoint)
+            .Units = Model.units
+            .ID = Model.Elements.Count + 1
+            .Material = CurrentMaterial
+            .Section = CurrentElementSection
+            .CurrentLoadCase = CurrentLoadCase
+            .CurrentResults = CurrentResults
+        End With
+        Model.Elements.Add(el)
+        Model.SyncFramesCablesAndNodesWithLoads()
+        RaiseEvent PossibleModelChange()
+        RaiseEvent FrameCableAddedorModified()
+    End Sub
+
+    ''' <summary>
+    ''' The dimension line of the points given so far, its drawn line through the current point.
+    ''' </summary>
+    Private Function NewDimensionLine() As DimensionLine
+        Dim v As UserViewOptions = Model.UserViewOptions
+        Dim type As DimensionLine.DimensionLineType = DimensionLine.DimensionLineType.Linear
+        If Flags.InsertCustomDimensionLine_Linear_Horizontal Then type = DimensionLine.DimensionLineType.Linear_Hor
+        If Flags.InsertCustomDimensionLine_Linear_Vertical Then type = DimensionLine.DimensionLineType.Linear_Ver
+        If Flags.InsertCustomDimensionLine_Radial Then type = DimensionLine.DimensionLineType.Radial
+        Dim d As New DimensionLine(FirstPoint_dimLine.x, FirstPoint_dimLine.y, SecondPoint_dimLine.x, SecondPoint_dimLine.y, "",
+                                   v.DimLineColor, v.DimLineTextColor, v.SelectedDimLineColor, v.SelectedDimLineTextColor, 1, v.DimensionLineTextFont, 8, type,
+                                   DimensionLine.TextPlacement.OverDimLine, DimensionLine.TextRotation.AlignWithDimLine, type <> DimensionLine.DimensionLineType.Radial, 0, 1, 2)
+        d.Units = Model.units
+        If type = DimensionLine.DimensionLineType.Radial Then d.showStartArrow = False
+        PlaceDimensionLine(d, CurrentPoint)
+        Return d
+    End Function
+
+    ''' <summary>
+    ''' Puts the drawn line of d through p (parallel to what it measures) and writes its length;
+    ''' a radial one measures from its centre to its point on the circle.
+    ''' </summary>
+    Private Sub PlaceDimensionLine(ByVal d As DimensionLine, ByVal p As PointF)
+        With d
+            Dim length As Double = .Distance
+            Select Case .Type
+                Case DimensionLine.DimensionLineType.Radial
+                    .Pstart_dimLine = New Geometry.Point(.xStart, .yStart)
+                    .Pend_dimLine = New Geometry.Point(.xEnd, .yEnd)
+                Case DimensionLine.DimensionLineType.Linear_Hor
+                    Dim ext As Double = .GetExtendDistanceForThirdPoint(New Geometry.Point(p.X, p.Y))
+                    .Pstart_dimLine = New Geometry.Point(.xStart, .yStart + ext)
+                    .Pend_dimLine = New Geometry.Point(.xEnd, .yStart + ext)
+                    length = Math.Abs(.xEnd - .xStart)
+                Case DimensionLine.DimensionLineType.Linear_Ver
+                    Dim ext As Double = .GetExtendDistanceForThirdPoint(New Geometry.Point(p.X, p.Y))
+                    .Pstart_dimLine = New Geometry.Point(.xStart - ext, .yStart)
+                    .Pend_dimLine = New Geometry.Point(.xStart - ext, .yEnd)
+                    length = Math.Abs(.yEnd - .yStart)
+                Case Else
+                    ' extendDistance is positive on the left of the direction start to end
+                    Dim ext As Double = .GetExtendDistanceForThirdPoint(New Geometry.Point(p.X, p.Y))
+                    Dim nx As Double = -(.yEnd - .yStart) / length * ext, ny As Double = (.xEnd - .xStart) / length * ext
+                    .Pstart_dimLine = New Geometry.Point(.xStart + nx, .yStart + ny)
+                    .Pend_dimLine = New Geometry.Point(.xEnd + nx, .yEnd + ny)
+            End Select
+            .DimensionText = If(.Type = DimensionLine.DimensionLineType.Radial, "R ", "") & Model.units.ConvertToString(length, Units.ValueType.Length)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Adds the dimension line of the points given and starts the next one.
+    ''' </summary>
+    Private Sub AddDimensionLine()
+        Model.DimensionLines.Add(NewDimensionLine())
+        FirstPointSpecified_dimLine = False
+        SecondPointSpecified_dimLine = False
+        ThirdPointSpecified_dimLine = False
+        RaiseEvent PossibleModelChange()
+        RaiseEvent ShowUserInfo("Dimension Line: Specify start point.")
+    End Sub
+
+    ''' <summary>
+    ''' Reports the snapped coordinates, pans while the button is held in pan mode, marks what is
+    ''' under the mouse, drags the label or dimension line being modified, and moves the current
+    ''' result location along the single element shown.
+    ''' </summary>
     Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If Model Is Nothing Then Exit Sub
+        RaiseEvent CordsChanged(CurrentPoint.X, CurrentPoint.Y)
+
+        With DrawingParams
+            If Flags.bPan AndAlso panStartPointDefined AndAlso e.Button = MouseButtons.Left Then
+                Dim dx As Double = PixelsToWorldHorizontal(CurrentPointDeviceNoSnap.X - panStartPoint.X, .sx)
+                Dim dy As Double = PixelsToWorldVertical(CurrentPointDeviceNoSnap.Y - panStartPoint.Y, .sy)
+                .xmin -= dx : .xmax -= dx
+                .ymin += dy : .ymax += dy
+                panStartPoint = CurrentPointDeviceNoSnap
+            End If
+        End With
+
+        HitTest(CurrentPointNoSnap)
+
+        Dim p As New Geometry.Point(CurrentPoint.X, CurrentPoint.Y)
+        If LabelBeingModified IsNot Nothing Then
+            If ModifyingLabelLocation_Label Then LabelBeingModified.LabelCenterPoint = p
+            If ModifyingArrowLocation_Label Then LabelBeingModified.ArrowPoint = p
+        End If
+        If ModifyingDimensionLine AndAlso DimensionLineBeingModified IsNot Nothing Then
+            With DimensionLineBeingModified
+                If .Type = DimensionLine.DimensionLineType.Radial Then
+                    Dim pEnd As Geometry.Point = .GetNewEndingPointForSpecifiedOtherPoint(p)
+                    .xEnd = pEnd.x : .yEnd = pEnd.y
+                End If
+                PlaceDimensionLine(DimensionLineBeingModified, CurrentPoint)
+            End With
+        End If
+
+        If showOnlyOneElement AndAlso ElementToShowOnly IsNot Nothing AndAlso ElementToShowOnly.Length > 0 Then
+            With ElementToShowOnly
+                ' the mouse projected on the element, as a distance from its starting node in the solver's units
+                Dim t As Double = ((CurrentPointNoSnap.X - .startingNode.x) * (.endingNode.x - .startingNode.x) + (CurrentPointNoSnap.Y - .startingNode.y) * (.endingNode.y - .startingNode.y)) / .Length ^ 2
+                t = Math.Max(0, Math.Min(1, t))
+                CurrentPoint_ResultsLocation = New PointF(CSng(UnitsConverter.ConvertLength(t * .Length, Model.units.Length, Model.consistentUnits.Length)), 0)
+            End With
+            RaiseEvent CurrentPoint_ResultsLocation_Changed()
+        End If
+
+        Me.Invalidate()
     End Sub
 
     Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
@@ -838,7 +1356,291 @@ Public Class UserControl1
 
     End Sub
 
+    ''' <summary>
+    ''' Paints the whole view. The scales sx and sy come from the client size and the limits, and
+    ''' the world transform puts y upwards as Transformations expects. Then the background, grid
+    ''' and axes, the entities through their own Draw (with the colours, fonts and flags of the
+    ''' view), the results of CurrentResults, the edits in progress, and in pixels the ruler, the
+    ''' frame tooltip, the corner description and the camera icon.
+    ''' </summary>
     Public Sub draw(ByVal g As Graphics)
+        If Model Is Nothing OrElse ClientRectangle.Width = 0 OrElse ClientRectangle.Height = 0 Then Exit Sub
+        Dim v As UserViewOptions = Model.UserViewOptions
+        With DrawingParams
+            .sx = ClientRectangle.Width / (.xmax - .xmin)
+            .sy = ClientRectangle.Height / (.ymax - .ymin)
+
+            g.ResetTransform()
+            g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            Using br As New Drawing2D.LinearGradientBrush(ClientRectangle, v.BackgroundColor1, v.BackgroundColor2, Drawing2D.LinearGradientMode.Vertical)
+                g.FillRectangle(br, ClientRectangle)
+            End Using
+            g.Transform = New Drawing2D.Matrix(CSng(.sx), 0, 0, CSng(-.sy), CSng(-.xmin * .sx), CSng(.ymax * .sy))
+
+            If .DrawGrid Then DrawingPrimitives.DrawGrid(g, v.GridDistance, New Pen(v.Grid_Color), .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+            If .DrawAxes Then DrawAxes(g, v)
+
+            For Each el In ShownElements()
+                SetViewOptions(el)
+                el.Draw(g)
+            Next
+            If .showDimensionLines Then Model.DimensionLines.ForEach(Sub(d) d.Draw(g))
+            If .showLabels Then Model.Labels.ForEach(Sub(l) l.Draw(g))
+
+            If Model.AnalysisComplete AndAlso CurrentResults IsNot Nothing Then DrawResults(g, v)
+            DrawEditsInProgress(g, v)
+
+            If .DrawRuler Then
+                DrawingPrimitives.DrawRuler(g, v.GridDistance, RulerSubDivisions, RulerOffsetPixels, RulerMajorLinePixels, RulerMinorLinePixels,
+                                            v.RulerColor, v.RulerUnitsFont, v.RulerUnitsColor, MaximumWidthVerticalRulerValues, MaximumHeightHorizontalRulerValues,
+                                            .xmin, .ymin, .xmax, .ymax, .sx, .sy, Model.units)
+            End If
+
+            g.ResetTransform()
+            If .showFrameTooltips AndAlso Not Flags.ActionHasStarted Then
+                Dim hovered As Element = Model.Elements.Find(Function(el) el.IsMouseOn)
+                If hovered IsNot Nothing Then DrawTextBox(g, "Frame " & hovered.ID & ": " & hovered.Details, v.FrameTextFont, v.FrameTextColor, CurrentPointDeviceNoSnap.X + 12, CurrentPointDeviceNoSnap.Y + 12)
+            End If
+            If .ShowDescriptionAtCorner AndAlso CurrentResults IsNot Nothing Then
+                g.DrawString(ResultsDescription(), v.InformationTextFont, New SolidBrush(v.InformationTextColor), 5, 5)
+            End If
+            If .showCameraImage Then
+                Dim cam As Bitmap = My.Resources.cam
+                rectCameraImage = New Rectangle(ClientRectangle.Width - cam.Width - 5, 5, cam.Width, cam.Height)
+                g.DrawImage(cam, rectCameraImage)
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The pixel position of a world point in the current view.
+    ''' </summary>
+    Private Function DevicePoint(ByVal x As Double, ByVal y As Double) As Point
+        With DrawingParams
+            Return TransformToDevice(x, y, .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' The model's elements, or only ElementToShowOnly when showOnlyOneElement is set.
+    ''' </summary>
+    Private Function ShownElements() As List(Of Element)
+        If showOnlyOneElement Then Return Model.Elements.FindAll(Function(el) el Is ElementToShowOnly)
+        Return Model.Elements
+    End Function
+
+    ''' <summary>
+    ''' Hands the user's colours and fonts and the view's show flags to an element and its two
+    ''' nodes, as they stand just before it is drawn.
+    ''' </summary>
+    Private Sub SetViewOptions(ByVal el As Element)
+        Dim v As UserViewOptions = Model.UserViewOptions
+        With el
+            .showLoads = DrawingParams.showLoads
+            .showLoadValues = DrawingParams.showLoadValues
+            .showElementNames = DrawingParams.showElementNames And DrawingParams.Frame_DrawLabel
+            .Node_DrawLabel = DrawingParams.showElementNames And DrawingParams.Node_DrawLabel
+            .showSection = DrawingParams.showSection
+            .showMaterial = DrawingParams.showMaterial
+            .showSupports = DrawingParams.showSupports
+            .showValuesElementResultDiagrams = DrawingParams.showValuesElementResultDiagrams
+            .viewWireFrame = DrawingParams.viewWireFrame
+            .showLocalAxes = DrawingParams.showLocalAxes
+            .showEndReleases = DrawingParams.showEndReleases
+            .showRigidOffsets = DrawingParams.showRigidOffsets
+            .Node_Color = v.Node_Color
+            .Selected_Node_Color = v.Selected_Node_Color
+            .Node_CircleDiameter = v.Node_CircleDiameter
+        End With
+        If TypeOf el Is Frame Then
+            With DirectCast(el, Frame)
+                .Supports_Color = v.Supports_Color : .SupportsFont = v.SupportsFont
+                .NodalLoadArrow_Color = v.NodalLoadArrow_Color : .NodalLoadText_Color = v.NodalLoadText_Color : .NodalLoadFont = v.NodalLoadFont
+                .NodeTextColor = v.NodeTextColor : .NodeTextFont = v.NodeTextFont
+                .FrameTextFont = v.FrameTextFont : .FrameTextColor = v.FrameTextColor : .FrameValuesFont = v.FrameValuesFont
+                .FrameLoadFont = v.FrameLoadFont : .FrameLoadTextColor = v.FrameLoadTextColor : .FrameLoadArrowColor = v.FrameLoadArrowColor
+                .FrameLocalAxesColor = v.FrameLocalAxesColor : .FrameLocalAxesFont = v.FrameLocalAxesFont
+                .FrameReleasesColor = v.FrameReleasesColor : .FrameReleasesFont = v.FrameReleasesFont : .RigidOffsetsColor = v.RigidOffsetsColor
+                .FrameElementFillColor1 = v.FrameElementFillColor1 : .FrameElementFillColor2 = v.FrameElementFillColor2
+                .FrameElementAxisColor = v.FrameElementAxisColor : .FrameElementBorderColor = v.FrameElementBorderColor
+                .SelectedFrameColor = v.SelectedFrameColor : .MouseOverFrameColor = v.MouseOverFrameColor
+                .DiagramMaxValuesColor = v.DiagramMaxValuesColor : .DiagramMinValuesColor = v.DiagramMinValuesColor
+                .DeformedShapeThickness = v.DeformedShapeThickness : .ForceDiagramThickness = v.ForceDiagramThickness
+                .positiveDiagram = v.positiveDiagram
+            End With
+        Else
+            ' a cable passes no node colours and fonts on: its nodes get them here
+            For Each n In New Node() {el.startingNode, el.endingNode}
+                n.Supports_Color = v.Supports_Color : n.SupportsFont = v.SupportsFont
+                n.NodalLoadArrow_Color = v.NodalLoadArrow_Color : n.NodalLoadText_Color = v.NodalLoadText_Color : n.NodalLoadFont = v.NodalLoadFont
+                n.NodeTextColor = v.NodeTextColor : n.NodeTextFont = v.NodeTextFont
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The global X and Y axes as two arrows of 50 pixels from the world origin.
+    ''' </summary>
+    Private Sub DrawAxes(ByVal g As Graphics, ByVal v As UserViewOptions)
+        Dim o As Point = DevicePoint(0, 0)
+        Dim pen As New Pen(v.Axes_Color, 2)
+        Dim br As New SolidBrush(v.Axes_TextColor)
+        Class1.DrawArrow(g, New Point(o.X + 50, o.Y), 0, pen, "", br, 50, Nothing)
+        Class1.DrawArrow(g, New Point(o.X, o.Y - 50), 90, pen, "", br, 50, Nothing)
+        Dim state As Drawing2D.GraphicsState = g.Save()
+        g.ResetTransform()
+        g.DrawString("X", v.AxesFont, br, o.X + 52, o.Y - 8)
+        g.DrawString("Y", v.AxesFont, br, o.X - 6, o.Y - 70)
+        g.Restore(state)
+    End Sub
+
+    ''' <summary>
+    ''' The diagrams the view's flags ask for, with their scales, and the marker of the current
+    ''' result location on a single element.
+    ''' </summary>
+    Private Sub DrawResults(ByVal g As Graphics, ByVal v As UserViewOptions)
+        With DrawingParams
+            For Each el In ShownElements()
+                If .showDeformedShape Then el.DrawDeformed(g, CSng(.DeformedShapeScale))
+                If .showAxialForceDiagram Then el.DrawDiagram(g, Element.diagramType.AxialForce, CSng(.AxialForceDiagramScale))
+                If .showShearForceDiagram Then el.DrawDiagram(g, Element.diagramType.ShearForce, CSng(.ShearForceDiagramScale))
+                If .showMomentDiagram Then el.DrawDiagram(g, Element.diagramType.Moment, CSng(.MomentDiagramScale))
+                If .showModes AndAlso CurrentResults.type = ResultsCaseorCombo.ResultsType.ShowModes Then el.DrawMode(g, CurrentResults.StepNr, CSng(.ModesScale))
+            Next
+            If .showReactions AndAlso CurrentResults.type <> ResultsCaseorCombo.ResultsType.ShowModes Then DrawReactions(g, v)
+
+            If .showCurrentLocationResultDiagrams AndAlso showOnlyOneElement AndAlso ElementToShowOnly IsNot Nothing AndAlso ElementToShowOnly.Length > 0 Then
+                With ElementToShowOnly
+                    Dim t As Double = UnitsConverter.ConvertLength(CurrentPoint_ResultsLocation.X, Model.consistentUnits.Length, Model.units.Length) / .Length
+                    Dim p As PointF = DevicePoint(.startingNode.x + t * (.endingNode.x - .startingNode.x), .startingNode.y + t * (.endingNode.y - .startingNode.y))
+                    Dim a As Double = (.Angle() + 90) * Math.PI / 180
+                    Dim state As Drawing2D.GraphicsState = g.Save()
+                    g.ResetTransform()
+                    g.DrawLine(New Pen(v.ColorCurrentPoint, 1) With {.DashStyle = Drawing2D.DashStyle.Dash}, CSng(p.X - 60 * Math.Cos(a)), CSng(p.Y + 60 * Math.Sin(a)), CSng(p.X + 60 * Math.Cos(a)), CSng(p.Y - 60 * Math.Sin(a)))
+                    g.Restore(state)
+                End With
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The support reactions of CurrentResults (restraints and springs) at the supported nodes of
+    ''' the shown elements: forces as arrows pointing at the node, the moment as a turning arrow.
+    ''' </summary>
+    Private Sub DrawReactions(ByVal g As Graphics, ByVal v As UserViewOptions)
+        Dim pen As New Pen(v.Reactions_Color, 2)
+        Dim br As New SolidBrush(v.Reactions_Color)
+        Dim nodes As New List(Of Node)
+        For Each el In ShownElements()
+            For Each n In New Node() {el.startingNode, el.endingNode}
+                If Not nodes.Contains(n) Then nodes.Add(n)
+            Next
+        Next
+        For Each n In nodes
+            With n.Supports
+                If n.AnalysisModelNode Is Nothing OrElse Not (.supportTx Or .supportTy Or .supportRz Or .springTx > 0 Or .springTy > 0 Or .springRz > 0) Then Continue For
+            End With
+            Dim rMin(), rMax(), sMin(), sMax() As Double
+            If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase Then
+                n.AnalysisModelNode.GetReactionsForLoadCase(CurrentResults.AnalysisCase.Name, rMin, rMax, CurrentResults.StepNr)
+                n.AnalysisModelNode.GetSpringReactionsForLoadCase(CurrentResults.AnalysisCase.Name, sMin, sMax, CurrentResults.StepNr)
+            Else
+                n.AnalysisModelNode.GetReactionsForLoadCombination(CurrentResults.LoadCombination.CreateFrame3D_LoadCombination(), rMin, rMax)
+                n.AnalysisModelNode.GetSpringReactionsForLoadCombination(CurrentResults.LoadCombination.CreateFrame3D_LoadCombination(), sMin, sMax)
+            End If
+            Dim r() As Double = If(CurrentResults.minmaxType = ResultsCaseorCombo.MinMax_Type.showMin, rMin, rMax)
+            Dim s() As Double = If(CurrentResults.minmaxType = ResultsCaseorCombo.MinMax_Type.showMin, sMin, sMax)
+            Dim fx As Double = UnitsConverter.ConvertForce(r(0) + s(0), Model.consistentUnits.Force, Model.units.Force)
+            Dim fy As Double = UnitsConverter.ConvertForce(r(1) + s(1), Model.consistentUnits.Force, Model.units.Force)
+            Dim mz As Double = UnitsConverter.ConvertMoment(r(5) + s(5), Model.consistentUnits.Moment_Force, Model.consistentUnits.Moment_Length, Model.units.Moment_Force, Model.units.Moment_Length)
+            Dim at As Point = DevicePoint(n.x, n.y)
+            If Math.Abs(fx) > 0.000001 Then Class1.DrawArrow(g, at, If(fx > 0, 0, 180), pen, Model.units.ConvertToString(Math.Abs(fx), Units.ValueType.Force) & " " & Model.units.Force_string, br, 50, v.ReactionsFont)
+            If Math.Abs(fy) > 0.000001 Then Class1.DrawArrow(g, at, If(fy > 0, 90, -90), pen, Model.units.ConvertToString(Math.Abs(fy), Units.ValueType.Force) & " " & Model.units.Force_string, br, 50, v.ReactionsFont)
+            If Math.Abs(mz) > 0.000001 Then Class1.DrawRotationalArrow(g, at, pen, Model.units.ConvertToString(Math.Abs(mz), Units.ValueType.Moment) & " " & Model.units.Moment_string, br, mz > 0, v.ReactionsFont)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' What the results view shows, for its corner: the diagram and the case, combination or
+    ''' mode.
+    ''' </summary>
+    Private Function ResultsDescription() As String
+        With DrawingParams
+            If CurrentResults.type = ResultsCaseorCombo.ResultsType.ShowModes Then Return "Mode " & CurrentResults.StepNr
+            Dim what As String = If(.showDeformedShape, "Deformed shape", If(.showReactions, "Support reactions", If(.showAxialForceDiagram, "Axial force diagram",
+                                 If(.showShearForceDiagram, "Shear force diagram", If(.showMomentDiagram, "Bending moment diagram", "Model")))))
+            Dim txt As String = what & ": " & CurrentResults.NameOfCaseOrCombo
+            If CurrentResults.type = ResultsCaseorCombo.ResultsType.AnalysisCase AndAlso CurrentResults.AnalysisCase.maxStep > 1 Then txt &= ", step " & CurrentResults.StepNr
+            Return txt
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Text in a white box at (x, y) pixels.
+    ''' </summary>
+    Private Shared Sub DrawTextBox(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal color As Color, ByVal x As Single, ByVal y As Single)
+        Dim size As SizeF = g.MeasureString(text, font)
+        g.FillRectangle(Brushes.White, x, y, size.Width, size.Height)
+        g.DrawRectangle(New Pen(color), x, y, size.Width, size.Height)
+        g.DrawString(text, font, New SolidBrush(color), x, y)
+    End Sub
+
+    ''' <summary>
+    ''' What the editor is in the middle of: the snap circle, the rubber band of a box selection
+    ''' or zoom window, the frame, cable, label or dimension line being added with its guide
+    ''' lines, and the symbol of the support or clearing being applied, at the current point.
+    ''' </summary>
+    Private Sub DrawEditsInProgress(ByVal g As Graphics, ByVal v As UserViewOptions)
+        With DrawingParams
+            If .DrawCircleOnCurrentPoint AndAlso Not CurrentPointDeviceNoSnap.IsEmpty Then
+                DrawingPrimitives.DrawCircleAroundPoint(g, CurrentPoint, New Pen(v.ColorCurrentPoint, 2), v.SnapCircleRadiusPixels, .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+            End If
+
+            If Flags.RubberStarted Then
+                Dim pen As New Pen(If(Flags.ZoomWindow, v.ColorZoomWindow, v.ColorSelection), 0) With {.DashStyle = Drawing2D.DashStyle.Dash}
+                g.DrawRectangle(pen, Math.Min(StartPointRubber.X, CurrentPointNoSnap.X), Math.Min(StartPointRubber.Y, CurrentPointNoSnap.Y),
+                                Math.Abs(CurrentPointNoSnap.X - StartPointRubber.X), Math.Abs(CurrentPointNoSnap.Y - StartPointRubber.Y))
+            End If
+
+            If Flags.bAddingFrame_FirstPointSpecified Then DrawTempElement(g, TempFrame_WhileAdding, AddingFrame_FirstPoint)
+            If Flags.bAddingCable_FirstPointSpecified Then DrawTempElement(g, TempCable_WhileAdding, AddingCable_FirstPoint)
+
+            If Flags.bAddingLabel_FirstPointSpecified AndAlso TempLabel_WhileAdding IsNot Nothing Then
+                TempLabel_WhileAdding.LabelText = inputform1.valueTxt()
+                TempLabel_WhileAdding.LabelCenterPoint = New Geometry.Point(CurrentPoint.X, CurrentPoint.Y)
+                TempLabel_WhileAdding.Draw(g)
+            End If
+
+            If FirstPointSpecified_dimLine Then
+                Dim p1 As New PointF(CSng(FirstPoint_dimLine.x), CSng(FirstPoint_dimLine.y))
+                If SecondPointSpecified_dimLine Then
+                    DrawingPrimitives.DrawXLine(g, p1, New PointF(CSng(SecondPoint_dimLine.x), CSng(SecondPoint_dimLine.y)), .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+                    NewDimensionLine().Draw(g)
+                Else
+                    DrawingPrimitives.DrawXLine(g, p1, CurrentPoint, .xmin, .ymin, .xmax, .ymax, .sx, .sy)
+                    g.DrawLine(New Pen(v.DimLineColor, 0), p1, CurrentPoint)
+                End If
+            End If
+
+            Dim supportPen As New Pen(v.Supports_Color, 2)
+            If Flags.bAddingHorizontalRoller Then Class1.DrawFixedRoller(g, CurrentPoint, 0, supportPen)
+            If Flags.bAddingVerticalRoller Then Class1.DrawFixedRoller(g, CurrentPoint, -90, supportPen)
+            If Flags.bAddingHinged Or Flags.bAddingFixed Then Class1.DrawFixed(g, CurrentPoint, 0, supportPen)
+            If Flags.bAddingHorizontalFixedRoller Or Flags.bAddingVerticalFixedRoller Then Class1.DrawSpecialSupport(g, CurrentPoint, If(Flags.bAddingVerticalFixedRoller, -90, 0), supportPen, v.SupportsFont)
+            If Flags.bClearSupports Then Class1.DrawClearSupports(g, CurrentPoint, supportPen, New Pen(Color.Red, 2))
+            If Flags.bClearFrameNodalLoads Then DrawingPrimitives.DrawClearLoads(g, CurrentPoint, New Pen(v.NodalLoadArrow_Color, 2), New Pen(Color.Red, 2))
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The frame or cable being added, from its first point to the current point.
+    ''' </summary>
+    Private Sub DrawTempElement(ByVal g As Graphics, ByVal el As Element, ByVal firstPoint As PointF)
+        el.startingNode.x = firstPoint.X : el.startingNode.y = firstPoint.Y
+        el.endingNode.x = CurrentPoint.X : el.endingNode.y = CurrentPoint.Y
+        SetViewOptions(el)
+        el.showLoads = False : el.showSection = False : el.showMaterial = False : el.showElementNames = False : el.Node_DrawLabel = False
+        el.Draw(g)
     End Sub
 #End Region
 

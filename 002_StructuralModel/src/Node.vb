@@ -16,13 +16,13 @@ Public Class Node
     Implements GeneralTools.IDeepEquals(Of Node)
 
 
-    Friend Supports_Color As System.Drawing.Color
-    Friend NodalLoadArrow_Color As System.Drawing.Color
-    Friend NodalLoadText_Color As System.Drawing.Color
-    Friend NodeTextColor As System.Drawing.Color
-    Friend SupportsFont As System.Drawing.Font
-    Friend NodeTextFont As System.Drawing.Font
-    Friend NodalLoadFont As System.Drawing.Font
+    Public Supports_Color As System.Drawing.Color
+    Public NodalLoadArrow_Color As System.Drawing.Color
+    Public NodalLoadText_Color As System.Drawing.Color
+    Public NodeTextColor As System.Drawing.Color
+    Public SupportsFont As System.Drawing.Font
+    Public NodeTextFont As System.Drawing.Font
+    Public NodalLoadFont As System.Drawing.Font
 
     Public Units As New CommonClasses.Units
 
