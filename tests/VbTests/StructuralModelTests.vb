@@ -5,13 +5,13 @@ Public Class StructuralModelTests
 
     ' Models are made the way the program makes them: AddDefaultData, nodes and frames numbered in
     ' turn with the model's units and the current load case, then SyncFramesCablesAndNodesWithLoads.
-    Private Shared Function AddNode(m As StructuralModel.StructuralModel, x As Double, y As Double) As Node
+    Friend Shared Function AddNode(m As StructuralModel.StructuralModel, x As Double, y As Double) As Node
         Dim n As New Node With {.x = x, .y = y, .Units = m.units, .ID = m.Nodes.Count + 1, .CurrentLoadCase = m.AnalysisCases(0)}
         m.Nodes.Add(n)
         Return n
     End Function
 
-    Private Shared Function AddFrame(m As StructuralModel.StructuralModel, a As Node, b As Node) As Frame
+    Friend Shared Function AddFrame(m As StructuralModel.StructuralModel, a As Node, b As Node) As Frame
         Dim f As New Frame With {.startingNode = a, .endingNode = b, .Units = m.units, .ID = m.Elements.Count + 1,
                                  .Material = m.Materials(0), .Section = m.ElementSections(0), .CurrentLoadCase = m.AnalysisCases(0)}
         m.Elements.Add(f)
@@ -20,7 +20,7 @@ Public Class StructuralModelTests
     End Function
 
     ' A 6 m simply supported beam with 10 kN/m downwards in "Load case 1".
-    Private Shared Function Beam() As StructuralModel.StructuralModel
+    Friend Shared Function Beam() As StructuralModel.StructuralModel
         Dim m As New StructuralModel.StructuralModel
         m.AddDefaultData()
         Dim f = AddFrame(m, AddNode(m, 0, 0), AddNode(m, 6, 0))
@@ -33,13 +33,13 @@ Public Class StructuralModelTests
     End Function
 
     ' As the program's Calculate: one step per static case, then build and solve.
-    Private Shared Sub Analyse(m As StructuralModel.StructuralModel)
+    Friend Shared Sub Analyse(m As StructuralModel.StructuralModel)
         For Each c In m.AnalysisCases : c.maxStep = 1 : Next
         m.CreateAnalysisModel()
         m.Calculate()
     End Sub
 
-    Private Shared Function CaseResults(m As StructuralModel.StructuralModel, caseNr As Integer) As ResultsCaseorCombo
+    Friend Shared Function CaseResults(m As StructuralModel.StructuralModel, caseNr As Integer) As ResultsCaseorCombo
         Return New ResultsCaseorCombo With {.type = ResultsCaseorCombo.ResultsType.AnalysisCase, .AnalysisCase = m.AnalysisCases(caseNr), .StepNr = 1}
     End Function
 
