@@ -33,6 +33,15 @@ Public Class DrawControlTests
         Return c
     End Function
 
+    ' The analysed beam, the results of its load case shown.
+    Private Shared Function ShowAnalysedBeam() As Canvas
+        Dim m = StructuralModelTests.Beam()
+        StructuralModelTests.Analyse(m)
+        Dim c = Show(m)
+        c.CurrentResults = StructuralModelTests.CaseResults(m, 0)
+        Return c
+    End Function
+
     Private Shared Function Render(c As Canvas) As Bitmap
         Dim bmp As New Bitmap(c.Width, c.Height)
         Using g = Graphics.FromImage(bmp)
@@ -43,10 +52,8 @@ Public Class DrawControlTests
 
     <Fact>
     Public Sub Draw_AnalysedBeam_PaintsTheBeamItsMomentDiagramAndItsReactions()
-        Dim m = StructuralModelTests.Beam()
-        StructuralModelTests.Analyse(m)
-        Dim c = Show(m)
-        c.CurrentResults = StructuralModelTests.CaseResults(m, 0)
+        Dim c = ShowAnalysedBeam()
+        Dim m = c.Model
         With c.DrawingParams
             .DrawGrid = False : .DrawRuler = False : .DrawAxes = False : .showLoads = False
             .showMomentDiagram = True : .showReactions = True
@@ -115,14 +122,11 @@ Public Class DrawControlTests
 
     <Fact>
     Public Sub ResultsView_RightClickOnTheFrame_AsksForItsResultsForm()
-        Dim m = StructuralModelTests.Beam()
-        StructuralModelTests.Analyse(m)
-        Dim c = Show(m)
-        c.CurrentResults = StructuralModelTests.CaseResults(m, 0)
+        Dim c = ShowAnalysedBeam()
         Dim asked As Frame = Nothing
         AddHandler c.showFrameResultsForm, Sub(f) asked = f
         c.ClickAt(c.Pixel(3, 0), MouseButtons.Right)
-        Assert.Same(m.Elements(0), asked)
+        Assert.Same(c.Model.Elements(0), asked)
     End Sub
 
     <Fact>
