@@ -5,6 +5,7 @@ Public Enum Program_Mode
     Truss
     Frame
     Dynamic
+    Basic
 End Enum
 
 Public Enum InputFormArgs

@@ -10,7 +10,7 @@ Imports CommonClasses.UnitsEnums
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents AnalysisForm As WaitForAnalysisForm
+    Private WithEvents AnalysisForm As WaitForAnalysisForm = New WaitForAnalysisForm
 
 #Region "Recent Projects"
 
@@ -94,7 +94,7 @@ Partial Public Class Form1
         pr = "2D Frame Truss"
 
         Dim webClient As New WebClient()
-        Dim url = "https://www.lantarex.com/global_licenses/clean_unused_global_licenses.php"
+        Dim url = My.Settings.WebBaseAddress & "global_licenses/clean_unused_global_licenses.php"
         Dim data As String = "Customer=" & customer_GlobalLicense & "&&Application=" & pr & "&&MachineID=" & machineID
         webClient.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
         Try
@@ -453,7 +453,7 @@ Partial Public Class Form1
                 File.Delete(popupsFilename)
             End If
             Try
-                My.Computer.Network.DownloadFile("https://www.lantarex.com/Downloads/popups.dat?random=" & New Random().Next.ToString, popupsFilename, "", "", False, 4000, True)
+                My.Computer.Network.DownloadFile(My.Settings.WebBaseAddress & "Downloads/popups.dat?random=" & New Random().Next.ToString, popupsFilename, "", "", False, 4000, True)
             Catch
                 Throw New Exception("Connection could not be established!")
             End Try

@@ -615,7 +615,7 @@ Partial Public Class Form1
             ' Under Option Compare Text the = on strings ignores case, so a used material whose
             ' name differs only in case still blocks deletion. A used material is reported and
             ' never added to the removal list.
-            For Each m In Model.GetUsedMaterials.FindAll(Function(x) x.MaterialName = MaterialToDelete)
+            For Each m In Model.GetUsedMaterials.FindAll(Function(x) x.Name = MaterialToDelete)
                 allText += MaterialToDelete & " ,"
                 TextCounter += 1
                 found = True
@@ -714,7 +714,7 @@ Partial Public Class Form1
             ' Under Option Compare Text the = on strings ignores case, so a used section whose
             ' name differs only in case still blocks deletion. A used section is reported and
             ' never added to the removal list.
-            For Each m In Model.GetUsedElementSections.FindAll(Function(x) x.SectionName = SectionToDelete)
+            For Each m In Model.GetUsedElementSections.FindAll(Function(x) x.Name = SectionToDelete)
                 allText += SectionToDelete & " ,"
                 TextCounter += 1
                 found = True

@@ -38,7 +38,6 @@ Partial Public Class Form1
     Public TenRecentProjects As New List(Of projectStruct)
     Private userInformedAboutEnvelopes As Boolean = False
     'this variable indicates whether the program has been informed regarding the possibility of existing load combination results
-    Private Property AnalysisForm As WaitForAnalysisForm = New WaitForAnalysisForm
     Private updateFound As Boolean = False
     Private openSampleFiles As Boolean = False
     Private dontShowLoadComboMsg As Boolean = False
