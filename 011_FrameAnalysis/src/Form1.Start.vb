@@ -126,25 +126,32 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Called after anything that may have changed the model: when it differs from the last undo
-    ''' snapshot, the project is marked changed, a snapshot is taken, results that the change makes
-    ''' stale are dropped, and the grids and canvases are refreshed.
+    ''' Called after anything that may have changed the model: when its data differ from the last
+    ''' undo snapshot, the project is marked changed, a snapshot is taken, results that the change
+    ''' makes stale are dropped, and the grids and canvases are refreshed. A difference in view
+    ''' settings or results alone only renews the snapshot (DeepEquals checks them last).
     ''' </summary>
     Public Sub PossibleModelChange()
-        If UndoRedoIndex > -1 AndAlso UndoRedoIndex < UndoRedoList.Count AndAlso Model.DeepEquals(UndoRedoList(UndoRedoIndex)) Then Exit Sub
+        Dim hasSnapshot = UndoRedoIndex > -1 AndAlso UndoRedoIndex < UndoRedoList.Count
+        If hasSnapshot AndAlso Model.DeepEquals(UndoRedoList(UndoRedoIndex)) Then Exit Sub
         Dim change = Model.occuredChangeInModel
-        ChangesTookPlace = True
-        If Model.AnalysisComplete Then
-            Select Case change
-                Case StructuralModel.StructuralModel.occuredChange.DimensionLines, StructuralModel.StructuralModel.occuredChange.Labels, StructuralModel.StructuralModel.occuredChange.ProjectInfo, StructuralModel.StructuralModel.occuredChange.UserViewOptions,
-                     StructuralModel.StructuralModel.occuredChange.DrawingParamsModelView, StructuralModel.StructuralModel.occuredChange.DrawingParamsResultsView, StructuralModel.StructuralModel.occuredChange.AnalysisResults
-                Case Else
+        Select Case change
+            Case StructuralModel.StructuralModel.occuredChange.UserViewOptions, StructuralModel.StructuralModel.occuredChange.DrawingParamsModelView,
+                 StructuralModel.StructuralModel.occuredChange.DrawingParamsResultsView, StructuralModel.StructuralModel.occuredChange.AnalysisResults
+                If hasSnapshot Then
+                    UndoRedoList(UndoRedoIndex) = Model.Clone(False)
+                    Exit Sub
+                End If
+            Case StructuralModel.StructuralModel.occuredChange.DimensionLines, StructuralModel.StructuralModel.occuredChange.Labels, StructuralModel.StructuralModel.occuredChange.ProjectInfo
+            Case Else
+                If Model.AnalysisComplete Then
                     Model.AnalysisComplete = False
                     TabControl2.SelectedIndex = 0
                     TabControl2.TabPages.Remove(TabPage4)
                     ToolStripMenuItem72.Visible = False
-            End Select
-        End If
+                End If
+        End Select
+        ChangesTookPlace = True
         FillUndoRedoList(Model.Clone(False), change.ToString)
         EnableDisableUndoRedoButtons()
         FillAllInformationData()
