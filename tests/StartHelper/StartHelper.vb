@@ -13,6 +13,11 @@ Module StartHelper
     End Function
 
     Sub Main()
+        Dim scenario = Environment.GetEnvironmentVariable("FRAMEANALYSIS_SCENARIO")
+        If Not String.IsNullOrEmpty(scenario) Then
+            RunScenario(scenario)
+            Return
+        End If
         Dim answer As New Timer With {.Interval = 100}
         AddHandler answer.Tick,
             Sub()
