@@ -348,12 +348,16 @@ Public Class ResultsCaseorCombo
         AnalysisCase
         LoadCombination
         ShowModes
+        Mode = ShowModes
     End Enum
 
     Public Enum MinMax_Type
         showMin
         showMax
         showMinAndMax
+        min = showMin
+        max = showMax
+        minmax = showMinAndMax
     End Enum
     Public type As ResultsType
     Public minmaxType As MinMax_Type = MinMax_Type.showMax

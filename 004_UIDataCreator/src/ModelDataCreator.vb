@@ -19,6 +19,8 @@ Public Class ModelDataCreator
         Shear
         Moment
         Modes
+        SupportReactions = Reactions
+        Mode = Modes
     End Enum
 
     Public Sub New(ByVal _model As StructuralModel.StructuralModel)

@@ -3,6 +3,7 @@ Imports System.Math
 Imports CommonClasses
 Imports CommonClasses.Number
 Imports CommonClasses.Units
+Imports Type = System.Type
 
 ''' <summary>
 ''' Builds the DataTables a report reads, one table per FillDataTable_ method. Each call returns a
@@ -131,7 +132,7 @@ Public Class Generator
                     row(13) = Model.units.ConvertToString(DirectCast(section, CHS).D, ValueType.Length_Cross_Sections)
                     row(14) = Model.units.ConvertToString(DirectCast(section, CHS).t, ValueType.Length_Cross_Sections)
 
-                Case ElementSection.FigureType.CircularSection
+                Case ElementSection.FigureType.Circular
 
                     row(13) = Model.units.ConvertToString(DirectCast(section, CircularSection).D, ValueType.Length_Cross_Sections)
 
@@ -151,7 +152,7 @@ Public Class Generator
                     ' For this shape the thickness goes into column 14 (t), not into tf or tw.
                     row(14) = Model.units.ConvertToString(DirectCast(section, LSection).t, ValueType.Length_Cross_Sections)
 
-                Case ElementSection.FigureType.RectangularSection
+                Case ElementSection.FigureType.Rectangular
 
                     row(8) = Model.units.ConvertToString(DirectCast(section, RectangularSection).h, ValueType.Length_Cross_Sections)
                     row(9) = Model.units.ConvertToString(DirectCast(section, RectangularSection).b, ValueType.Length_Cross_Sections)
@@ -366,7 +367,7 @@ Public Class Generator
         dt.Columns.Add("ModalCombination", System.Type.GetType("System.String"))
         dt.Columns.Add("ResponseSpectrumFunction", System.Type.GetType("System.String"))
 
-        For Each case1 As ResponseSpectrum_case In Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrumCase)
+        For Each case1 As ResponseSpectrum_case In Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum)
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
@@ -406,7 +407,7 @@ Public Class Generator
         dt.Columns.Add("steps", System.Type.GetType("System.String"))
         dt.Columns.Add("dt", System.Type.GetType("System.String"))
 
-        For Each case1 As TimeHistory_case In Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+        For Each case1 As TimeHistory_case In Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
@@ -573,7 +574,7 @@ Public Class Generator
                     ' A relative distance is a fraction of the element length. For example, 0.25
                     ' on an element 8 long gives 2. An absolute distance is used as it is. Either
                     ' way, the result is then formatted as a length.
-                    If Sload.distanceType = distance_Type.Absolute_Length Then
+                    If Sload.distanceType = distance_Type.Absolute Then
                         dist = Sload.distance
                     Else
                         dist = Sload.distance * ele.Length
@@ -652,18 +653,18 @@ Public Class Generator
                 row(3) = Model.units.ConvertToString(loads.TemperatureGradient, ValueType.Temperature)
 
 
-                ' Any direction other than Xdirection is printed as "Y".
-                If TrapezoidalLoad.loadDirection = Load_Direction.Xdirection Then
+                ' Any direction other than X is printed as "Y".
+                If TrapezoidalLoad.loadDirection = Load_Direction.X Then
                     row(4) = "X"
                 Else
                     row(4) = "Y"
                 End If
 
-                ' Any load type that is neither Global nor GlobalProjected is printed as "Local".
+                ' Any load type that is neither _Global nor _GlobalProjected is printed as "Local".
                 ' The uniform load below uses the same mapping.
-                If TrapezoidalLoad.loadType = Load_Type.Global Then
+                If TrapezoidalLoad.loadType = Load_Type._Global Then
                     row(5) = "Global"
-                ElseIf TrapezoidalLoad.loadType = Load_Type.GlobalProjected Then
+                ElseIf TrapezoidalLoad.loadType = Load_Type._GlobalProjected Then
                     row(5) = "Global Proj."
                 Else
                     row(5) = "Local"
@@ -672,7 +673,7 @@ Public Class Generator
                 Dim dist1 As Double
                 ' Both trapezoidal ends follow the same distance type. A relative start of 0.1 and
                 ' end of 0.9 on an element 10 long give 1 and 9.
-                If TrapezoidalLoad.distanceType = distance_Type.Absolute_Length Then
+                If TrapezoidalLoad.distanceType = distance_Type.Absolute Then
                     dist1 = TrapezoidalLoad.distanceStart
                 Else
                     dist1 = TrapezoidalLoad.distanceStart * ele.Length
@@ -680,7 +681,7 @@ Public Class Generator
                 row(6) = Model.units.ConvertToString(dist1, ValueType.Length)
 
                 Dim dist2 As Double
-                If TrapezoidalLoad.distanceType = distance_Type.Absolute_Length Then
+                If TrapezoidalLoad.distanceType = distance_Type.Absolute Then
                     dist2 = TrapezoidalLoad.distanceEnd
                 Else
                     dist2 = TrapezoidalLoad.distanceEnd * ele.Length
@@ -691,15 +692,15 @@ Public Class Generator
                 row(9) = Model.units.ConvertToString(TrapezoidalLoad.loadEnding, ValueType.Load)
 
 
-                If UniformLoad.loadType = Load_Type.Global Then
+                If UniformLoad.loadType = Load_Type._Global Then
                     row(10) = "Global"
-                ElseIf UniformLoad.loadType = Load_Type.GlobalProjected Then
+                ElseIf UniformLoad.loadType = Load_Type._GlobalProjected Then
                     row(10) = "Global Proj."
                 Else
                     row(10) = "Local"
                 End If
 
-                If UniformLoad.loadDirection = Load_Direction.Xdirection Then
+                If UniformLoad.loadDirection = Load_Direction.X Then
                     row(11) = "X"
                 Else
                     row(11) = "Y"
@@ -746,7 +747,7 @@ Public Class Generator
                 ' throw InvalidCastException on the first case of another type. The loop does not
                 ' stop at the first match, so every case is checked for every function.
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrumCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum _
                 AndAlso DirectCast(lcase, ResponseSpectrum_case).ResponseSpectrumFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -814,7 +815,7 @@ Public Class Generator
                 ' This uses the same short-circuit order as the standard function table. The type
                 ' test must come before the DirectCast.
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrumCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum _
                 AndAlso DirectCast(lcase, ResponseSpectrum_case).ResponseSpectrumFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -884,7 +885,7 @@ Public Class Generator
                 ' The type test must come before the DirectCast to TimeHistory_case. Otherwise any
                 ' non-time-history case in the list would throw InvalidCastException.
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -946,7 +947,7 @@ Public Class Generator
 
             For Each lcase As AnalysisCase In Model.AnalysisCases
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -1005,7 +1006,7 @@ Public Class Generator
 
             For Each lcase As AnalysisCase In Model.AnalysisCases
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -1063,7 +1064,7 @@ Public Class Generator
 
             For Each lcase As AnalysisCase In Model.AnalysisCases
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -1123,7 +1124,7 @@ Public Class Generator
 
             For Each lcase As AnalysisCase In Model.AnalysisCases
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -1161,7 +1162,7 @@ Public Class Generator
     End Function
 
     ''' <summary>
-    ''' Point table for Step_Function and Function_f_t time history functions, with one row per (t,
+    ''' Point table for UserDefined and FromFile time history functions, with one row per (t,
     ''' a) point.
     ''' </summary>
     Public Function FillDataTable_TimeHistoryFunctionOther() As DataTable
@@ -1183,7 +1184,7 @@ Public Class Generator
 
             For Each lcase As AnalysisCase In Model.AnalysisCases
                 If Model.reportParameters.LoadCasesCombosToShow.Contains(lcase.Name) _
-                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase _
+                AndAlso lcase.Type = AnalysisCase.AnalysisCaseType.TimeHistory _
                 AndAlso DirectCast(lcase, TimeHistory_case).TimeHistoryFunction.Name = func.Name Then
                     hasAnalysisCase = True
                 End If
@@ -1194,7 +1195,7 @@ Public Class Generator
 
             ' Only these two types are listed here. Sine, cosine, triangular, ramp and saw tooth
             ' each have their own table.
-            If Not (func.Type = TimeHistoryFunction.TimeHistoryFunctionType.Step_Function Or func.Type = TimeHistoryFunction.TimeHistoryFunctionType.Function_f_t) Then Continue For
+            If Not (func.Type = TimeHistoryFunction.TimeHistoryFunctionType.UserDefined Or func.Type = TimeHistoryFunction.TimeHistoryFunctionType.FromFile) Then Continue For
 
             Dim graphCreater As New UIDataCreator.TimeHistory_ResponseSpectrum_FunctionsDataCreator(Me.Model.units)
             Dim img As Bitmap = graphCreater.TimeHistoryFunction(func, Nothing, True, Me.imageWidth_Graphs, Me.imageHeight_Graphs, "Time History Function: " & func.Name)
@@ -1481,10 +1482,10 @@ Public Class Generator
             Dim momentsminmaxarray As Byte() = time.ToArray
 
             ' For a combination, row 16 (hasMinMax) is true when the combination contains a time
-            ' history or response spectrum case, or is itself a time history combination. Row 17
+            ' history or response spectrum case. Row 17
             ' marks the row as a combination.
             Dim IsTimeorSpectrumCombo As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
-            Dim HasSteps As Boolean = IsTimeorSpectrumCombo Or combo.Type = LoadCombination.LoadCombinationType.Time_History_Combination
+            Dim HasSteps As Boolean = IsTimeorSpectrumCombo
 
             Dim row As DataRow = dt.NewRow
             row(0) = combo.Name
@@ -1656,18 +1657,18 @@ Public Class Generator
             ' The convergence tolerance is written with eight fixed decimals and no units.
             row(6) = ConvertToStringFixedDecimals(.convergenceTolerance, 8)
             ' If the method matches none of the three values, column 7 is left as DBNull.
-            If .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.After_Each_Iteration_In_LoadStep Then
+            If .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.AfterEachIterationInLoadStep Then
                 row(7) = "After each iteration in load step"
-            ElseIf .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.After_Each_LoadStep Then
+            ElseIf .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.AfterEachLoadStep Then
                 row(7) = "After each load step"
-            ElseIf .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.Keep_Constant Then
+            ElseIf .NL_static_StiffnessMatrixUpdateMethod = ParametersData.NL_static_StiffnessMatrixUpdate_Method.KeepConstant Then
                 row(7) = "Keep constant"
             End If
             ' Any mass source other than the two named values is printed as "Specified loads
             ' only".
-            If .MassSource = ParametersData.Mass_Source.From_Self_Weight_Only Then
+            If .MassSource = ParametersData.Mass_Source.SelfWeightOnly Then
                 row(8) = "Self weight only"
-            ElseIf .MassSource = ParametersData.Mass_Source.From_Self_Weight_Plus_Specified_Masses Then
+            ElseIf .MassSource = ParametersData.Mass_Source.SelfWeightPlusSpecifiedLoads Then
                 row(8) = "Self weight plus specified loads"
             Else
                 row(8) = "Specified loads only"
@@ -1708,21 +1709,21 @@ Public Class Generator
             ' LoadCasesCombosToShow.
             row(37) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.LinearStatic And Me.Model.reportParameters.LoadCasesCombosToShow.Contains(u.Name)).Count > 0
             row(38) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic And Me.Model.reportParameters.LoadCasesCombosToShow.Contains(u.Name)).Count > 0
-            row(39) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrumCase And Me.Model.reportParameters.LoadCasesCombosToShow.Contains(u.Name)).Count > 0
+            row(39) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum And Me.Model.reportParameters.LoadCasesCombosToShow.Contains(u.Name)).Count > 0
 
             Dim HasStandardResponseSpectrumFunctions As Boolean = False
             Dim HasOtherResponseSpectrumFunctions As Boolean = False
 
-            For Each case1 As ResponseSpectrum_case In Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrumCase)
+            For Each case1 As ResponseSpectrum_case In Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum)
 
                 If Not Me.Model.reportParameters.LoadCasesCombosToShow.Contains(case1.Name) Then Continue For
 
-                ' Only Standard sets the first flag, and only the two acceleration spectrum types
+                ' Only Standard sets the first flag, and only the two point-list types (UserDefined, FromFile)
                 ' set the second. Any other function type leaves both flags unchanged.
                 If case1.ResponseSpectrumFunction.Type = ResponseSpectrumFunction.ResponseSpectrumFunctionType.Standard Then
                     HasStandardResponseSpectrumFunctions = True
-                ElseIf case1.ResponseSpectrumFunction.Type = ResponseSpectrumFunction.ResponseSpectrumFunctionType.Spectrum_Acceleration_period Or _
-                case1.ResponseSpectrumFunction.Type = ResponseSpectrumFunction.ResponseSpectrumFunctionType.Spectrum_Acceleration_frequency Then
+                ElseIf case1.ResponseSpectrumFunction.Type = ResponseSpectrumFunction.ResponseSpectrumFunctionType.UserDefined Or _
+                case1.ResponseSpectrumFunction.Type = ResponseSpectrumFunction.ResponseSpectrumFunctionType.FromFile Then
                     HasOtherResponseSpectrumFunctions = True
 
                 End If
@@ -1731,7 +1732,7 @@ Public Class Generator
 
             row(40) = HasStandardResponseSpectrumFunctions
             row(41) = HasOtherResponseSpectrumFunctions
-            row(42) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase).Count > 0
+            row(42) = Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistory).Count > 0
 
             Dim hasSine As Boolean = False
             Dim hasCosine As Boolean = False
@@ -1740,11 +1741,11 @@ Public Class Generator
             Dim hasSawTooth As Boolean = False
             Dim hasOther As Boolean = False
 
-            For Each case1 As TimeHistory_case In Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+            For Each case1 As TimeHistory_case In Me.Model.AnalysisCases.FindAll(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
                 If Not Me.Model.reportParameters.LoadCasesCombosToShow.Contains(case1.Name) Then Continue For
 
-                ' Step_Function and Function_f_t both set hasOther, matching the single table that
+                ' UserDefined and FromFile both set hasOther, matching the single table that
                 ' lists them together.
                 Select Case case1.TimeHistoryFunction.Type
                     Case TimeHistoryFunction.TimeHistoryFunctionType.Sine
@@ -1757,9 +1758,9 @@ Public Class Generator
                         hasRamp = True
                     Case TimeHistoryFunction.TimeHistoryFunctionType.SawTooth
                         hasSawTooth = True
-                    Case TimeHistoryFunction.TimeHistoryFunctionType.Step_Function
+                    Case TimeHistoryFunction.TimeHistoryFunctionType.UserDefined
                         hasOther = True
-                    Case TimeHistoryFunction.TimeHistoryFunctionType.Function_f_t
+                    Case TimeHistoryFunction.TimeHistoryFunctionType.FromFile
                         hasOther = True
                 End Select
 
@@ -1989,7 +1990,7 @@ A1:
 
             ' Nonlinear static and time history cases are flagged as having steps, and all other
             ' case types are not.
-            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
             For Each nod As Node In Model.Nodes
 
@@ -2058,7 +2059,7 @@ A1:
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = combo.Name).Count = 0 Then Continue For
 
             Dim ContainsTimeHistoryOrResponseSpectrumCase As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
-            Dim hasSteps As Boolean = ContainsTimeHistoryOrResponseSpectrumCase Or combo.Type = LoadCombination.LoadCombinationType.Time_History_Combination
+            Dim hasSteps As Boolean = ContainsTimeHistoryOrResponseSpectrumCase
 
             For Each nod As Node In Model.Nodes
 
@@ -2122,7 +2123,7 @@ A1:
     Public Function FillDataTable_TotalReactions() As DataTable
 
         Dim dt As New DataTable
-        dt.TableName = "SupportReactions"
+        dt.TableName = "TotalReactions"
 
         dt.Columns.Add("Load", Type.GetType("System.String"))
         dt.Columns.Add("step", System.Type.GetType("System.Int32"))
@@ -2140,7 +2141,7 @@ A1:
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
-            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
             Dim b_hasMinMax As Boolean = False
 
             Dim forces() As Double
@@ -2209,7 +2210,7 @@ A1:
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = combo.Name).Count = 0 Then Continue For
             Dim ContainsTimeHistoryOrSpectrumCase As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
-            Dim hasSteps As Boolean = ContainsTimeHistoryOrSpectrumCase Or combo.Type = LoadCombination.LoadCombinationType.Time_History_Combination
+            Dim hasSteps As Boolean = ContainsTimeHistoryOrSpectrumCase
             Dim b_hasMinMax As Boolean = False
             Dim row As DataRow = dt.NewRow
 
@@ -2304,7 +2305,7 @@ A1:
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
-            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
             For Each nod As Node In Model.Nodes
 
@@ -2355,7 +2356,7 @@ A1:
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = combo.Name).Count = 0 Then Continue For
 
             Dim ContainsTimeOrSpectralCase As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
-            Dim hasSteps As Boolean = ContainsTimeOrSpectralCase Or combo.Type = LoadCombination.LoadCombinationType.Time_History_Combination
+            Dim hasSteps As Boolean = ContainsTimeOrSpectralCase
 
             For Each nod As Node In Model.Nodes
 
@@ -2430,7 +2431,7 @@ A1:
 
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
-            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistoryCase)
+            Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
             For Each ele As Frame In Model.Elements
 
@@ -2446,7 +2447,7 @@ A1:
                         row(0) = case1.Name
                         row(1) = i
                         row(2) = ele.ID
-                        row(3) = Model.units.ConvertToString(location_local, Model.units.Length)
+                        row(3) = Model.units.ConvertToString(location_local, ValueType.Length)
                         row(4) = b_hasSteps
                         row(5) = False
                         row(6) = False
@@ -2517,7 +2518,7 @@ A1:
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = combo.Name).Count = 0 Then Continue For
 
             Dim ContainsTimeOrSpectralCase As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
-            Dim hasSteps As Boolean = ContainsTimeOrSpectralCase Or combo.Type = LoadCombination.LoadCombinationType.Time_History_Combination
+            Dim hasSteps As Boolean = ContainsTimeOrSpectralCase
 
             For Each ele As Frame In Model.Elements
 
@@ -2529,7 +2530,7 @@ A1:
                     row(0) = combo.Name
                     row(1) = 1
                     row(2) = ele.ID
-                    row(3) = Model.units.ConvertToString(location_local, Model.units.Length)
+                    row(3) = Model.units.ConvertToString(location_local, ValueType.Length)
                     row(4) = False
                     row(5) = hasSteps
                     row(6) = True

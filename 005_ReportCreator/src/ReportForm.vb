@@ -141,7 +141,7 @@ Public Class ReportForm
             rptDoc.Database.Tables("SpanLoads").SetDataSource(clsReporting.FillDataTable_SpanLoads)
             rptDoc.Database.Tables("UniformLoads").SetDataSource(clsReporting.FillDataTable_UniformLoads)
 
-            ' User_defined and Synthetic functions both set hasSyntheticSpectrum. Any other
+            ' UserDefined and FromFile functions both set hasSyntheticSpectrum. Any other
             ' function type sets neither flag.
             Dim hasStandardSpectrum As Boolean = False
             Dim hasSyntheticSpectrum As Boolean = False
@@ -152,8 +152,8 @@ Public Class ReportForm
                 Else
                     If loadcase.ResponseSpectrumFunction.Type = StructuralModel.ResponseSpectrumFunction.ResponseSpectrumFunctionType.Standard Then
                         hasStandardSpectrum = True
-                    ElseIf loadcase.ResponseSpectrumFunction.Type = StructuralModel.ResponseSpectrumFunction.ResponseSpectrumFunctionType.User_defined Or _
-                        loadcase.ResponseSpectrumFunction.Type = StructuralModel.ResponseSpectrumFunction.ResponseSpectrumFunctionType.Synthetic Then
+                    ElseIf loadcase.ResponseSpectrumFunction.Type = StructuralModel.ResponseSpectrumFunction.ResponseSpectrumFunctionType.UserDefined Or _
+                        loadcase.ResponseSpectrumFunction.Type = StructuralModel.ResponseSpectrumFunction.ResponseSpectrumFunctionType.FromFile Then
                         hasSyntheticSpectrum = True
                     End If
                 End If
@@ -167,8 +167,8 @@ Public Class ReportForm
             Dim hasRampFunction As Boolean = False
             Dim hasSawToothFunction As Boolean = False
             Dim hasOtherFunction As Boolean = False
-            ' Each shown time history case sets the flag for its function type. User_defined and
-            ' Synthetic share hasOtherFunction.
+            ' Each shown time history case sets the flag for its function type. UserDefined and
+            ' FromFile share hasOtherFunction.
             For Each loadcase As StructuralModel.TimeHistory_case In Model.AnalysisCases.FindAll(AddressOf FindTimeHistoryCases)
                 If Me.Model.reportParameters.LoadCasesCombosToShow.Contains(loadcase.Name) = False Then
                 Else
@@ -183,7 +183,7 @@ Public Class ReportForm
                             hasSawToothFunction = True
                         Case StructuralModel.TimeHistoryFunction.TimeHistoryFunctionType.Triangular
                             hasTriangularFunction = True
-                        Case StructuralModel.TimeHistoryFunction.TimeHistoryFunctionType.User_defined, StructuralModel.TimeHistoryFunction.TimeHistoryFunctionType.Synthetic
+                        Case StructuralModel.TimeHistoryFunction.TimeHistoryFunctionType.UserDefined, StructuralModel.TimeHistoryFunction.TimeHistoryFunctionType.FromFile
                             hasOtherFunction = True
                     End Select
                 End If

@@ -133,7 +133,7 @@ Public Class reportSettingsForm
         'what to show at dynamic and response spectrum analysis functions
         If ProgramMode = Program_Mode.Dynamic Then
             'time history analysis
-            If Model.AnalysisCases.FindIndex(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TIME_HISTORY) = -1 Then
+            If Model.AnalysisCases.FindIndex(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.TimeHistory) = -1 Then
                 Panel15.Visible = False
                 CheckBox8.Checked = False
             Else
@@ -142,7 +142,7 @@ Public Class reportSettingsForm
             End If
 
             'response spectrum analysis
-            If Model.AnalysisCases.FindIndex(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.RESPONSE_SPECTRUM) = -1 Then
+            If Model.AnalysisCases.FindIndex(Function(u As AnalysisCase) u.Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum) = -1 Then
                 Panel17.Visible = False
                 CheckBox9.Checked = False
             Else

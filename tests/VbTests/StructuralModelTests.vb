@@ -20,7 +20,7 @@ Public Class StructuralModelTests
     End Function
 
     ' A 6 m simply supported beam with 10 kN/m downwards in "Load case 1".
-    Private Shared Function Beam() As StructuralModel.StructuralModel
+    Friend Shared Function Beam() As StructuralModel.StructuralModel
         Dim m As New StructuralModel.StructuralModel
         m.AddDefaultData()
         Dim f = AddFrame(m, AddNode(m, 0, 0), AddNode(m, 6, 0))
@@ -33,7 +33,7 @@ Public Class StructuralModelTests
     End Function
 
     ' As the program's Calculate: one step per static case, then build and solve.
-    Private Shared Sub Analyse(m As StructuralModel.StructuralModel)
+    Friend Shared Sub Analyse(m As StructuralModel.StructuralModel)
         For Each c In m.AnalysisCases : c.maxStep = 1 : Next
         m.CreateAnalysisModel()
         m.Calculate()
