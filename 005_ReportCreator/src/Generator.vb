@@ -234,8 +234,7 @@ Public Class Generator
     End Function
 
     ''' <summary>
-    ''' Each entry of Model.Elements is cast to Frame by the For Each. An element of any other class
-    ''' would throw InvalidCastException here.
+    ''' Frames only: the cables among Model.Elements are left out.
     ''' </summary>
     Public Function FillDataTable_FrameElement() As DataTable
 
@@ -264,7 +263,7 @@ Public Class Generator
         dt.Columns.Add("EndKz", System.Type.GetType("System.String"))
 
 
-        For Each ele As Frame In Model.Elements
+        For Each ele As Frame In Model.Elements.OfType(Of Frame)()
 
             Dim row As DataRow = dt.NewRow
             row(0) = ele.ID
@@ -550,7 +549,7 @@ Public Class Generator
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
 
-            For Each ele As Frame In Model.Elements
+            For Each ele As Frame In Model.Elements.OfType(Of Frame)()
 
                 Dim loads As FrameLoads = ele.Loads.Find(Function(u As FrameLoads) u.CorrespondingAnalyisCase.Name = case1.Name)
                 If loads Is Nothing Then Continue For
@@ -626,7 +625,7 @@ Public Class Generator
             If Model.reportParameters.LoadCasesCombosToShow.FindAll(Function(u As String) u = case1.Name).Count = 0 Then Continue For
 
 
-            For Each ele As Frame In Model.Elements
+            For Each ele As Frame In Model.Elements.OfType(Of Frame)()
 
                 Dim loads As FrameLoads = ele.Loads.Find(Function(u As FrameLoads) u.CorrespondingAnalyisCase.Name = case1.Name)
                 If loads Is Nothing Then Continue For
@@ -1813,7 +1812,7 @@ A1:
 
                 If Not Me.Model.reportParameters.LoadCasesCombosToShow.Contains(case1.Name) Then Continue For
                 If case1.Type <> AnalysisCase.AnalysisCaseType.LinearStatic Then Continue For
-                For Each ele1 As Frame In Me.Model.Elements
+                For Each ele1 As Frame In Me.Model.Elements.OfType(Of Frame)()
                     Dim Index As Integer = ele1.Loads.FindIndex(Function(u As FrameLoads) u.CorrespondingAnalyisCase.Name = case1.Name)
                     If Index > -1 Then
                         If ele1.Loads(Index).UniformLoad.load <> 0 Then hasUniformLoads = True
@@ -1832,7 +1831,7 @@ A1:
 
                 If Not Me.Model.reportParameters.LoadCasesCombosToShow.Contains(case1.Name) Then Continue For
                 If case1.Type <> AnalysisCase.AnalysisCaseType.LinearStatic Then Continue For
-                For Each ele1 As Frame In Me.Model.Elements
+                For Each ele1 As Frame In Me.Model.Elements.OfType(Of Frame)()
                     Dim Index As Integer = ele1.Loads.FindIndex(Function(u As FrameLoads) u.CorrespondingAnalyisCase.Name = case1.Name)
                     If Index > -1 Then
                         ' Any non-zero component of any span load is enough to set the flag.
@@ -2433,7 +2432,7 @@ A1:
 
             Dim b_hasSteps As Boolean = (case1.Type = AnalysisCase.AnalysisCaseType.NonLinearStatic Or case1.Type = AnalysisCase.AnalysisCaseType.TimeHistory)
 
-            For Each ele As Frame In Model.Elements
+            For Each ele As Frame In Model.Elements.OfType(Of Frame)()
 
                 ' The stations come in consistent units and are used in that form for every
                 ' analysis call.
@@ -2520,7 +2519,7 @@ A1:
             Dim ContainsTimeOrSpectralCase As Boolean = Model.LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(combo)
             Dim hasSteps As Boolean = ContainsTimeOrSpectralCase
 
-            For Each ele As Frame In Model.Elements
+            For Each ele As Frame In Model.Elements.OfType(Of Frame)()
 
                 For Each location As Double In ele.Stations_User_consistentUnits
 

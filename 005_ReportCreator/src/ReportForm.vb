@@ -124,7 +124,7 @@ Public Class ReportForm
                 If Me.Model.reportParameters.LoadCasesCombosToShow.Contains(loadCase.Name) = False Then
                 Else
                     If loadCase.Type = StructuralModel.AnalysisCase.AnalysisCaseType.LinearStatic Then
-                        For Each Element As StructuralModel.Frame In Model.Elements
+                        For Each Element As StructuralModel.Frame In Model.Elements.OfType(Of StructuralModel.Frame)()
                             Dim spanLoadsIndex As Integer = Element.Loads.FindIndex(Function(u As StructuralModel.FrameLoads) u.CorrespondingAnalyisCase.Name = loadCase.Name)
                             If spanLoadsIndex > -1 Then
                                 Dim spanLoads As StructuralModel.FrameLoads = Element.Loads(spanLoadsIndex)

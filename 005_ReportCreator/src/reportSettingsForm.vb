@@ -204,7 +204,7 @@ Public Class reportSettingsForm
 
         'show frame loads
         Dim showFrameLoads As Boolean = False
-        For Each elmnt As Frame In Model.Elements
+        For Each elmnt As Frame In Model.Elements.OfType(Of Frame)()
             For Each loadCase In elmnt.Loads
                 ' The trapezoidal and uniform loads may be Nothing, so AndAlso checks them before
                 ' reading their values.

@@ -60,7 +60,8 @@ Public Class selectLoadCasesForm
             lst.Add(member.Clone)
         Next
         ' A List(Of String) does not notify its ListBox of changes, so binding is dropped here and
-        ' reset afterwards to make the box re-read the list.
+        ' reset afterwards to a copy of the list: a new list gets a new binding position, where
+        ' the list's old one could point past its end.
         ListBox1.DataSource = Nothing
         ListBox2.DataSource = Nothing
         For Each member In lst
@@ -69,8 +70,8 @@ Public Class selectLoadCasesForm
             ' moves.
             UnSelectedLoadCasesCombos.Remove(member)
         Next
-        ListBox1.DataSource = UnSelectedLoadCasesCombos
-        ListBox2.DataSource = SelectedLoadCasesCombos
+        ListBox1.DataSource = UnSelectedLoadCasesCombos.ToList()
+        ListBox2.DataSource = SelectedLoadCasesCombos.ToList()
         SetButtonVisibility()
 
         ' Selection is restored at the old position, clamped to the new range. For example, old
@@ -97,8 +98,8 @@ Public Class selectLoadCasesForm
             SelectedLoadCasesCombos.Add(member)
             UnSelectedLoadCasesCombos.Remove(member)
         Next
-        ListBox1.DataSource = UnSelectedLoadCasesCombos
-        ListBox2.DataSource = SelectedLoadCasesCombos
+        ListBox1.DataSource = UnSelectedLoadCasesCombos.ToList()
+        ListBox2.DataSource = SelectedLoadCasesCombos.ToList()
         SetButtonVisibility()
 
         If ListBox1.Items.Count > 0 Then
@@ -125,8 +126,8 @@ Public Class selectLoadCasesForm
             UnSelectedLoadCasesCombos.Add(member)
             SelectedLoadCasesCombos.Remove(member)
         Next
-        ListBox1.DataSource = UnSelectedLoadCasesCombos
-        ListBox2.DataSource = SelectedLoadCasesCombos
+        ListBox1.DataSource = UnSelectedLoadCasesCombos.ToList()
+        ListBox2.DataSource = SelectedLoadCasesCombos.ToList()
         SetButtonVisibility()
 
         If ListBox2.Items.Count > 0 Then
@@ -151,8 +152,8 @@ Public Class selectLoadCasesForm
             SelectedLoadCasesCombos.Remove(member)
             UnSelectedLoadCasesCombos.Add(member)
         Next
-        ListBox1.DataSource = UnSelectedLoadCasesCombos
-        ListBox2.DataSource = SelectedLoadCasesCombos
+        ListBox1.DataSource = UnSelectedLoadCasesCombos.ToList()
+        ListBox2.DataSource = SelectedLoadCasesCombos.ToList()
         SetButtonVisibility()
 
         If ListBox2.Items.Count > 0 Then
