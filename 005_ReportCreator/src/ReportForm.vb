@@ -278,14 +278,15 @@ Public Class ReportForm
         End If
     End Sub
     ''' <summary>
-    ''' Hiding the modal waitForm ends its ShowDialog call in ReportForm_Shown, so the user can
-    ''' interact with the report again.
+    ''' Closing the modal waitForm ends its ShowDialog call in ReportForm_Shown, so the user can
+    ''' interact with the report again (Mono enables the forms a dialog disabled when it closes,
+    ''' not when it hides).
     ''' </summary>
     Private Sub StopProgressBar()
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf StopProgressBar))
         Else
-            waitForm.Hide()
+            waitForm.Close()
         End If
     End Sub
 

@@ -37,6 +37,7 @@ Public Class ReportCreatorTests
             Dim viewer = form.Controls.OfType(Of CrystalReportViewer).Single()
             WaitFor(Function() viewer.ReportSource IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of WaitForm).Any(Function(w) w.Visible))
             answer.Stop()
+            Assert.True(form.Enabled) ' the wait dialog gave the window back
             Assert.False(viewer.ShowExportButton)
             Dim tables = DirectCast(viewer.ReportSource, ReportDocument).Database.Tables
             Assert.Equal(30, tables.Count())
