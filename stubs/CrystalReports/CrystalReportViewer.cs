@@ -7,6 +7,7 @@ using System.Collections.Generic;
 using System.Data;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using CrystalDecisions.CrystalReports.Engine;
 
@@ -118,8 +119,8 @@ namespace CrystalDecisions.Windows.Forms
                             if (dt == null) continue;
                             Block block = Measure(g, table.Name, dt);
                             block.Top = top;
-                            top += block.TitleHeight + block.HeaderHeight + Sum(block.RowHeights) + 2 * Gap;
-                            width = Math.Max(width, Sum(block.Widths));
+                            top += block.TitleHeight + block.HeaderHeight + block.RowHeights.Sum() + 2 * Gap;
+                            width = Math.Max(width, block.Widths.Sum());
                             blocks.Add(block);
                         }
                     }
@@ -156,7 +157,7 @@ namespace CrystalDecisions.Windows.Forms
                         }
                         else
                         {
-                            size = g.MeasureString(Text_(value), Font).ToSize();
+                            size = g.MeasureString(CellText(value), Font).ToSize();
                         }
                         block.Widths[c] = Math.Max(block.Widths[c], size.Width + 2 * Pad);
                         block.RowHeights[r] = Math.Max(block.RowHeights[r], size.Height + 2 * Pad);
@@ -165,14 +166,7 @@ namespace CrystalDecisions.Windows.Forms
                 return block;
             }
 
-            private static string Text_(object value) => value == DBNull.Value ? "" : Convert.ToString(value);
-
-            private static int Sum(int[] values)
-            {
-                int sum = 0;
-                foreach (int v in values) sum += v;
-                return sum;
-            }
+            private static string CellText(object value) => value == DBNull.Value ? "" : Convert.ToString(value);
 
             protected override void OnScroll(ScrollEventArgs se)
             {
@@ -230,7 +224,7 @@ namespace CrystalDecisions.Windows.Forms
                     if (image != null)
                         g.DrawImage(image, x + Pad, y + Pad, image.Width * ImageHeight / Math.Max(image.Height, 1), ImageHeight);
                     else
-                        g.DrawString(Text_(block.Data.Rows[r][c]), Font, Brushes.Black, x + Pad, y + Pad);
+                        g.DrawString(CellText(block.Data.Rows[r][c]), Font, Brushes.Black, x + Pad, y + Pad);
                     x += block.Widths[c];
                 }
             }
