@@ -275,6 +275,7 @@ Partial Public Class Form1
     End Function
 
     Private Function CheckThatGlobalNetworkLicenseStatusIsOK() As Boolean
+        customer_GlobalLicense = GetSetting("2D Frame Analysis", "License", "CustomerGlobalLicense", "")
         Dim reply As String = ""
         Try
             Dim webClient As New WebClient()
