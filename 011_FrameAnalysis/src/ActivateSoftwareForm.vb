@@ -25,6 +25,7 @@ Public Class ActivateSoftwareForm
         Controls.AddRange({Label1, TextBox1, Label2, TextBox2, Button1, Button2})
         AcceptButton = Button1
         CancelButton = Button2
+        ActiveControl = TextBox2
     End Sub
 
     Private Sub ActivateSoftwareForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
