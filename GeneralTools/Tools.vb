@@ -60,8 +60,14 @@ Public Module Tools
         Next
     End Sub
 
-    ''' <summary>Rounds the number in the text box to the given decimal places.</summary>
+    ''' <summary>
+    ''' Cuts the digits typed beyond the given decimal places and leaves the caret at the end; a
+    ''' text within them stays as it is typed.
+    ''' </summary>
     Public Sub ValidateTextBoxDecimalPlaces(textBox As TextBox, decimals As Integer)
-        textBox.Text = Math.Round(CDbl(textBox.Text), decimals).ToString("F" & decimals)
+        Dim point = textBox.Text.IndexOf(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        If point < 0 OrElse textBox.Text.Length - point - 1 <= decimals Then Exit Sub
+        textBox.Text = textBox.Text.Substring(0, point + If(decimals > 0, decimals + 1, 0))
+        textBox.SelectionStart = textBox.Text.Length
     End Sub
 End Module
