@@ -78,6 +78,10 @@ Public Class ModellingScenarios
         form.DeleteToolStripMenuItem.PerformClick()
         Say("after delete: " & Frames(form))
         Say("grid rows: " & form.DataGridView2.Rows.Count)
+        ' Undo (Edit ▸ Undo) is not joined on this branch: the undo list's last two snapshots
+        ' show the states it goes between.
+        Dim snapshots = CType(GetType(Form1).GetField("UndoRedoList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), List(Of StructuralModel.StructuralModel))
+        Say("undo snapshots: " & String.Join(" ", snapshots.Skip(snapshots.Count - 2).Select(Function(m) m.Elements.Count & "/" & m.Nodes.Count)))
     End Sub
 
     ''' <summary>

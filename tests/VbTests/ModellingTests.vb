@@ -17,6 +17,7 @@ Public Class ModellingTests
         Assert.Contains("boxed: 1:0,0-2,0/Steel/H Section 2:2,0-4,0/Steel/H Section 3:0,0-2,2/Steel/H Section 4:2,2-4,0/Steel/H Section 5:2,0-2,2/Steel/H Section*", output)
         Assert.Contains("after delete: 1:0,0-2,0/Steel/H Section 2:2,0-4,0/Steel/H Section 3:0,0-2,2/Steel/H Section 4:2,2-4,0/Steel/H Section" & vbLf, output)
         Assert.Contains("grid rows: 4", output)
+        Assert.Contains("undo snapshots: 5/4 4/4", output)
     End Sub
 
     <Fact>
