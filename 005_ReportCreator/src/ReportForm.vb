@@ -67,19 +67,21 @@ Public Class ReportForm
             ' loaded from reportFileName on every run.
             rptDoc = New ReportDocument
             rptDoc.Load(Me.reportFileName)
-            ' Each table name must match a table defined in the report file loaded above.
-            rptDoc.Database.Tables("ElementSection").SetDataSource(clsReporting.FillDataTable_ElementSection)
+            ' Each table name must match a table defined in the report file loaded above. A section
+            ' switched off in the report settings gets no table, so the report leaves it out.
+            Dim sections = Me.Model.reportParameters
+            If sections.show_CrossSections Then rptDoc.Database.Tables("ElementSection").SetDataSource(clsReporting.FillDataTable_ElementSection)
             rptDoc.Database.Tables("OtherData").SetDataSource(clsReporting.FillDataTable_OtherData)
             rptDoc.Database.Tables("Units").SetDataSource(clsReporting.FillDataTable_Units)
-            rptDoc.Database.Tables("ProjectInformation").SetDataSource(clsReporting.FillDataTable_ProjectInformation)
-            rptDoc.Database.Tables("Material").SetDataSource(clsReporting.FillDataTable_Material)
-            rptDoc.Database.Tables("Node").SetDataSource(clsReporting.FillDataTable_Node)
-            rptDoc.Database.Tables("FrameElement").SetDataSource(clsReporting.FillDataTable_FrameElement)
+            If sections.show_ProjectInformation Then rptDoc.Database.Tables("ProjectInformation").SetDataSource(clsReporting.FillDataTable_ProjectInformation)
+            If sections.show_Materials Then rptDoc.Database.Tables("Material").SetDataSource(clsReporting.FillDataTable_Material)
+            If sections.show_NodeProperties Then rptDoc.Database.Tables("Node").SetDataSource(clsReporting.FillDataTable_Node)
+            If sections.show_FrameElementProperties Then rptDoc.Database.Tables("FrameElement").SetDataSource(clsReporting.FillDataTable_FrameElement)
 
-            rptDoc.Database.Tables("LinearStatic_case").SetDataSource(clsReporting.FillDataTable_LinearStatic_case)
-            rptDoc.Database.Tables("NonLinearStatic_case").SetDataSource(clsReporting.FillDataTable_NonLinearStatic_case)
-            rptDoc.Database.Tables("ResponseSpectrum_case").SetDataSource(clsReporting.FillDataTable_ResponseSpectrum_case)
-            rptDoc.Database.Tables("TimeHistory_case").SetDataSource(clsReporting.FillDataTable_TimeHistory_case)
+            If sections.show_LoadCaseDefinitions Then rptDoc.Database.Tables("LinearStatic_case").SetDataSource(clsReporting.FillDataTable_LinearStatic_case)
+            If sections.show_LoadCaseDefinitions Then rptDoc.Database.Tables("NonLinearStatic_case").SetDataSource(clsReporting.FillDataTable_NonLinearStatic_case)
+            If sections.show_LoadCaseDefinitions Then rptDoc.Database.Tables("ResponseSpectrum_case").SetDataSource(clsReporting.FillDataTable_ResponseSpectrum_case)
+            If sections.show_LoadCaseDefinitions Then rptDoc.Database.Tables("TimeHistory_case").SetDataSource(clsReporting.FillDataTable_TimeHistory_case)
 
             ' Becomes True if any model combination is listed in LoadCasesCombosToShow. With no
             ' combinations, or none listed, it stays False.
@@ -89,7 +91,7 @@ Public Class ReportForm
                     isCombination = True
                 End If
             Next
-            rptDoc.Database.Tables("LoadCombination").SetDataSource(clsReporting.FillDataTable_LoadCombination)
+            If sections.show_LoadCOmbinationDefinitions Then rptDoc.Database.Tables("LoadCombination").SetDataSource(clsReporting.FillDataTable_LoadCombination)
 
 
             ' True when at least one shown linear static case has a nonzero Px, Py or Mz on some
@@ -115,7 +117,7 @@ Public Class ReportForm
                     End If
                 End If
             Next
-            rptDoc.Database.Tables("NodalLoads").SetDataSource(clsReporting.FillDataTable_NodalLoads)
+            If sections.show_NodalLoadsAssignments Then rptDoc.Database.Tables("NodalLoads").SetDataSource(clsReporting.FillDataTable_NodalLoads)
 
             ' Same scan for frames. A frame counts if the trapezoidal start, trapezoidal end or
             ' uniform value is nonzero for a shown linear static case.
@@ -138,8 +140,8 @@ Public Class ReportForm
                 End If
             Next
 
-            rptDoc.Database.Tables("SpanLoads").SetDataSource(clsReporting.FillDataTable_SpanLoads)
-            rptDoc.Database.Tables("UniformLoads").SetDataSource(clsReporting.FillDataTable_UniformLoads)
+            If sections.show_FrameLoadsAssignments Then rptDoc.Database.Tables("SpanLoads").SetDataSource(clsReporting.FillDataTable_SpanLoads)
+            If sections.show_FrameLoadsAssignments Then rptDoc.Database.Tables("UniformLoads").SetDataSource(clsReporting.FillDataTable_UniformLoads)
 
             ' UserDefined and FromFile functions both set hasSyntheticSpectrum. Any other
             ' function type sets neither flag.
@@ -158,8 +160,8 @@ Public Class ReportForm
                     End If
                 End If
             Next
-            rptDoc.Database.Tables("ResponseSpectrumFunctionStandard").SetDataSource(clsReporting.FillDataTable_ResponseSpectrumFunctionStandard)
-            rptDoc.Database.Tables("ResponseSpectrumOther").SetDataSource(clsReporting.FillDataTable_ResponseSpectrumOther)
+            If sections.show_ResponseSpectrumFunctions Then rptDoc.Database.Tables("ResponseSpectrumFunctionStandard").SetDataSource(clsReporting.FillDataTable_ResponseSpectrumFunctionStandard)
+            If sections.show_ResponseSpectrumFunctions Then rptDoc.Database.Tables("ResponseSpectrumOther").SetDataSource(clsReporting.FillDataTable_ResponseSpectrumOther)
 
             Dim hasSineFunction As Boolean = False
             Dim hasCosineFunction As Boolean = False
@@ -189,23 +191,23 @@ Public Class ReportForm
                 End If
             Next
 
-            rptDoc.Database.Tables("TimeHistoryFunctionSine").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionSine)
-            rptDoc.Database.Tables("TimeHistoryFunctionCosine").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionCosine)
-            rptDoc.Database.Tables("TimeHistoryFunctionTriangular").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionTriangular)
-            rptDoc.Database.Tables("TimeHistoryFunctionRamp").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionRamp)
-            rptDoc.Database.Tables("TimeHistoryFunctionSawTooth").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionSawTooth)
-            rptDoc.Database.Tables("TimeHistoryFunctionOther").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionOther)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionSine").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionSine)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionCosine").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionCosine)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionTriangular").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionTriangular)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionRamp").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionRamp)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionSawTooth").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionSawTooth)
+            If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionOther").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionOther)
             rptDoc.Database.Tables("ForceDeformationImages").SetDataSource(clsReporting.FillDataTable_ForceDeformationImages())
 
 
-            rptDoc.Database.Tables("Modes").SetDataSource(clsReporting.FillDataTable_Modes())
+            If sections.show_DynamicModes Then rptDoc.Database.Tables("Modes").SetDataSource(clsReporting.FillDataTable_Modes())
 
-            rptDoc.Database.Tables("SupportReactions").SetDataSource(clsReporting.FillDataTable_SupportReactions)
-            rptDoc.Database.Tables("TotalReactions").SetDataSource(clsReporting.FillDataTable_TotalReactions)
-            rptDoc.Database.Tables("NodeDisplacements").SetDataSource(clsReporting.FillDataTable_NodeDisplacements)
-            rptDoc.Database.Tables("FrameForcesDeformations").SetDataSource(clsReporting.FillDataTable_FrameForcesDeformations)
+            If sections.show_SupportReactions Then rptDoc.Database.Tables("SupportReactions").SetDataSource(clsReporting.FillDataTable_SupportReactions)
+            If sections.show_SupportReactions Then rptDoc.Database.Tables("TotalReactions").SetDataSource(clsReporting.FillDataTable_TotalReactions)
+            If sections.show_NodalDisplacements Then rptDoc.Database.Tables("NodeDisplacements").SetDataSource(clsReporting.FillDataTable_NodeDisplacements)
+            If sections.show_FrameForces Or sections.show_FrameDeformations Then rptDoc.Database.Tables("FrameForcesDeformations").SetDataSource(clsReporting.FillDataTable_FrameForcesDeformations)
 
-            rptDoc.Database.Tables("ModalResults").SetDataSource(clsReporting.FillDataTable_ModalResults())
+            If sections.show_ModalAnalysisInformation Then rptDoc.Database.Tables("ModalResults").SetDataSource(clsReporting.FillDataTable_ModalResults())
 
             ' All three calls go through Invoke, which waits for the UI thread to finish each one.
             ' The demo message therefore has to be closed before the progress dialog is hidden.

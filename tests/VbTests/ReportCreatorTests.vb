@@ -23,6 +23,23 @@ Public Class ReportCreatorTests
         Dim m = StructuralModelTests.Beam()
         StructuralModelTests.Analyse(m)
         m.reportParameters.LoadCasesCombosToShow = New List(Of String) From {"Load case 1"}
+        Dim tables = MakeReport(m, Sub(form, viewer)
+                                       Assert.True(form.Enabled) ' the wait dialog gave the window back
+                                       Assert.False(viewer.ShowExportButton)
+                                   End Sub)
+        Assert.Equal(30, tables.Count())
+        Dim nodes = DirectCast(tables("Node").DataSource, DataTable)
+        Assert.Equal("6.000", nodes.Rows(1)("x"))
+        Dim reactions = DirectCast(tables("SupportReactions").DataSource, DataTable)
+        Assert.Equal({"30.00", "30.00"}, reactions.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("maxFy"))))
+        Dim stations = DirectCast(tables("FrameForcesDeformations").DataSource, DataTable)
+        Assert.Equal("45.00", stations.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Location")) = "3.000")("maxM"))
+        Dim materials = DirectCast(tables("Material").DataSource, DataTable)
+        Assert.Equal("Steel", materials.Rows.Cast(Of DataRow).Single()("Name"))
+    End Sub
+
+    ' Builds the report of the model in the report window (demo mode) and returns its tables.
+    Private Shared Function MakeReport(m As StructuralModel.StructuralModel, check As Action(Of ReportForm, CrystalReportViewer)) As Tables
         ' the demo message is a modal box on the form's thread: a timer answers it
         Dim answer As New Timer With {.Interval = 200}
         AddHandler answer.Tick, Sub()
@@ -37,20 +54,10 @@ Public Class ReportCreatorTests
             Dim viewer = form.Controls.OfType(Of CrystalReportViewer).Single()
             WaitFor(Function() viewer.ReportSource IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of WaitForm).Any(Function(w) w.Visible))
             answer.Stop()
-            Assert.True(form.Enabled) ' the wait dialog gave the window back
-            Assert.False(viewer.ShowExportButton)
-            Dim tables = DirectCast(viewer.ReportSource, ReportDocument).Database.Tables
-            Assert.Equal(30, tables.Count())
-            Dim nodes = DirectCast(tables("Node").DataSource, DataTable)
-            Assert.Equal("6.000", nodes.Rows(1)("x"))
-            Dim reactions = DirectCast(tables("SupportReactions").DataSource, DataTable)
-            Assert.Equal({"30.00", "30.00"}, reactions.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("maxFy"))))
-            Dim stations = DirectCast(tables("FrameForcesDeformations").DataSource, DataTable)
-            Assert.Equal("45.00", stations.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Location")) = "3.000")("maxM"))
-            Dim materials = DirectCast(tables("Material").DataSource, DataTable)
-            Assert.Equal("Steel", materials.Rows.Cast(Of DataRow).Single()("Name"))
+            check(form, viewer)
+            Return DirectCast(viewer.ReportSource, ReportDocument).Database.Tables
         End Using
-    End Sub
+    End Function
 
     <Fact>
     Public Sub ReportSettings_MaterialsOffAndOneCaseChosen_TheReportLeavesTheRestOut()
@@ -76,6 +83,10 @@ Public Class ReportCreatorTests
         Assert.Equal({"Load case 1"}, report.FillDataTable_LinearStatic_case().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))))
         Assert.Equal({"Load case 1"}, report.FillDataTable_SupportReactions().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Load"))).Distinct())
         Assert.Equal({"1"}, report.FillDataTable_FrameElement().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ID"))))
+        ' the report window leaves the switched-off section out
+        Dim tables = MakeReport(m, Sub(form, viewer) Return)
+        Assert.DoesNotContain("Material", tables.Select(Function(t) t.Name))
+        Assert.Contains("Node", tables.Select(Function(t) t.Name))
     End Sub
 
     <Fact>
