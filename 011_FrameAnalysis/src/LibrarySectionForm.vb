@@ -39,7 +39,7 @@ Public Class LibrarySectionForm
 
     End Sub
 
-    Private Sub CreateSECfiles()
+    Friend Sub CreateSECfiles()
         CreateOneSECfile(SectionFilesFolder & "\Aluminum.pro", SectionFilesFolder & "\Aluminum.sec")
         CreateOneSECfile(SectionFilesFolder & "\AA6061-T6.pro", SectionFilesFolder & "\AA6061-T6.sec")
         CreateOneSECfile(SectionFilesFolder & "\AISC3.pro", SectionFilesFolder & "\AISC-3.sec")
@@ -168,6 +168,8 @@ Public Class LibrarySectionForm
                 subList.AddRange(CurrentSectionList.FindAll(New Predicate(Of LibSection)(AddressOf Find_Pipe)))
             End If
 
+            ' The list is the same object filled anew; Mono shows its new items only when it is bound anew.
+            ComboBox2.DataSource = Nothing
             ComboBox2.DataSource = subList
             ComboBox2.DisplayMember = "LABEL"
 
@@ -217,10 +219,18 @@ Public Class LibrarySectionForm
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
+    ''' <summary>
+    ''' Set while the list is refreshed: Mono fills the box anew on Refresh, which selects again and
+    ''' comes back here.
+    ''' </summary>
+    Private refreshingList As Boolean
+
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
-        If m_CurrencyManager IsNot Nothing Then
+        If m_CurrencyManager IsNot Nothing And Not refreshingList Then
+            refreshingList = True
             m_CurrencyManager.Position = ComboBox2.SelectedIndex
             m_CurrencyManager.Refresh()
+            refreshingList = False
         End If
     End Sub
 
