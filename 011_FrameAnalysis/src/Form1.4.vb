@@ -243,6 +243,7 @@ Partial Public Class Form1
         Try
             If Not Directory.Exists(workingFolder) Then Directory.CreateDirectory(workingFolder)
             If Not Directory.Exists(SampleProjectsFolder) Then Directory.CreateDirectory(SampleProjectsFolder)
+            InstallSectionLibraries()
         Catch
         End Try
 
