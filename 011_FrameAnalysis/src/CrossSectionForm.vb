@@ -76,7 +76,7 @@ Public Class CrossSectionForm
     ''' <summary>
     ''' The library opens on the shape chosen here (I sections for a shape it does not hold) and
     ''' gives its dimensions in the units it is given; its section values are in m², m⁴ and m³.
-    ''' The values come from single-precision tables and are shown as such.
+    ''' The values come from single-precision tables and are shown to six digits.
     ''' </summary>
     Private Sub LibraryButton_Click(sender As Object, e As EventArgs) Handles LibraryButton.Click
         Dim type = CType(TypeBox.SelectedIndex, FigureType)
@@ -91,13 +91,13 @@ Public Class CrossSectionForm
                 {"b", If(s.Type = LibSection.SectionType.ANGLE Or s.Type = LibSection.SectionType.BOX, s.B, s.BF)},
                 {"t", If(s.Type = LibSection.SectionType.BOX, s.TDES, s.T)}}
             For Each d In Dimensions
-                d.Value.Text = CStr(CSng(values(d.Key)))
+                d.Value.Text = values(d.Key).ToString("G6")
             Next
-            ABox.Text = CStr(CSng(UnitsConverter.ConvertLength2(s.A, Length2.m2, units.Area)))
-            IyBox.Text = CStr(CSng(UnitsConverter.ConvertLength4(s.IX, Length4.m4, units.SecondInertiaMoment)))
-            IzBox.Text = CStr(CSng(UnitsConverter.ConvertLength4(s.IY, Length4.m4, units.SecondInertiaMoment)))
-            WelyBox.Text = CStr(CSng(UnitsConverter.ConvertLength3(s.ZX, Length3.m3, units.SectionModuli)))
-            WelzBox.Text = CStr(CSng(UnitsConverter.ConvertLength3(s.ZY, Length3.m3, units.SectionModuli)))
+            ABox.Text = UnitsConverter.ConvertLength2(s.A, Length2.m2, units.Area).ToString("G6")
+            IyBox.Text = UnitsConverter.ConvertLength4(s.IX, Length4.m4, units.SecondInertiaMoment).ToString("G6")
+            IzBox.Text = UnitsConverter.ConvertLength4(s.IY, Length4.m4, units.SecondInertiaMoment).ToString("G6")
+            WelyBox.Text = UnitsConverter.ConvertLength3(s.ZX, Length3.m3, units.SectionModuli).ToString("G6")
+            WelzBox.Text = UnitsConverter.ConvertLength3(s.ZY, Length3.m3, units.SectionModuli).ToString("G6")
         End Using
     End Sub
 
