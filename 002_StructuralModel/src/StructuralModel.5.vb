@@ -187,6 +187,19 @@ Partial Public Class StructuralModel
                                                    End Function)
             Next
 
+            '' restore the analysis cases of the nodes' and elements' loads, which Sync matches by reference
+            Dim caseNamed = Function(c As AnalysisCase) If(Clone.AnalysisCases.Find(Function(acase As AnalysisCase) acase.Name = c.Name), c)
+            For Each nd As Node In Clone.Nodes
+                For Each ld In nd.Loads : ld.CorrespondingAnalyisCase = caseNamed(ld.CorrespondingAnalyisCase) : Next
+            Next
+            For Each elem As Element In Clone.Elements
+                If TypeOf elem Is Frame Then
+                    For Each ld In DirectCast(elem, Frame).Loads : ld.CorrespondingAnalyisCase = caseNamed(ld.CorrespondingAnalyisCase) : Next
+                Else
+                    For Each ld In DirectCast(elem, Cable).Loads : ld.CorrespondingAnalyisCase = caseNamed(ld.CorrespondingAnalyisCase) : Next
+                End If
+            Next
+
             '' report parameters ''
             .reportParameters = reportParameters.Clone
         End With

@@ -51,7 +51,7 @@ Public Parameters As New ParametersData
 
     ''' <summary>
     ''' NonSerialized fields come back as Nothing after binary deserialization, because field
-    ''' initializers do not run. They must be recreated before use.
+    ''' initializers do not run. RecreateHandlerLists makes them again after reading.
     ''' </summary>
     <NonSerialized()>
     Private mNonSerializableHandlers1 As New List(Of delegate1)
@@ -61,6 +61,14 @@ Public Parameters As New ParametersData
     Private mNonSerializableHandlers2 As New List(Of delegate2)
     <NonSerialized()>
     Private mSerializableHandlers2 As New List(Of delegate2)
+
+    <Runtime.Serialization.OnDeserialized()>
+    Private Sub RecreateHandlerLists(context As Runtime.Serialization.StreamingContext)
+        mNonSerializableHandlers1 = New List(Of delegate1)
+        mSerializableHandlers1 = New List(Of delegate1)
+        mNonSerializableHandlers2 = New List(Of delegate2)
+        mSerializableHandlers2 = New List(Of delegate2)
+    End Sub
 
     Public Function LoadCombination_ContainsTimeHistoryOrResponseSpectrumCase(lc As LoadCombination) As Boolean
         Dim res As Boolean = False

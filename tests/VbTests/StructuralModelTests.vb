@@ -215,6 +215,9 @@ Public Class StructuralModelTests
         Assert.Same(c.Materials(1), c.Elements(1).Material)
         Assert.Same(c.ElementSections(1), c.Elements(1).Section)
         Assert.Same(c.Nodes(1), c.Elements(1).startingNode)
+        ' the loads' cases are the copy's, as SyncFramesCablesAndNodesWithLoads matches them by reference
+        Assert.Same(c.AnalysisCases(0), c.Nodes(1).Loads(0).CorrespondingAnalyisCase)
+        Assert.Same(c.AnalysisCases(0), DirectCast(c.Elements(0), Frame).Loads(0).CorrespondingAnalyisCase)
         DirectCast(c.Elements(0), Frame).Loads(0).UniformLoad.load = -11
         Assert.False(c.DeepEquals(m))
         Assert.Equal(StructuralModel.StructuralModel.occuredChange.Elements, c.occuredChangeInModel)
