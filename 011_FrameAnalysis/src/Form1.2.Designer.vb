@@ -945,7 +945,7 @@ Partial Class Form1
         '
         Me.ToolStripMenuItem73.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.ToolStripMenuItem73.Name = "ToolStripMenuItem73"
-        Me.ToolStripMenuItem73.ShortcutKeys = System.Windows.Forms.Keys.S Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control
+        Me.ToolStripMenuItem73.ShortcutKeys = System.Windows.Forms.Keys.E Or System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control
         Me.ToolStripMenuItem73.Size = New System.Drawing.Size(493, 44)
         Me.ToolStripMenuItem73.Text = "Export to Text file..."
         '

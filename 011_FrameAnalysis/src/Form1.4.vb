@@ -243,6 +243,7 @@ Partial Public Class Form1
         Try
             If Not Directory.Exists(workingFolder) Then Directory.CreateDirectory(workingFolder)
             If Not Directory.Exists(SampleProjectsFolder) Then Directory.CreateDirectory(SampleProjectsFolder)
+            CopySampleProjects()
         Catch
         End Try
 
@@ -316,6 +317,7 @@ Partial Public Class Form1
         ChangesTookPlace = False
 
         FillUndoRedoList(Model.Clone(False), "")
+        EnableDisableUndoRedoButtons()
 
         ShowUserInfo("Context-sensitive help can be accessed by pressing the F1 button.")
 
