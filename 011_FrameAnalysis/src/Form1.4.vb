@@ -244,6 +244,7 @@ Partial Public Class Form1
             If Not Directory.Exists(workingFolder) Then Directory.CreateDirectory(workingFolder)
             If Not Directory.Exists(SampleProjectsFolder) Then Directory.CreateDirectory(SampleProjectsFolder)
             InstallSectionLibraries()
+            CopySampleProjects()
         Catch
         End Try
 
@@ -317,6 +318,7 @@ Partial Public Class Form1
         ChangesTookPlace = False
 
         FillUndoRedoList(Model.Clone(False), "")
+        EnableDisableUndoRedoButtons()
 
         ShowUserInfo("Context-sensitive help can be accessed by pressing the F1 button.")
 
