@@ -325,6 +325,7 @@ Partial Public Class Form1
         ' The start time must be set before the thread starts, because Analyze reads it to report
         ' the elapsed time.
         startingAnalysisTime = Date.Now
+        AnalysisComplete_before = Model.AnalysisComplete
         AnalysisThread.Start()
         AnalysisForm.Label1.Text = "Analyzing, please wait..."
         AnalysisForm.Label1.ForeColor = SystemColors.ControlText

@@ -137,7 +137,7 @@ Partial Public Class Form1
         Dim change = Model.occuredChangeInModel
         Select Case change
             Case StructuralModel.StructuralModel.occuredChange.UserViewOptions, StructuralModel.StructuralModel.occuredChange.DrawingParamsModelView,
-                 StructuralModel.StructuralModel.occuredChange.DrawingParamsResultsView, StructuralModel.StructuralModel.occuredChange.AnalysisResults
+                 StructuralModel.StructuralModel.occuredChange.DrawingParamsResultsView, StructuralModel.StructuralModel.occuredChange.AnalysisResults, StructuralModel.StructuralModel.occuredChange.UserStationsFrames
                 If hasSnapshot Then
                     UndoRedoList(UndoRedoIndex) = Model.Clone(False)
                     Exit Sub
