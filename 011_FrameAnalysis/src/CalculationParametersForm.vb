@@ -46,7 +46,7 @@ Public Class CalculationParametersForm
         DataGridView1.Columns.Add("Factor", "Factor")
         DataGridView1.Columns(0).ReadOnly = True
 
-        Dim table As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .AutoScroll = True, .Padding = New Padding(8)}
+        Dim table As New TableLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True, .ColumnCount = 2, .Padding = New Padding(8)}
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 55))
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 45))
         Dim add = Sub(caption As String, c As Control)

@@ -40,9 +40,14 @@ Public MustInherit Class ElementResultsForm
         tools.Items.AddRange({New ToolStripLabel("Results:"), ComboBox1, New ToolStripLabel("Diagram:"), ComboBox2})
         Dim status As New StatusStrip
         status.Items.Add(ToolStripStatusLabel1)
+        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
+        bottom.Controls.Add(closeButton)
+        CancelButton = closeButton
         Controls.Add(UserControl1)
         Controls.Add(DataGridView1)
         Controls.Add(tools)
+        Controls.Add(bottom)
         Controls.Add(status)
     End Sub
 

@@ -20,7 +20,12 @@ Public Class NodeResultsForm
         ShowInTaskbar = False
         MinimizeBox = False
         ClientSize = New Size(640, 220)
+        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
+        bottom.Controls.Add(closeButton)
+        CancelButton = closeButton
         Controls.Add(DataGridView1)
+        Controls.Add(bottom)
     End Sub
 
     Private Sub NodeResultsForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load

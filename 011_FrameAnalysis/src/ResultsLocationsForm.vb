@@ -65,11 +65,13 @@ Public Class ResultsLocationsForm
             Dim locations As New List(Of Double)
             For Each part In CStr(DataGridView1.Rows(i).Cells(2).Value).Split(";"c).Select(Function(p) p.Trim).Where(Function(p) p <> "")
                 Dim x As Double
-                If Not Double.TryParse(part, x) OrElse x < -0.000001 OrElse x > frames(i).Length + 0.000001 Then
+                Dim length = frames(i).Length
+                ' the length as the table writes it is the length
+                If Not Double.TryParse(part, x) OrElse x < 0 OrElse (x > length AndAlso u.ConvertToString(x, Units.ValueType.Length) <> u.ConvertToString(length, Units.ValueType.Length)) Then
                     MessageBox.Show("Frame " & frames(i).ID & ": """ & part & """ is not a location between 0 and its length.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
-                locations.Add(UnitsConverter.ConvertLength(Math.Min(Math.Max(x, 0), frames(i).Length), u.Length, Model.consistentUnits.Length))
+                locations.Add(UnitsConverter.ConvertLength(Math.Min(x, length), u.Length, Model.consistentUnits.Length))
             Next
             all.Add(locations.Distinct.OrderBy(Function(x) x).ToList)
         Next

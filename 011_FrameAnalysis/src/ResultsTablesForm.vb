@@ -21,9 +21,14 @@ Public Class ResultsTablesForm
         ShowInTaskbar = False
         MinimizeBox = False
         ClientSize = New Size(900, 520)
+        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
+        bottom.Controls.Add(closeButton)
+        CancelButton = closeButton
         Controls.Add(DataGridView1)
         Controls.Add(ListBox1)
         Controls.Add(ComboBox1)
+        Controls.Add(bottom)
     End Sub
 
     Private Sub ResultsTablesForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -289,7 +289,7 @@ Public Class AnalysisScenarios
     End Sub
 
     ' Four equal segments a frame: the frame window lists five locations; the results stay. A
-    ' location beyond a frame's end is refused.
+    ' location beyond a frame's end is refused, one that the table writes as its length is its end.
     Public Shared Sub ResultsLocations(form As Form1)
         BuildTruss(form)
         WatchAnalysisWindow()
@@ -300,10 +300,11 @@ Public Class AnalysisScenarios
                                                 f.Button1.PerformClick()
                                                 Say("still open: " & f.Visible)
                                                 f.Button3.PerformClick()
+                                                f.DataGridView1.Rows(1).Cells(2).Value = "0; 4.0004"
                                                 f.Button1.PerformClick()
                                             End Sub))
         form.ToolStripButton48.PerformClick()
-        Say("results: " & form.Model.AnalysisComplete)
+        Say("results: " & form.Model.AnalysisComplete & ", frame 2 at " & String.Join(", ", CType(form.Model.Elements(1), Frame).Stations_User_consistentUnits))
         FrameResults(form, 2, 0)
     End Sub
 

@@ -116,7 +116,7 @@ Public Class AnalysisTests
     Public Sub ResultsLocations_EqualSegmentsAreWhereTheFrameWindowReports_AndTheResultsStay()
         Dim output = Run("ResultsLocations")
         Assert.Contains("message: Frame 1: ""9"" is not a location between 0 and its length.", output)
-        Assert.Contains("results: True", output)
+        Assert.Contains("results: True, frame 2 at 0, 4", output)
         For Each x In {"0.000", "1.000", "2.000", "3.000", "4.000"}
             Assert.Contains("Frame 1 results: Load case 1: Step 1 | " & x & " | -53.33", output)
         Next
