@@ -40,14 +40,10 @@ Public MustInherit Class ElementResultsForm
         tools.Items.AddRange({New ToolStripLabel("Results:"), ComboBox1, New ToolStripLabel("Diagram:"), ComboBox2})
         Dim status As New StatusStrip
         status.Items.Add(ToolStripStatusLabel1)
-        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
-        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
-        bottom.Controls.Add(closeButton)
-        CancelButton = closeButton
         Controls.Add(UserControl1)
         Controls.Add(DataGridView1)
         Controls.Add(tools)
-        Controls.Add(bottom)
+        AddCloseButton(Me)
         Controls.Add(status)
     End Sub
 
@@ -61,11 +57,7 @@ Public MustInherit Class ElementResultsForm
         End With
         Dim cols = Headers().ToList
         cols.InsertRange(0, {"", "Location (" & u.Length_string & ")"})
-        DataGridView1.ColumnCount = cols.Count
-        For i = 0 To cols.Count - 1
-            DataGridView1.Columns(i).HeaderText = cols(i)
-            DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
-        Next
+        SetColumns(DataGridView1, cols)
         Dim c = Model.consistentUnits
         sets = ResultSets(Model, activeLoadCaseCombo, minmaxType)
         For Each s In sets

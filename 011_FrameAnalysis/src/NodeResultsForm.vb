@@ -20,12 +20,8 @@ Public Class NodeResultsForm
         ShowInTaskbar = False
         MinimizeBox = False
         ClientSize = New Size(640, 220)
-        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
-        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
-        bottom.Controls.Add(closeButton)
-        CancelButton = closeButton
         Controls.Add(DataGridView1)
-        Controls.Add(bottom)
+        AddCloseButton(Me)
     End Sub
 
     Private Sub NodeResultsForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -38,11 +34,7 @@ Public Class NodeResultsForm
         End With
         Dim headers = NodeHeaders(Model.units).Take(If(supported, 6, 3)).ToList
         headers.Insert(0, "")
-        DataGridView1.ColumnCount = headers.Count
-        For i = 0 To headers.Count - 1
-            DataGridView1.Columns(i).HeaderText = headers(i)
-            DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
-        Next
+        SetColumns(DataGridView1, headers)
         For Each s In ResultSets(Model, activeLoadCaseCombo, minmaxType)
             Dim row = Texts(Model.units, NodeValues(Model, node, s.Value), NodeKinds).Take(headers.Count - 1).ToList
             row.Insert(0, s.Key)

@@ -21,14 +21,10 @@ Public Class ResultsTablesForm
         ShowInTaskbar = False
         MinimizeBox = False
         ClientSize = New Size(900, 520)
-        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
-        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
-        bottom.Controls.Add(closeButton)
-        CancelButton = closeButton
         Controls.Add(DataGridView1)
         Controls.Add(ListBox1)
         Controls.Add(ComboBox1)
-        Controls.Add(bottom)
+        AddCloseButton(Me)
     End Sub
 
     Private Sub ResultsTablesForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -51,11 +47,7 @@ Public Class ResultsTablesForm
             Case Else : headers.AddRange({"Frame", "Location (" & u.Length_string & ")"}) : headers.AddRange(FrameHeaders(u))
         End Select
         DataGridView1.Rows.Clear()
-        DataGridView1.ColumnCount = headers.Count
-        For i = 0 To headers.Count - 1
-            DataGridView1.Columns(i).HeaderText = headers(i)
-            DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
-        Next
+        SetColumns(DataGridView1, headers)
         For Each name As String In ListBox1.SelectedItems
             For Each s In ResultSets(Model, name, ResultsCaseorCombo.MinMax_Type.showMinAndMax)
                 Dim first = {name, s.Key}

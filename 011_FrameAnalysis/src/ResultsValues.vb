@@ -133,4 +133,26 @@ Friend Module ResultsValues
     Friend ReadOnly FrameKinds As Units.ValueType() = {Units.ValueType.Force, Units.ValueType.Force, Units.ValueType.Moment,
                                                        Units.ValueType.Displacement, Units.ValueType.Displacement, Units.ValueType.Rotation}
 
+    ''' <summary>
+    ''' The columns of a results table, in the order given, not sortable.
+    ''' </summary>
+    Friend Sub SetColumns(grid As DataGridView, headers As IList(Of String))
+        grid.ColumnCount = headers.Count
+        For i = 0 To headers.Count - 1
+            grid.Columns(i).HeaderText = headers(i)
+            grid.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A Close button at the bottom of a results window, also its Esc.
+    ''' </summary>
+    Friend Sub AddCloseButton(form As Form)
+        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim bottom As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
+        bottom.Controls.Add(closeButton)
+        form.CancelButton = closeButton
+        form.Controls.Add(bottom)
+    End Sub
+
 End Module

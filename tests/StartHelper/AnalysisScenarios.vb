@@ -112,21 +112,13 @@ Public Class AnalysisScenarios
         Next
     End Sub
 
-    ' Opens the results window of the node at (x, y) or of the member through it, writes its table
-    ' and closes it.
-    Private Shared Sub NodeResults(form As Form1, x As Double, y As Double)
-        Answer(Of NodeResultsForm)(Sub(f)
-                                       SayRows(f.Text, f.DataGridView1)
-                                       f.Close()
-                                   End Sub)
-        RightClick(form, x, y)
-    End Sub
-
-    Private Shared Sub FrameResults(form As Form1, x As Double, y As Double)
-        Answer(Of FrameResultsForm)(Sub(f)
-                                        SayRows(f.Text, f.DataGridView1)
-                                        f.Close()
-                                    End Sub)
+    ' Opens by right click the results window of the node at (x, y) (T NodeResultsForm) or of the
+    ' member through it (FrameResultsForm), writes its table and closes it.
+    Private Shared Sub ResultsWindow(Of T As Form)(form As Form1, x As Double, y As Double)
+        Answer(Of T)(Sub(f)
+                         SayRows(f.Text, f.Controls.OfType(Of DataGridView).First)
+                         f.Close()
+                     End Sub)
         RightClick(form, x, y)
     End Sub
 
@@ -146,12 +138,12 @@ Public Class AnalysisScenarios
         Say("results tab: " & (form.TabControl2.SelectedTab Is form.TabPage4) & ", showing " & CStr(form.ToolStripComboBox6.SelectedItem))
         form.ToolStripButton106.PerformClick()
         Say("reactions shown: " & form.UserControl12.DrawingParams.showReactions)
-        NodeResults(form, 0, 0)
-        NodeResults(form, 0, 3)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 0)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 3)
         form.ToolStripButton104.PerformClick()
         Say("axial force diagram shown: " & form.UserControl12.DrawingParams.showAxialForceDiagram)
         SayAxialForceDiagram(form)
-        FrameResults(form, 2, 1.5)
+        ResultsWindow(Of FrameResultsForm)(form, 2, 1.5)
         form.ToolStripButton37.PerformClick()
         Say("values on the diagrams: " & form.UserControl12.DrawingParams.showValuesElementResultDiagrams)
     End Sub
@@ -171,8 +163,8 @@ Public Class AnalysisScenarios
         Say("step: " & form.NumericUpDown1.Value & ", step panel: " & form.TableLayoutPanel19.Visible)
         form.ToolStripButton104.PerformClick()
         SayAxialForceDiagram(form)
-        NodeResults(form, 0, 3)
-        FrameResults(form, 2, 1.5)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 3)
+        ResultsWindow(Of FrameResultsForm)(form, 2, 1.5)
     End Sub
 
     ' Load case 2: 15 kN to the right at E; "Combination 1" = 1.35 Load case 1 + 1.5 Load case 2;
@@ -192,8 +184,8 @@ Public Class AnalysisScenarios
         form.ToolStripComboBox6.SelectedItem = "Combination 1"
         form.ToolStripButton104.PerformClick()
         SayAxialForceDiagram(form)
-        NodeResults(form, 0, 0)
-        NodeResults(form, 0, 3)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 0)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 3)
         Answer(Of ResultsTablesForm)(Sub(f)
                                          f.ListBox1.ClearSelected()
                                          f.ListBox1.SelectedItem = "Combination 1"
@@ -206,7 +198,7 @@ Public Class AnalysisScenarios
         form.ToolStripComboBox6.SelectedItem = "Envelope"
         Say("min/max menu: " & form.ToolStripDropDownButton3.Visible)
         form.ShowMinimumValuesToolStripMenuItem.Checked = True
-        NodeResults(form, 0, 3)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 3)
     End Sub
 
     Public Shared Sub DeleteResultsAndRunAgain(form As Form1)
@@ -219,7 +211,7 @@ Public Class AnalysisScenarios
             ", results tables " & form.ToolStripMenuItem11.Enabled & ", delete item " & form.ToolStripMenuItem72.Visible)
         Press(form, Keys.F5)
         Say("after the new run: results tab " & form.TabControl2.TabPages.Contains(form.TabPage4) & ", results tables " & form.ToolStripMenuItem11.Enabled)
-        NodeResults(form, 0, 3)
+        ResultsWindow(Of NodeResultsForm)(form, 0, 3)
     End Sub
 
     Public Shared Sub CancelRun(form As Form1)
@@ -305,7 +297,7 @@ Public Class AnalysisScenarios
                                             End Sub))
         form.ToolStripButton48.PerformClick()
         Say("results: " & form.Model.AnalysisComplete & ", frame 2 at " & String.Join(", ", CType(form.Model.Elements(1), Frame).Stations_User_consistentUnits))
-        FrameResults(form, 2, 0)
+        ResultsWindow(Of FrameResultsForm)(form, 2, 0)
     End Sub
 
 End Class
