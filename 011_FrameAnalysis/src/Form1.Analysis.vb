@@ -75,7 +75,12 @@ Partial Public Class Form1
         ShowUserInfo("Analysis cancelled.")
     End Sub
 
+    ''' <summary>
+    ''' Delete Analysis results (Ctrl+U, which reaches it also while it is hidden): back to the model
+    ''' view with the results commands disabled.
+    ''' </summary>
     Private Sub ToolStripMenuItem72_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem72.Click
+        If Not Model.AnalysisComplete Then Exit Sub
         Model.AnalysisComplete = False
         TabControl2.SelectedIndex = 0
         TabControl2.TabPages.Remove(TabPage4)
