@@ -16,15 +16,23 @@ static class LicenseServer
         Console.WriteLine("Licence server stand-in on 127.0.0.1:" + port + ", refusing every request.");
         while (true)
         {
-            using (var socket = listener.AcceptSocket())
+            // A client that goes away before its answer is sent costs only its own request.
+            try
             {
-                var request = new StringBuilder();
-                var buffer = new byte[1024];
-                int n;
-                while (!request.ToString().EndsWith("<theend>") && (n = socket.Receive(buffer)) > 0)
-                    request.Append(Encoding.ASCII.GetString(buffer, 0, n));
-                Console.WriteLine("Refused: " + request.ToString().Replace("<theend>", ""));
-                socket.Send(Encoding.ASCII.GetBytes("refused"));
+                using (var socket = listener.AcceptSocket())
+                {
+                    var request = new StringBuilder();
+                    var buffer = new byte[1024];
+                    int n;
+                    while (!request.ToString().EndsWith("<theend>") && (n = socket.Receive(buffer)) > 0)
+                        request.Append(Encoding.ASCII.GetString(buffer, 0, n));
+                    Console.WriteLine("Refused: " + request.ToString().Replace("<theend>", ""));
+                    socket.Send(Encoding.ASCII.GetBytes("refused"));
+                }
+            }
+            catch (SocketException e)
+            {
+                Console.WriteLine("Request not answered: " + e.Message);
             }
         }
     }

@@ -22,33 +22,41 @@ static class WebEndpoints
         Console.WriteLine("Web endpoints stand-in on " + prefix + ", files from " + folder);
         while (true)
         {
-            var context = listener.GetContext();
-            string path = context.Request.Url.AbsolutePath.TrimStart('/');
-            string body = new StreamReader(context.Request.InputStream).ReadToEnd();
-            Console.WriteLine(context.Request.HttpMethod + " /" + path + " " + body);
-            byte[] reply;
-            if (path == "global_licenses/check")
-                reply = Encoding.UTF8.GetBytes("refused");
-            else if (path == "global_licenses/clean_unused_global_licenses.php")
-                reply = Encoding.UTF8.GetBytes("ok");
-            else if (path == "usage/report")
+            // A client that goes away before its answer is written costs only its own request.
+            try
             {
-                File.AppendAllText(Path.Combine(folder, "usage.log"), DateTime.Now.ToString("s") + " " + body + Environment.NewLine);
-                reply = Encoding.UTF8.GetBytes("ok");
-            }
-            else
-            {
-                string file = Path.GetFullPath(Path.Combine(folder, path));
-                if (file.StartsWith(folder) && File.Exists(file))
-                    reply = File.ReadAllBytes(file);
+                var context = listener.GetContext();
+                string path = context.Request.Url.AbsolutePath.TrimStart('/');
+                string body = new StreamReader(context.Request.InputStream).ReadToEnd();
+                Console.WriteLine(context.Request.HttpMethod + " /" + path + " " + body);
+                byte[] reply;
+                if (path == "global_licenses/check")
+                    reply = Encoding.UTF8.GetBytes("refused");
+                else if (path == "global_licenses/clean_unused_global_licenses.php")
+                    reply = Encoding.UTF8.GetBytes("ok");
+                else if (path == "usage/report")
+                {
+                    File.AppendAllText(Path.Combine(folder, "usage.log"), DateTime.Now.ToString("s") + " " + body + Environment.NewLine);
+                    reply = Encoding.UTF8.GetBytes("ok");
+                }
                 else
                 {
-                    context.Response.StatusCode = 404;
-                    reply = new byte[0];
+                    string file = Path.GetFullPath(Path.Combine(folder, path));
+                    if (file.StartsWith(folder) && File.Exists(file))
+                        reply = File.ReadAllBytes(file);
+                    else
+                    {
+                        context.Response.StatusCode = 404;
+                        reply = new byte[0];
+                    }
                 }
+                context.Response.OutputStream.Write(reply, 0, reply.Length);
+                context.Response.Close();
             }
-            context.Response.OutputStream.Write(reply, 0, reply.Length);
-            context.Response.Close();
+            catch (Exception e) when (e is IOException || e is HttpListenerException)
+            {
+                Console.WriteLine("Request not answered: " + e.Message);
+            }
         }
     }
 }

@@ -29,6 +29,12 @@ Public Class HelpTests
         Return p
     End Function
 
+    ' Stops a stand-in with the system's kill: Mono's Process.Kill can take a stand-in for
+    ' already ended once other child processes of the test have ended.
+    Private Shared Sub StopStandIn(p As Process)
+        Process.Start("kill", p.Id.ToString).WaitForExit()
+    End Sub
+
     ' Runs a scenario against the web stand-in serving a new folder; returns what the scenario
     ' wrote and what the stand-in logged.
     Private Shared Function RunWithWeb(scenario As String) As (output As String, log As String)
@@ -36,16 +42,16 @@ Public Class HelpTests
         Directory.CreateDirectory(Path.Combine(folder, "Downloads"))
         Dim address = "http://127.0.0.1:" & FreePort() & "/"
         Dim web = StartStandIn("WebEndpoints", address & " """ & folder & """")
+        Dim output As String
         Try
             Environment.SetEnvironmentVariable("HELP_WEB_ADDRESS", address)
             Environment.SetEnvironmentVariable("HELP_WEB_FOLDER", folder)
-            Dim output = RunScenario(scenario)
-            web.Kill()
-            Return (output, web.StandardOutput.ReadToEnd())
+            output = RunScenario(scenario)
         Finally
-            If Not web.HasExited Then web.Kill()
+            StopStandIn(web)
             Directory.Delete(folder, True)
         End Try
+        Return (output, web.StandardOutput.ReadToEnd())
     End Function
 
     <Fact>
@@ -67,19 +73,19 @@ Public Class HelpTests
     Public Sub NetworkLicence_RefusedByTheServer_DemoModeAndNoAnalysis_BackToStandalone()
         Dim port = FreePort()
         Dim server = StartStandIn("LicenseServer", port.ToString)
+        Dim output As String
         Try
             Environment.SetEnvironmentVariable("HELP_LICENSE_PORT", port.ToString)
-            Dim output = RunScenario("HelpScenarios.NetworkLicence")
-            Dim refusal = "message: No network license is available from the license server at 127.0.0.1:" & port & "."
-            Assert.Equal(2, Regex.Matches(output, Regex.Escape(refusal)).Count)
-            Assert.Contains("licence: type Network, ok False, activate shown False, remove shown False", output)
-            Assert.Contains("analysis complete: False", output)
-            Assert.Contains("licence: type Standalone, ok False, activate shown True, remove shown False", output)
-            server.Kill()
-            Assert.Equal(2, Regex.Matches(server.StandardOutput.ReadToEnd(), "Refused: 2DFrame-oldPort").Count)
+            output = RunScenario("HelpScenarios.NetworkLicence")
         Finally
-            If Not server.HasExited Then server.Kill()
+            StopStandIn(server)
         End Try
+        Dim refusal = "message: No network license is available from the license server at 127.0.0.1:" & port & "."
+        Assert.Equal(2, Regex.Matches(output, Regex.Escape(refusal)).Count)
+        Assert.Contains("licence: type Network, ok False, activate shown False, remove shown False", output)
+        Assert.Contains("analysis complete: False", output)
+        Assert.Contains("licence: type Standalone, ok False, activate shown True, remove shown False", output)
+        Assert.Equal(2, Regex.Matches(server.StandardOutput.ReadToEnd(), "Refused: 2DFrame-oldPort").Count)
     End Sub
 
     <Fact>
