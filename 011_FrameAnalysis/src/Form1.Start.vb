@@ -142,7 +142,7 @@ Partial Public Class Form1
                     UndoRedoList(UndoRedoIndex) = Model.Clone(False)
                     Exit Sub
                 End If
-            Case StructuralModel.StructuralModel.occuredChange.DimensionLines, StructuralModel.StructuralModel.occuredChange.Labels, StructuralModel.StructuralModel.occuredChange.ProjectInfo
+            Case StructuralModel.StructuralModel.occuredChange.DimensionLines, StructuralModel.StructuralModel.occuredChange.Labels, StructuralModel.StructuralModel.occuredChange.ProjectInfo, StructuralModel.StructuralModel.occuredChange.Units
             Case Else
                 If Model.AnalysisComplete Then
                     Model.AnalysisComplete = False
