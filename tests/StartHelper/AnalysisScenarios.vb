@@ -69,7 +69,7 @@ Public Class AnalysisScenarios
     ' Watches the analysis window for the rest of the scenario (it is one window that every run
     ' shows again): once a run has ended, writes what it says and closes it; with cancelNextRun,
     ' cancels the run as soon as it shows progress; with tickAutoHide, ticks its box first.
-    Private Shared Sub WatchAnalysisWindow()
+    Friend Shared Sub WatchAnalysisWindow()
         Dim t As New Timer With {.Interval = 20}
         AddHandler t.Tick,
             Sub()
@@ -114,7 +114,7 @@ Public Class AnalysisScenarios
 
     ' Opens by right click the results window of the node at (x, y) (T NodeResultsForm) or of the
     ' member through it (FrameResultsForm), writes its table and closes it.
-    Private Shared Sub ResultsWindow(Of T As Form)(form As Form1, x As Double, y As Double)
+    Friend Shared Sub ResultsWindow(Of T As Form)(form As Form1, x As Double, y As Double)
         Answer(Of T)(Sub(f)
                          SayRows(f.Text, f.Controls.OfType(Of DataGridView).First)
                          f.Close()

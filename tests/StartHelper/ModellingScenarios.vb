@@ -21,7 +21,7 @@ Public Class ModellingScenarios
     End Function
 
     ''' <summary>The mouse moved to a world point and its left button clicked there.</summary>
-    Private Shared Sub ClickAt(form As Form1, x As Double, y As Double, Optional clicks As Integer = 1)
+    Friend Shared Sub ClickAt(form As Form1, x As Double, y As Double, Optional clicks As Integer = 1)
         Dim p = Pixel(form, x, y)
         Mouse(form.UserControl11, "OnMouseMove", p, MouseButtons.None, 0)
         Mouse(form.UserControl11, "OnMouseDown", p, MouseButtons.Left, clicks)
@@ -30,7 +30,7 @@ Public Class ModellingScenarios
     End Sub
 
     ''' <summary>Types into the prompt the canvas shows for a load or a label's text.</summary>
-    Private Shared Sub Prompt(text As String)
+    Friend Shared Sub Prompt(text As String)
         Dim f = Application.OpenForms.OfType(Of DrawControl.Form1)().First(Function(x) x.Visible)
         f.Controls.Find("TextBox1", True)(0).Text = text
     End Sub
@@ -44,7 +44,7 @@ Public Class ModellingScenarios
                                                                "/" & e.Material.Name & "/" & e.Section.Name & If(e.Selected, "*", "")))
     End Function
 
-    Private Shared Sub DrawFrames(form As Form1, ParamArray coordinates() As Double)
+    Friend Shared Sub DrawFrames(form As Form1, ParamArray coordinates() As Double)
         If Not form.UserControl11.Flags.bAddingFramePinnedPinned Then form.PinnedPinnedToolStripMenuItem.PerformClick()
         For i = 0 To coordinates.Length - 1 Step 4
             ClickAt(form, coordinates(i), coordinates(i + 1))
