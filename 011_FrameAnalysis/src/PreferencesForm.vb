@@ -6,7 +6,7 @@ Public Class PreferencesForm
     Inherits DataDialog
 
     Public ReadOnly Options As CommonClasses.UserViewOptions
-    Friend ReadOnly Grid As New PropertyGrid With {.Size = New Size(460, 560)}
+    Friend ReadOnly Grid As New PropertyGrid With {.Size = New Size(540, 600)}
 
     Public Sub New(options As CommonClasses.UserViewOptions)
         Text = "Preferences"

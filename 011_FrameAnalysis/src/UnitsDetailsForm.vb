@@ -2,7 +2,7 @@ Imports CommonClasses
 
 ''' <summary>
 ''' What the units are (the status bar's units menu, Details...): the units of each kind of value,
-''' to read only.
+''' as text.
 ''' </summary>
 Public Class UnitsDetailsForm
     Inherits UnitsForm
@@ -11,7 +11,9 @@ Public Class UnitsDetailsForm
         MyBase.New(units)
         Text = "Units details"
         For Each box In Boxes.Values
-            box.Enabled = False
+            Dim cell = Table.GetCellPosition(box)
+            Table.Controls.Remove(box)
+            Table.Controls.Add(New Label With {.Text = box.Text, .AutoSize = True, .Anchor = AnchorStyles.Left}, cell.Column, cell.Row)
         Next
         CancelButton1.Visible = False
     End Sub

@@ -43,6 +43,9 @@ Public Class SettingsScenarios
         Answer(Of ReportCreator.reportSettingsForm)(Sub(f)
                                                         Dim find = Function(name As String) f.Controls.Find(name, True)(0)
                                                         Say("settings: " & find("Label1").Text)
+                                                        ' F1: the form's help topic (the help file is not shipped)
+                                                        GetType(Control).GetMethod("OnHelpRequested", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New HelpEventArgs(Point.Empty)})
+                                                        Say("help asked, still open: " & f.Visible)
                                                         CType(find("CheckBox1"), CheckBox).Checked = False ' Materials
                                                         CType(find("CheckBox2"), CheckBox).Checked = False ' Cross sections
                                                         CType(find("Button1"), Button).PerformClick() ' OK
@@ -96,7 +99,10 @@ Public Class SettingsScenarios
         SayUnits(form)
         Say("moment unit: " & form.Model.units.Moment_string)
         Answer(Of UnitsDetailsForm)(Sub(f)
-                                        Say("details: force " & f.Boxes("Force").Text & ", length " & f.Boxes("Length").Text & ", enabled " & f.Boxes("Force").Enabled)
+                                        Dim table = f.Controls.OfType(Of TableLayoutPanel).Single
+                                        For row = 0 To 1
+                                            Say("details: " & table.GetControlFromPosition(0, row).Text & " " & table.GetControlFromPosition(1, row).Text)
+                                        Next
                                         f.OKButton.PerformClick()
                                     End Sub)
         form.DetailsToolStripMenuItem.PerformClick()

@@ -12,6 +12,7 @@ Public Class SettingsTests
         Dim output = Run("ReportWithSectionsOff")
         Assert.Contains("analysed: True", output)
         Assert.Contains("settings: 2 of 2 load cases/combinations selected", output)
+        Assert.Contains("help asked, still open: True", output)
         Assert.Contains("message: The export options are disabled in demo version.", output)
         ' no Material and no ElementSection table
         Assert.Contains("tables: OtherData, Units, ProjectInformation, Node, FrameElement, LinearStatic_case, NonLinearStatic_case, ResponseSpectrum_case, " &
@@ -42,7 +43,7 @@ Public Class SettingsTests
         Assert.Contains("Units: Custom / Custom / grid 1 m", output)
         Assert.Contains("loaded node: x= 2.000 m, y= 2.000 m, Py -10000.000 N", output)
         Assert.Contains("moment unit: kNm", output)
-        Assert.Contains("details: force N, length m, enabled False", output)
+        Assert.Contains("details: Force N" & vbLf & "details: Length m", output)
     End Sub
 
     <Fact>
