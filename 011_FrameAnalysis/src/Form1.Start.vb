@@ -114,6 +114,13 @@ Partial Public Class Form1
         If Not Model.AnalysisComplete Then
             TabControl2.TabPages.Remove(TabPage4)
             ToolStripMenuItem72.Visible = False
+        ElseIf Not TabControl2.TabPages.Contains(TabPage4) Then
+            ' A model opened with its results (or an undo back to them) shows them again.
+            TabControl2.TabPages.Add(TabPage4)
+            ToolStripMenuItem72.Visible = True
+            Fill_AnalysisCasesAndCombos()
+            ToolStripComboBox6.Enabled = True
+            SetResultsObject()
         End If
         Set_ButtonsVisibility()
     End Sub

@@ -26,6 +26,7 @@ Partial Public Class Form1
         Model = m
         ActionsAfterLoadingModel()
         Model.SyncFramesCablesAndNodesWithLoads()
+        SendUnitsTypeToControls()
         ChangesTookPlace = True
         EnableDisableUndoRedoButtons()
         UserControl11.Refresh()

@@ -93,6 +93,26 @@ Public Class FileScenarios
         Say("model: " & Describe(form.Model))
     End Sub
 
+    ''' <summary>
+    ''' The truss, its roller made a hinge, analysed (Run Analysis), saved, a new model, then the saved project opened: its
+    ''' results are shown again.
+    ''' </summary>
+    Public Shared Sub AnalyseSaveAndOpen(form As Form1)
+        MakeTruss(form)
+        form.Model.Nodes.Find(Function(n) n.x = 4 AndAlso n.y = 0).Supports.supportTx = True ' a three-hinged arch
+        AnalysisScenarios.WatchAnalysisWindow()
+        form.RunAnalysisToolStripMenuItem.PerformClick()
+        Dim file = Path.Combine(ProjectsFolder(form), "analysed.2df")
+        AnswerFileDialog(form.SaveFileDialog1, file)
+        form.SaveToolStripMenuItem.PerformClick()
+        form.NewToolStripMenuItem.PerformClick()
+        Say("new: results tab " & form.TabControl2.TabPages.Contains(form.TabPage4))
+        AnswerFileDialog(form.OpenFileDialog1, file)
+        form.OpenToolStripMenuItem.PerformClick()
+        Say("opened: results tab " & form.TabControl2.TabPages.Contains(form.TabPage4) & ", delete results shown " & form.ToolStripMenuItem72.Available &
+            ", cases " & String.Join("|", form.ToolStripComboBox6.Items.Cast(Of String)) & ", analysed " & form.Model.AnalysisComplete)
+    End Sub
+
     ''' <summary>Opens the project that the Recent Projects menu lists first.</summary>
     Public Shared Sub OpenRecent(form As Form1)
         Dim items = form.RecentProjectsToolStripMenuItem.DropDownItems

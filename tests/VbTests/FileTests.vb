@@ -27,6 +27,13 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub AnalysedProject_SavedAndOpened_ShowsItsResultsAgain()
+        Dim output = ProgramHost.RunScenario("FileScenarios.AnalyseSaveAndOpen")
+        Assert.Contains("new: results tab False", output)
+        Assert.Contains("opened: results tab True, delete results shown True, cases Load case 1|Self weight, analysed True", output)
+    End Sub
+
+    <Fact>
     Public Sub OpenRecentProject_OpensTheSavedProject()
         Dim output = AfterSaving("FileScenarios.OpenRecent")
         Assert.Matches("recent: Untitled, \[.*/projects/truss\.2df\]" & vbLf, output.Replace(vbCr, ""))
