@@ -272,8 +272,8 @@ Partial Public Class Form1
     End Function
 
     Private Function CheckThatNetworkLicenseStatusIsOK() As Boolean
-        client.hostIPaddress = My.Settings.LicenseServerHost
-        client.port_to_use = My.Settings.LicenseServerPort
+        client.hostIPaddress = GetSetting("2D Frame Analysis", "License", "ServerHost", My.Settings.LicenseServerHost)
+        client.port_to_use = CInt(GetSetting("2D Frame Analysis", "License", "ServerPort", CStr(My.Settings.LicenseServerPort)))
         Dim mode As String = ""
         If client.GetLicenseStatus(mode) = 1 Then Return True
         MessageBox.Show("No network license is available from the license server at " & client.hostIPaddress & ":" & client.port_to_use & ".",

@@ -1,6 +1,7 @@
 ''' <summary>
-''' Local Network license settings: the host and port of the network licence server, kept as the
-''' program's LicenseServerHost and LicenseServerPort settings when OK closes the dialog.
+''' Local Network license settings: the host and port of the network licence server, kept under
+''' License/ServerHost and License/ServerPort when OK closes the dialog (the program's
+''' LicenseServerHost and LicenseServerPort settings are their defaults).
 ''' </summary>
 Public Class NetworkLicenseSettingsForm
     Inherits Form
@@ -23,15 +24,14 @@ Public Class NetworkLicenseSettingsForm
         Controls.AddRange({Label1, TextBox1, Label2, NumericUpDown1, Button1, Button2})
         AcceptButton = Button1
         CancelButton = Button2
-        TextBox1.Text = My.Settings.LicenseServerHost
-        NumericUpDown1.Value = My.Settings.LicenseServerPort
+        TextBox1.Text = GetSetting("2D Frame Analysis", "License", "ServerHost", My.Settings.LicenseServerHost)
+        NumericUpDown1.Value = CInt(GetSetting("2D Frame Analysis", "License", "ServerPort", CStr(My.Settings.LicenseServerPort)))
     End Sub
 
     Private Sub NetworkLicenseSettingsForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If DialogResult = DialogResult.OK Then
-            My.Settings.LicenseServerHost = TextBox1.Text.Trim
-            My.Settings.LicenseServerPort = CInt(NumericUpDown1.Value)
-            My.Settings.Save()
+            SaveSetting("2D Frame Analysis", "License", "ServerHost", TextBox1.Text.Trim)
+            SaveSetting("2D Frame Analysis", "License", "ServerPort", CStr(NumericUpDown1.Value))
         End If
     End Sub
 End Class

@@ -53,10 +53,19 @@ Public Class HelpScenarios
         form.NetworkToolStripMenuItem.PerformClick()
         SayLicence(form)
         AnswerMessage("OK")
-        GetType(Form1).GetMethod("Calculate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, Nothing)
+        form.RunAnalysisToolStripMenuItem.PerformClick()
         Say("analysis complete: " & form.Model.AnalysisComplete)
         form.StandaloneToolStripMenuItem.PerformClick()
         SayLicence(form)
+    End Sub
+
+    ''' <summary>What the Local Network license settings dialog holds at the next start.</summary>
+    Public Shared Sub NetworkLicenceSettingsKept(form As Form1)
+        Answer(Of NetworkLicenseSettingsForm)(Sub(f)
+                                                  Say("licence server: " & f.TextBox1.Text & ":" & f.NumericUpDown1.Value)
+                                                  f.DialogResult = DialogResult.Cancel
+                                              End Sub)
+        form.NetworkLicenseSettingsToolStripMenuItem.PerformClick()
     End Sub
 
     ''' <summary>A customer ID, then Network (global) against the web stand-in.</summary>

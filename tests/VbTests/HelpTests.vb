@@ -74,11 +74,14 @@ Public Class HelpTests
         Dim port = FreePort()
         Dim server = StartStandIn("LicenseServer", port.ToString)
         Dim output As String
+        Dim home = NewHome()
         Try
             Environment.SetEnvironmentVariable("HELP_LICENSE_PORT", port.ToString)
-            output = RunScenario("HelpScenarios.NetworkLicence")
+            output = RunScenario("HelpScenarios.NetworkLicence", home)
+            Assert.Contains("licence server: 127.0.0.1:" & port, RunScenario("HelpScenarios.NetworkLicenceSettingsKept", home))
         Finally
             StopStandIn(server)
+            Directory.Delete(home, True)
         End Try
         Dim refusal = "message: No network license is available from the license server at 127.0.0.1:" & port & "."
         Assert.Equal(2, Regex.Matches(output, Regex.Escape(refusal)).Count)
