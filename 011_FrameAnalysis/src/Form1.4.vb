@@ -158,6 +158,8 @@ Partial Public Class Form1
 
         ToolStripButton2.Image = GfhToolStripMenuItem.Image.Clone
         ToolStripButton2.ToolTipText = GfhToolStripMenuItem.ToolTipText
+        RemoveHandler ToolStripButton2.Click, AddressOf ToolStripButton2_Click
+        AddHandler ToolStripButton2.Click, AddressOf GfhToolStripMenuItem_Click
 
         SplitContainer1.SplitterDistance = 360
         SplitContainer1.Panel2MinSize = 260

@@ -45,7 +45,7 @@ Public Class ModellingScenarios
     End Function
 
     Friend Shared Sub DrawFrames(form As Form1, ParamArray coordinates() As Double)
-        If Not form.UserControl11.Flags.bAddingFramePinnedPinned Then form.PinnedPinnedToolStripMenuItem.PerformClick()
+        If Not form.UserControl11.Flags.bAddingFramePinnedPinned Then form.ToolStripButton2.PerformClick()
         For i = 0 To coordinates.Length - 1 Step 4
             ClickAt(form, coordinates(i), coordinates(i + 1))
             ClickAt(form, coordinates(i + 2), coordinates(i + 3))
