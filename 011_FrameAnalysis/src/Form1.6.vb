@@ -204,6 +204,7 @@ Partial Public Class Form1
                 modificationIndex = modificationIndex + 1
             Next
             FillResponseSpectrumFunctions()
+            PossibleModelChange()
             ' The saved scroll row is only restored when rows remain in the grid.
             If DataGridView5.Rows.Count > 0 Then
                 DataGridView5.FirstDisplayedScrollingRowIndex = firstRowDisplayed

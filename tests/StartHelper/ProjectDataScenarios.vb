@@ -250,6 +250,13 @@ Public Class ProjectDataScenarios
         AnswerMessage("Yes")
         form.Button18.PerformClick()
         Say("left: " & Rows(form.DataGridView4))
+        ' Delete the spectrum, then undo that step alone.
+        SelectRow(form.DataGridView5, "RS1")
+        AnswerMessage("Yes")
+        form.Button21.PerformClick()
+        Say("spectra after delete: " & form.Model.ResponseSpectrumFunctions.Count)
+        form.UndoToolStripMenuItem.PerformClick()
+        Say("after undo: time histories " & form.Model.TimeHistoryFunctions.Count & ", spectra " & form.Model.ResponseSpectrumFunctions.Count)
     End Sub
 
 End Class

@@ -52,6 +52,8 @@ Public Class ProjectDataTests
         Assert.Contains("sine chart: 65 points, (0;0) (0.3125;1.148) (0.625;2.121) (0.9375;2.772) (1.25;3)", output)
         Assert.Contains("user-defined chart: 5 points, (0;0) (1;2) (2;0) (3;-1) (4;0)", output)
         Assert.Contains("spectrum chart: 4 points", output)
+        Assert.Contains("spectra after delete: 0", output)
+        Assert.Contains("after undo: time histories 1, spectra 1", output)
         Assert.Contains("time history: TH1=Sine, with Amplitude=3.00m/s2, Period=5.00s, number of cycles=4, number of steps per cycle=16|TH2=User defined, with 5 steps", output)
         Assert.Contains("spectrum: RS1=T1= 0.20 sec, T2= 0.40 sec, max. Acceleration= 2.40m/s2, points (0;0.96) (0.2;2.4) (0.4;2.4) (1;0.2)", output)
         Assert.Contains("sine peak: 4", output)
