@@ -112,6 +112,7 @@ Partial Public Class Form1
         Dim loadCase = CStr(ToolStripComboBox3.SelectedItem)
         UserControl11.CurrentLoadCase = Model.AnalysisCases.Find(Function(c) c.Name = loadCase)
         If Not Model.AnalysisComplete Then
+            TabControl2.SelectedIndex = 0
             TabControl2.TabPages.Remove(TabPage4)
             ToolStripMenuItem72.Visible = False
         ElseIf Not TabControl2.TabPages.Contains(TabPage4) Then
