@@ -261,7 +261,11 @@ Partial Public Class Form1
         If GetActiveControl Is Nothing Then Exit Sub
         SaveFileDialog1.FileName = ""
         Dim fileName = AskFileToSave("JPEG (*.jpg)|*.jpg|Bitmap (*.bmp)|*.bmp|GIF (*.gif)|*.gif")
-        If fileName <> "" Then GetActiveControl.CreateSnapShot(fileName, True, SaveFileDialog1.FilterIndex)
+        If fileName = "" Then Exit Sub
+        GetActiveControl.CreateSnapShot(fileName, True, SaveFileDialog1.FilterIndex)
+        ' The capture gives the canvas a restored copy of its parameters: the model takes it again.
+        Model.DrawingParamsModelView = UserControl11.DrawingParams
+        Model.DrawingParamsResultsView = UserControl12.DrawingParams
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
