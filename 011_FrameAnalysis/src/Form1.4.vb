@@ -46,22 +46,6 @@ Partial Public Class Form1
 
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim UserViewOptionsStream As New FileStream(UserViewOptionsFileName, FileMode.OpenOrCreate)
-        Dim RecentProjectsStream As New FileStream(RecentProjectsFileName, FileMode.OpenOrCreate)
-        Dim UnitsStream As New FileStream(UnitsFileName, FileMode.OpenOrCreate)
-        Dim formatter As New BinaryFormatter
-        Try
-            formatter.Serialize(UserViewOptionsStream, Model.UserViewOptions)
-            formatter = New BinaryFormatter
-            formatter.Serialize(RecentProjectsStream, TenRecentProjects)
-            formatter = New BinaryFormatter
-            formatter.Serialize(UnitsStream, Model.units)
-        Catch
-        Finally
-            UserViewOptionsStream.Close()
-            RecentProjectsStream.Close()
-            UnitsStream.Close()
-        End Try
         If ChangesTookPlace Then
             If currentFileName <> "" Then ' then use save changes message without option of saving to new file
                 Dim res = MessageBox.Show("Do you want to save changes?", "Save changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
@@ -85,6 +69,24 @@ Partial Public Class Form1
         If LicenseType = License_Type.GlobalNetwork Then
             ClearGlobalNetworkLicenseData()
         End If
+        ' The settings files are written once the closing goes on, after a save has added its project to the recent ones.
+        If e.Cancel Then Exit Sub
+        Dim UserViewOptionsStream As New FileStream(UserViewOptionsFileName, FileMode.OpenOrCreate)
+        Dim RecentProjectsStream As New FileStream(RecentProjectsFileName, FileMode.OpenOrCreate)
+        Dim UnitsStream As New FileStream(UnitsFileName, FileMode.OpenOrCreate)
+        Dim formatter As New BinaryFormatter
+        Try
+            formatter.Serialize(UserViewOptionsStream, Model.UserViewOptions)
+            formatter = New BinaryFormatter
+            formatter.Serialize(RecentProjectsStream, TenRecentProjects)
+            formatter = New BinaryFormatter
+            formatter.Serialize(UnitsStream, Model.units)
+        Catch
+        Finally
+            UserViewOptionsStream.Close()
+            RecentProjectsStream.Close()
+            UnitsStream.Close()
+        End Try
 
 
     End Sub

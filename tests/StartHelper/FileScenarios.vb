@@ -73,16 +73,15 @@ Public Class FileScenarios
         Return folder
     End Function
 
-    ''' <summary>Makes the truss and saves it with Save (Ctrl+S), which asks for a new file; then Exit.</summary>
+    ''' <summary>Makes the truss, then Exit: its save prompt answered Yes saves it to a new file.</summary>
     Public Shared Sub MakeSaveAndExit(form As Form1)
         MakeTruss(form)
         Dim file = Path.Combine(ProjectsFolder(form), "truss.2df")
-        AnswerFileDialog(form.SaveFileDialog1, file)
-        form.SaveToolStripMenuItem.PerformClick()
-        Say("saved: " & IO.File.Exists(file) & ", title: " & form.Text)
         Say("model: " & Describe(form.Model))
+        AnswerMessage("Yes")
+        AnswerFileDialog(form.SaveFileDialog1, file)
         form.ExitToolStripMenuItem.PerformClick()
-        Say("closed: " & form.IsDisposed)
+        Say("saved: " & IO.File.Exists(file) & ", closed: " & form.IsDisposed)
     End Sub
 
     ''' <summary>Opens truss.2df with Open... (Ctrl+O).</summary>
@@ -94,8 +93,8 @@ Public Class FileScenarios
     End Sub
 
     ''' <summary>
-    ''' The truss, its roller made a hinge, analysed (Run Analysis), saved, a new model, then the saved project opened: its
-    ''' results are shown again.
+    ''' The truss, its roller made a hinge, analysed (Run Analysis), saved, a new model (made while the results tab's box
+    ''' has the focus), then the saved project opened: its results are shown again.
     ''' </summary>
     Public Shared Sub AnalyseSaveAndOpen(form As Form1)
         MakeTruss(form)
@@ -105,6 +104,7 @@ Public Class FileScenarios
         Dim file = Path.Combine(ProjectsFolder(form), "analysed.2df")
         AnswerFileDialog(form.SaveFileDialog1, file)
         form.SaveToolStripMenuItem.PerformClick()
+        form.ToolStripComboBox6.Focus() ' the results tab's load-case box in use
         form.NewToolStripMenuItem.PerformClick()
         Say("new: results tab " & form.TabControl2.TabPages.Contains(form.TabPage4))
         AnswerFileDialog(form.OpenFileDialog1, file)
@@ -166,7 +166,10 @@ Public Class FileScenarios
         Say("exported again, the same text: " & (IO.File.ReadAllText(again) = IO.File.ReadAllText(file)))
     End Sub
 
-    ''' <summary>Captures the canvas as a bitmap; the picture shows the frame where the canvas shows it.</summary>
+    ''' <summary>
+    ''' Captures the canvas as a bitmap; the picture shows the frame where the canvas shows it. Saved and opened again, a
+    ''' click on the canvas selects the frame there.
+    ''' </summary>
     Public Shared Sub CapturePicture(form As Form1)
         MakeTruss(form)
         Dim file = Path.Combine(ProjectsFolder(form), "truss.bmp")
@@ -183,6 +186,14 @@ Public Class FileScenarios
                 ", canvas " & c.Width & "x" & c.Height)
             Say("frame drawn: " & (colour(0.5, 0.5) <> colour(0.5, 1.5)) & ", empty points alike: " & (colour(0.5, 1.5) = colour(1.5, 0.5)))
         End Using
+        Dim project = Path.Combine(ProjectsFolder(form), "truss.2df")
+        AnswerFileDialog(form.SaveFileDialog1, project)
+        form.SaveToolStripMenuItem.PerformClick()
+        form.NewToolStripMenuItem.PerformClick()
+        AnswerFileDialog(form.OpenFileDialog1, project)
+        form.OpenToolStripMenuItem.PerformClick()
+        ClickCanvasAt(form, 1, 1)
+        Say("saved, opened, a click selects: " & String.Join(" ", form.Model.Elements.Where(Function(e) e.Selected).Select(Function(e) e.ID)))
     End Sub
 
     ''' <summary>Opens a sample project: the dialog starts in the user's sample folder.</summary>

@@ -5,7 +5,7 @@ Public Class FileTests
 
     Private Const Truss As String = "nodes (0,0)XY (2,2) (4,0)Y frames 1-2 2-3"
 
-    ' Makes and saves the truss in a first run, then runs the scenario in a second start.
+    ' Makes the truss and saves it at the exit prompt in a first run, then runs the scenario in a second start.
     Private Shared Function AfterSaving(scenario As String) As String
         Dim home = ProgramHost.NewHome()
         Try
@@ -69,6 +69,7 @@ Public Class FileTests
         Dim output = ProgramHost.RunScenario("FileScenarios.CapturePicture")
         Assert.Matches("picture: True (\d+)x(\d+), canvas \1x\2", output)
         Assert.Contains("frame drawn: True, empty points alike: True", output)
+        Assert.Contains("saved, opened, a click selects: 1" & vbLf, output.Replace(vbCr, ""))
     End Sub
 
     <Fact>
