@@ -2483,7 +2483,7 @@ A1:
                         ' overwrites the internal forces. Columns 7 to 12 must therefore be
                         ' written before this call. Moving those row assignments below it would
                         ' print displacements in the force columns.
-                        ele.AnalysisModelFrame.GetDisplacementsForLoadCase(location, case1.Name, forces, deformations, i)
+                        ele.AnalysisModelFrame.GetDisplacementsForLoadCase_2DFA(location, case1.Name, forces, deformations, i)
 
                         ' Indices 0 and 2 are converted as displacement lengths and index 4 as an
                         ' angle, going to the ux, uy and rz columns.
@@ -2556,7 +2556,7 @@ A1:
                     ' This is the same reuse of the arrays as in the case branch. The force
                     ' columns 7 to 12 have already been filled, so overwriting the arrays with
                     ' displacements is safe here.
-                    ele.AnalysisModelFrame.GetDisplacementsForLoadCombination(location, combo.CreateFrame3D_LoadCombination, forces, deformations)
+                    ele.AnalysisModelFrame.GetDisplacementsForLoadCombination_2DFA(location, combo.CreateFrame3D_LoadCombination, forces, deformations)
 
                     forces(0) = UnitsConverter.ConvertLength(forces(0), Model.consistentUnits.Length_Displacements, Model.units.Length_Displacements)
                     forces(2) = UnitsConverter.ConvertLength(forces(2), Model.consistentUnits.Length_Displacements, Model.units.Length_Displacements)
