@@ -168,11 +168,11 @@ Imports GeneralTools
 
             .canTakeCompression = Me.canTakeCompression
             .canTakeTension = Me.canTakeTension
+            .isSymmetric = Me.isSymmetric
             .Einit_neg = Me.Einit_neg
             .Einit_pos = Me.Einit_pos
             .emax = Me.emax
             .emin = Me.emin
-            .isSymmetric = Me.isSymmetric
             .IsDefault = Me.IsDefault
             .StressAt_emin = Me.StressAt_emin
             .StressAt_emax = Me.StressAt_emax

@@ -63,6 +63,18 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
+    Public Sub ParabolicMaterial_CompressionOnlyClones_GiveTheOriginalsStress()
+        ' 30 GPa, -40 MPa at -0.002, no tension: -30000 * 0.001 + 5000000 * 0.001^2 = -25 MPa at -0.001
+        Dim mat As New ParabolicMaterial With {.isSymmetric = False, .canTakeTension = False, .Einit_neg = 30, .emin = -0.002, .StressAt_emin = -40}
+        Dim mats As New MaterialsCollection
+        mats.MaterialsParabolic.Add(mat)
+        For Each copy In {mat, mat.Clone(), mats.Clone().MaterialsParabolic(0)}
+            Assert.Equal(30.0, copy.Einit_neg)
+            Assert.Equal(-25, copy.Segments.Single().s3, 9)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub DesignCode_ApplyDefaultValues_SetsPartialFactorsByLimitState()
         Dim ec2 As New RCC_EUROCODE_2_2004
         Dim uls = DirectCast(ec2.AnalysisParams_ULS, ANP_EUROCODE_2_2004)
