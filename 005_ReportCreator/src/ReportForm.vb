@@ -197,7 +197,13 @@ Public Class ReportForm
             If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionRamp").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionRamp)
             If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionSawTooth").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionSawTooth)
             If sections.show_TimeHistoryFunctions Then rptDoc.Database.Tables("TimeHistoryFunctionOther").SetDataSource(clsReporting.FillDataTable_TimeHistoryFunctionOther)
-            rptDoc.Database.Tables("ForceDeformationImages").SetDataSource(clsReporting.FillDataTable_ForceDeformationImages())
+            ' A diagram switched off in the report settings loses its three pictures (min, max, minmax).
+            Dim images = clsReporting.FillDataTable_ForceDeformationImages()
+            Dim diagramsShown = {sections.show_DeformedShape, sections.show_SupportReactionsDiagram, sections.show_AxialForceDiagram, sections.show_ShearForceDiagram, sections.show_BendingMomentDiagram}
+            For Each diagram In {"Deformed", "Reactions", "Axial", "Shear", "Moment"}.Where(Function(d, i) Not diagramsShown(i)).ToList()
+                For Each kind In {"Min", "Max", "MinMax"} : images.Columns.Remove(diagram & kind) : Next
+            Next
+            If diagramsShown.Contains(True) Then rptDoc.Database.Tables("ForceDeformationImages").SetDataSource(images)
 
 
             If sections.show_DynamicModes Then rptDoc.Database.Tables("Modes").SetDataSource(clsReporting.FillDataTable_Modes())

@@ -33,7 +33,9 @@ Public Class ReportCreatorTests
         Dim reactions = DirectCast(tables("SupportReactions").DataSource, DataTable)
         Assert.Equal({"30.00", "30.00"}, reactions.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("maxFy"))))
         Dim stations = DirectCast(tables("FrameForcesDeformations").DataSource, DataTable)
-        Assert.Equal("45.00", stations.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Location")) = "3.000")("maxM"))
+        Dim mid = stations.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Location")) = "3.000")
+        Assert.Equal("45.00", mid("maxM"))
+        Assert.Equal({"0.0", "-21.6", "0.000000"}, {mid("maxux"), mid("maxuy"), mid("maxrz")}) ' deflection 21.644 mm down, as the frame results show it
         Dim materials = DirectCast(tables("Material").DataSource, DataTable)
         Assert.Equal("Steel", materials.Rows.Cast(Of DataRow).Single()("Name"))
     End Sub
@@ -60,7 +62,7 @@ Public Class ReportCreatorTests
     End Function
 
     <Fact>
-    Public Sub ReportSettings_MaterialsOffAndOneCaseChosen_TheReportLeavesTheRestOut()
+    Public Sub ReportSettings_MaterialsAndTwoDiagramsOffAndOneCaseChosen_TheReportLeavesTheRestOut()
         ' the beam with a cable beside it: the report's frame loops pass over the cable
         Dim m = StructuralModelTests.Beam()
         m.Elements.Insert(0, New StructuralModel.Cable With {.startingNode = m.Nodes(0), .endingNode = m.Nodes(1), .Units = m.units, .ID = 2,
@@ -73,6 +75,8 @@ Public Class ReportCreatorTests
             form.Show()
             Assert.Equal("1 of 2 load cases/combinations selected", Find(Of Label)(form, "Label1").Text)
             Find(Of CheckBox)(form, "CheckBox1").Checked = False ' Materials
+            Find(Of CheckBox)(form, "CheckBox19").Checked = False ' Shear force diagrams
+            Find(Of CheckBox)(form, "CheckBox20").Checked = False ' Bending moment diagrams
             Find(Of Button)(form, "Button1").PerformClick() ' OK
         End Using
         ' the report's own switches (its OtherData row) and its case tables
@@ -83,9 +87,11 @@ Public Class ReportCreatorTests
         Assert.Equal({"Load case 1"}, report.FillDataTable_LinearStatic_case().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))))
         Assert.Equal({"Load case 1"}, report.FillDataTable_SupportReactions().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Load"))).Distinct())
         Assert.Equal({"1"}, report.FillDataTable_FrameElement().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ID"))))
-        ' the report window leaves the switched-off section out
+        ' the report window leaves the switched-off section and diagrams out
         Dim tables = MakeReport(m, Sub(form, viewer) Return)
         Assert.DoesNotContain("Material", tables.Select(Function(t) t.Name))
+        Assert.Equal({"Load", "DeformedMin", "DeformedMax", "DeformedMinMax", "ReactionsMin", "ReactionsMax", "ReactionsMinMax", "AxialMin", "AxialMax", "AxialMinMax", "hasMinMax", "isCombo"},
+                     DirectCast(tables("ForceDeformationImages").DataSource, DataTable).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
         Assert.Contains("Node", tables.Select(Function(t) t.Name))
     End Sub
 
