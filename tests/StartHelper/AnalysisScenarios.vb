@@ -17,14 +17,7 @@ Public Class AnalysisScenarios
         Dim m = form.Model
         Dim lc1 = m.AnalysisCases(0)
         Dim nodes = {AddNode(m, 0, 0), AddNode(m, 0, 3), AddNode(m, 4, 0), AddNode(m, 4, 3), AddNode(m, 8, 0)}
-        For Each ends In {(0, 2), (2, 4), (1, 3), (3, 4), (2, 3), (1, 2)}
-            Dim f As New Frame With {.startingNode = nodes(ends.Item1), .endingNode = nodes(ends.Item2), .Units = m.units, .ID = m.Elements.Count + 1,
-                                     .Material = m.Materials(0), .Section = m.ElementSections(0), .CurrentLoadCase = lc1}
-            f.Releases.StartRz = True
-            f.Releases.EndRz = True
-            m.Elements.Add(f)
-        Next
-        m.SyncFramesCablesAndNodesWithLoads()
+        AddMembers(m, nodes, {(0, 2), (2, 4), (1, 3), (3, 4), (2, 3), (1, 2)})
         If supported Then
             For Each n In {nodes(0), nodes(1)}
                 n.Supports.supportTx = True
@@ -35,6 +28,18 @@ Public Class AnalysisScenarios
         NodalLoad(nodes(4), lc1).Py = -10
         form.PossibleModelChange()
         form.UserControl11.FullZoom(True)
+    End Sub
+
+    ' Members between the nodes of each pair of indexes, released at both ends.
+    Private Shared Sub AddMembers(m As StructuralModel.StructuralModel, nodes As Node(), pairs As (Integer, Integer)())
+        For Each ends In pairs
+            Dim f As New Frame With {.startingNode = nodes(ends.Item1), .endingNode = nodes(ends.Item2), .Units = m.units, .ID = m.Elements.Count + 1,
+                                     .Material = m.Materials(0), .Section = m.ElementSections(0), .CurrentLoadCase = m.AnalysisCases(0)}
+            f.Releases.StartRz = True
+            f.Releases.EndRz = True
+            m.Elements.Add(f)
+        Next
+        m.SyncFramesCablesAndNodesWithLoads()
     End Sub
 
     Private Shared Function AddNode(m As StructuralModel.StructuralModel, x As Double, y As Double) As Node
@@ -165,6 +170,30 @@ Public Class AnalysisScenarios
         SayAxialForceDiagram(form)
         ResultsWindow(Of NodeResultsForm)(form, 0, 3)
         ResultsWindow(Of FrameResultsForm)(form, 2, 1.5)
+    End Sub
+
+    ' A Pratt truss of four 3 m panels, 3 m high: L0 (0,0) pinned, L1 (3,0), L2 (6,0), L3 (9,0),
+    ' L4 (12,0) on a roller, U1 (3,3), U2 (6,3), U3 (9,3); members 1-4 the bottom chord, 5 L0U1,
+    ' 6 U1U2, 7 U2U3, 8 U3L4, 9-11 the verticals L1U1, L2U2, L3U3, 12 U1L2, 13 U3L2; 20 kN down at
+    ' L2 leaves the verticals force-free. The P-Delta case of it, run in its default load steps.
+    Public Shared Sub PrattTrussNonLinearCase(form As Form1)
+        Dim m = form.Model
+        Dim nodes = {AddNode(m, 0, 0), AddNode(m, 3, 0), AddNode(m, 6, 0), AddNode(m, 9, 0), AddNode(m, 12, 0), AddNode(m, 3, 3), AddNode(m, 6, 3), AddNode(m, 9, 3)}
+        AddMembers(m, nodes, {(0, 1), (1, 2), (2, 3), (3, 4), (0, 5), (5, 6), (6, 7), (7, 4), (1, 5), (2, 6), (3, 7), (5, 2), (7, 2)})
+        nodes(0).Supports.supportTx = True
+        nodes(0).Supports.supportTy = True
+        nodes(4).Supports.supportTy = True
+        NodalLoad(nodes(2), m.AnalysisCases(0)).Py = -20
+        AddNonLinearCase(form)
+        form.UserControl11.FullZoom(True)
+        WatchAnalysisWindow()
+        form.RunAnalysisToolStripMenuItem.PerformClick()
+        form.ToolStripButton104.PerformClick()
+        For Each c In {"Load case 1", "P-Delta"}
+            form.ToolStripComboBox6.SelectedItem = c
+            Say(c & ", step " & form.NumericUpDown1.Value)
+            SayAxialForceDiagram(form)
+        Next
     End Sub
 
     ' Load case 2: 15 kN to the right at E; "Combination 1" = 1.35 Load case 1 + 1.5 Load case 2;

@@ -50,6 +50,22 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub NonLinearCase_PrattTrussWithForceFreeVerticals_RunsAndEndsNearTheLinearForces()
+        ' 20 kN at L2 of a 12 m span, 3 m high: chords 10 and -20, end posts -14.142, diagonals
+        ' 14.142, verticals 0.
+        Dim output = Run("PrattTrussNonLinearCase")
+        Assert.Contains("analysis window: Analysis completed successfully.", output)
+        Dim linear = output.Substring(0, output.IndexOf("P-Delta, step 10")), pDelta = output.Substring(linear.Length)
+        Dim hand = {10.0, 10.0, 10.0, 10.0, -14.142, -20.0, -20.0, -14.142, 0.0, 0.0, 0.0, 14.142, 14.142}
+        For i = 1 To 13
+            Assert.Contains("axial force diagram " & i & ": " & hand(i - 1).ToString("0.000", Globalization.CultureInfo.InvariantCulture), linear)
+            Assert.Equal(hand(i - 1), Value(pDelta, "axial force diagram " & i & ": (\S+)"), 2)
+        Next
+        Assert.Contains("axial force diagram 9: 0.000", pDelta)
+        Assert.Contains("axial force diagram 11: 0.000", pDelta)
+    End Sub
+
+    <Fact>
     Public Sub Combination_OfTwoCases_IsTheFactoredSum_AndTheEnvelopeShowsTheChosenMinimum()
         ' Load case 2, 15 kN to the right at E: CE = AC = 15, reaction A (-15, 0).
         ' 1.35 LC1 + 1.5 LC2: AC = -72 + 22.5 = -49.5, CE = -18 + 22.5 = 4.5, BD 18, DE 22.5, CD -13.5, BC 67.5.

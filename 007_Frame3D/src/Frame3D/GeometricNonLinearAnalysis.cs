@@ -277,6 +277,9 @@ namespace Frame3D
                             // the two ends (entries 6 and 0). With E = 200e6, A = 0.01 and L = 5,
                             // EA/L = 400000, so an elongation of 0.001 gives N = 400.
                             double N = (finElm_frame.Material.E * finElm_frame.Section.A / finElm_frame.Length) * (finElm_frame.Results.Dlocal[CurrentTimeStep - 1].matrix[6] - finElm_frame.Results.Dlocal[CurrentTimeStep - 1].matrix[0]);
+                            // A force-free member adds no geometric stiffness; its zero matrix has no
+                            // released rotations to condense.
+                            if (N == 0) continue;
                             SparseMatrix Kglocal_new = finElm_frame.CreateLocalGeometricStiffnessMatrix(N);
 
                             // The new geometric term is added to the existing Kglocal rather than
