@@ -2,7 +2,7 @@
 ''' The layout the program's data dialogs share (project information, material, cross section,
 ''' load case, load combination): one row a value with its label and unit, OK and Cancel below.
 ''' OK closes the dialog only when the dialog's Accept takes every value; when it refuses one, the
-''' dialog stays open and says which, beside the buttons.
+''' dialog stays open and says which, above the buttons.
 ''' </summary>
 Public Class DataDialog
     Inherits Form
@@ -10,7 +10,7 @@ Public Class DataDialog
     Protected ReadOnly Table As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 3, .Padding = New Padding(10, 10, 20, 0)}
     Friend WithEvents OKButton As New Button With {.Text = "OK"}
     Friend ReadOnly CancelButton1 As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
-    Friend ReadOnly ErrorLabel As New Label With {.ForeColor = Color.Red, .AutoSize = True, .Location = New Point(10, 15)}
+    Friend ReadOnly ErrorLabel As New Label With {.ForeColor = Color.Red, .Dock = DockStyle.Bottom, .Height = 32, .Padding = New Padding(10, 0, 20, 0)}
     Private ReadOnly ButtonsPanel As New Panel With {.Dock = DockStyle.Bottom, .Height = 46}
     Private _Refused As Boolean
 
@@ -22,8 +22,9 @@ Public Class DataDialog
         ShowInTaskbar = False
         OKButton.Top = 10
         CancelButton1.Top = 10
-        ButtonsPanel.Controls.AddRange({ErrorLabel, OKButton, CancelButton1})
+        ButtonsPanel.Controls.AddRange({OKButton, CancelButton1})
         Controls.Add(Table)
+        Controls.Add(ErrorLabel)
         Controls.Add(ButtonsPanel)
         AcceptButton = OKButton
         CancelButton = CancelButton1
@@ -101,11 +102,11 @@ Public Class DataDialog
     End Sub
 
     ''' <summary>
-    ''' Sizes the dialog to its rows, the buttons at the bottom right.
+    ''' Sizes the dialog to its rows, the message row and the buttons at the bottom right.
     ''' </summary>
     Protected Sub FitSize()
         Dim rows = Table.GetPreferredSize(Size.Empty)
-        ClientSize = New Size(Math.Max(rows.Width, 320), rows.Height + ButtonsPanel.Height)
+        ClientSize = New Size(Math.Max(rows.Width, 320), rows.Height + ErrorLabel.Height + ButtonsPanel.Height)
         CancelButton1.Left = ClientSize.Width - CancelButton1.Width - 12
         OKButton.Left = CancelButton1.Left - OKButton.Width - 8
     End Sub

@@ -176,7 +176,14 @@ Public Class ProjectDataScenarios
                           Next
                           f.OKButton.PerformClick()
                       End Sub
-        Answer(Of LoadCombinationForm)(Sub(f) factors(f, "1.5", "1.35"))
+        ' First with no factor for P-Delta: refused, the reason shown where it covers no button.
+        Answer(Of LoadCombinationForm)(
+            Sub(f)
+                factors(f, "1.5", "")
+                Dim onScreen = Function(c As Control) c.RectangleToScreen(c.ClientRectangle)
+                Say("refused: " & f.ErrorLabel.Text & ", the message covers OK: " & onScreen(f.ErrorLabel).IntersectsWith(onScreen(f.OKButton)))
+                factors(f, "1.5", "1.35")
+            End Sub)
         form.AddNewLoadCombinationToolStripMenuItem.PerformClick()
         Say("combination: " & Rows(form.DataGridView7))
         form.TabControl1.SelectedIndex = 2

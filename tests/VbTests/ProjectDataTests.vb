@@ -37,6 +37,7 @@ Public Class ProjectDataTests
         Assert.Contains("cases: Load case 1=Linear static|Self weight=Linear static|Wind=Linear static|P-Delta=Non Linear static (P-Δ)", output)
         Assert.Contains("P-Delta applies: (1.50)Load case 1", output)
         Assert.Contains("frame loads: Load case 1|Self weight|Wind", output)
+        Assert.Contains("refused: The factor of P-Delta is invalid!, the message covers OK: False", output)
         Assert.Contains("combination: Load combination 1=(1.50)Wind+(1.35)P-Delta", output)
         Assert.Contains("edited: Load combination 1=(0.90)Wind+(1.00)P-Delta", output)
         Assert.Contains("message: Load case Wind cannot be deleted as it is used in the model.", output)
