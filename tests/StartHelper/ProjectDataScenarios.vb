@@ -120,6 +120,32 @@ Public Class ProjectDataScenarios
                               End Sub)
             End Sub)
         form.CrossSectionsToolStripMenuItem.PerformClick()
+        ' Every list's count of each shape family, then the first wide flange of the AISC v13 shapes.
+        Answer(Of CrossSectionForm)(
+            Sub(f)
+                Answer(Of LibrarySectionForm)(
+                    Sub(library)
+                        Dim families = {library.RadioButton1, library.RadioButton4, library.RadioButton5, library.RadioButton6, library.RadioButton7, library.RadioButton8}
+                        For i = 0 To library.ComboBox1.Items.Count - 1
+                            library.ComboBox1.SelectedIndex = i
+                            Say("list " & library.ComboBox1.Text & ": " & String.Join(" ", families.Select(Function(r)
+                                                                                                                r.Checked = True
+                                                                                                                Return library.ComboBox2.Items.Count
+                                                                                                            End Function)))
+                        Next
+                        library.ComboBox1.SelectedItem = "AISC shapes v13 (in)"
+                        library.RadioButton1.Checked = True
+                        library.ComboBox2.SelectedIndex = 0
+                        library.Button1.PerformClick()
+                    End Sub)
+                f.BeginInvoke(Sub()
+                                  f.LibraryButton.PerformClick()
+                                  Say("from AISC: " & f.NameBox.Text & ", " & f.TypeBox.Text & ", h=" & f.Dimensions("h").Text & ", b=" & f.Dimensions("b").Text &
+                                      ", tf=" & f.Dimensions("tf").Text & ", A=" & f.ABox.Text & ", Iy=" & f.IyBox.Text & ", Wely=" & f.WelyBox.Text)
+                                  f.OKButton.PerformClick()
+                              End Sub)
+            End Sub)
+        form.CrossSectionsToolStripMenuItem.PerformClick()
         ' Edit: the rectangle becomes a circle.
         Answer(Of CrossSectionForm)(
             Sub(f)

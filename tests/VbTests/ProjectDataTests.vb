@@ -25,10 +25,18 @@ Public Class ProjectDataTests
         Dim output = ProgramHost.RunScenario("ProjectDataScenarios.Sections")
         ' The shipped European table, installed at the start, in the model's mm and cm units.
         Assert.Contains("from library: UPN 200, Channel, h=200, b=75, A=32.2, Iy=1910", output)
-        Assert.Contains("sections: H Section=I/Wide Flange|Rect Section=Rectangular|Round 300=Circular|UPN 200=Channel", output)
+        ' Every list shows sections of each family (I, channel, tee, angle, box, pipe); W12X26 of the
+        ' AISC table in inches: 12.2 in deep, 0.380 in flange, A 7.65 in2, Ix 204 in4, Sx 33.4 in3.
+        For Each list In {"Aluminum shapes (in)", "Aluminum shapes 6061-T6 (in)", "AISC shapes v3 (in)", "AISC shapes v13 (in)", "AISC13 (mm)", "AISCLRFD1 (in)",
+                          "AISCLRFD2 (in)", "AISCLRFD3 (in)", "Australian and New Zealand steel shapes v8 (mm)", "British Standards steel shapes (mm)",
+                          "British Standards steel shapes 2006 (mm)", "Chinese steel shapes (mm)", "European steel shapes (mm)", "Indian steel shapes (mm)"}
+            Assert.Matches("list " & Text.RegularExpressions.Regex.Escape(list) & ": [1-9] [1-9] [1-9] [1-9] [1-9] [1-9]\r?\n", output)
+        Next
+        Assert.Contains("from AISC: W12X26, I/Wide Flange, h=309.88, b=164.846, tf=9.652, A=49.3547, Iy=8491.12, Wely=547.328", output)
+        Assert.Contains("sections: H Section=I/Wide Flange|Rect Section=Rectangular|Round 300=Circular|UPN 200=Channel|W12X26=I/Wide Flange", output)
         Assert.Contains("round: CircularSection, D=300, A=800", output)
         Assert.Contains("message: Section H Section cannot be deleted as it is used in the model.", output)
-        Assert.Contains("left: H Section|Round 300|UPN 200", output)
+        Assert.Contains("left: H Section|Round 300|UPN 200|W12X26", output)
     End Sub
 
     <Fact>
