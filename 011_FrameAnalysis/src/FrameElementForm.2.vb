@@ -160,8 +160,9 @@ Partial Public Class FrameElementForm
 
                 Model.Elements.Add(Frame)
                 ' Numbering is refreshed after adding so the new frame and any new nodes get
-                ' numbers.
+                ' numbers; the frame and its nodes get a load set of every case, as the other adds.
                 Model.renumberFramesCablesNodes()
+                Model.SyncFramesCablesAndNodesWithLoads()
 
             Else
 

@@ -84,7 +84,7 @@ Public Class ModellingScenarios
 
     ''' <summary>
     ''' A frame from (1, 1) to (5, 3) entered in the manual dialog, then its section changed in the
-    ''' properties a double click on it opens.
+    ''' properties a double click on it opens, then a load of -10 put on its end node.
     ''' </summary>
     Public Shared Sub ManualFrameThenSection(form As Form1)
         Answer(Of FrameElementForm)(Sub(f)
@@ -100,6 +100,10 @@ Public Class ModellingScenarios
                                     End Sub)
         ClickAt(form, 3, 2, 2)
         Say("edited: " & Frames(form))
+        form.ToolStripButton21.PerformClick()
+        Prompt("-10")
+        ClickAt(form, 5, 3)
+        Say("end node loads: " & String.Join(" ", NodeAt(form, 5, 3).Loads.Select(Function(l) l.CorrespondingAnalyisCase.Name & " " & l.Py)))
     End Sub
 
     ''' <summary>A frame from (2, 2) to (2, 2) entered in the manual dialog, then the dialog cancelled.</summary>

@@ -21,11 +21,12 @@ Public Class ModellingTests
     End Sub
 
     <Fact>
-    Public Sub ManualFrame_ThenItsPropertiesFromADoubleClick_TakesTheNewSection()
+    Public Sub ManualFrame_ThenItsPropertiesFromADoubleClick_TakesTheNewSection_AndItsNodeALoad()
         Dim output = Run("ManualFrameThenSection")
         Assert.Contains("added: 1:1,1-5,3/Steel/H Section", output)
         Assert.Contains("page: Properties, section: H Section, length: 4.472", output)
         Assert.Contains("edited: 1:1,1-5,3/Steel/Rect Section", output)
+        Assert.Contains("end node loads: Load case 1 -10 Self weight 0", output)
     End Sub
 
     <Fact>
