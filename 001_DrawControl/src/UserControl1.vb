@@ -241,27 +241,13 @@ Public Class UserControl1
         ElseIf e.KeyCode = Keys.Delete Then
             DeleteSelected()
         ElseIf e.KeyCode = Keys.Escape Then
-            ' Escape first cancels an action in progress and resets every partial dimension-line
-            ' and label edit. Only when no action is running does it clear the selection, and only
-            ' if selecting is allowed.
+            ' Escape first cancels an action in progress (Flags_ActionCanceled resets every partial
+            ' dimension-line and label edit). Only when no action is running does it clear the
+            ' selection, and only if selecting is allowed.
             If Flags.ActionHasStarted() Then
                 Me.Cursor = Cursors.Default
 
                 Flags.CancelActions()
-
-                panStartPointDefined = False
-
-                FirstPointSpecified_dimLine = False
-                SecondPointSpecified_dimLine = False
-                ThirdPointSpecified_dimLine = False
-
-                ModifyingDimensionLine = False
-                DimensionLineBeingModified = Nothing
-
-                LabelBeingModified = Nothing
-
-                ModifyingLabelLocation_Label = False
-                ModifyingArrowLocation_Label = False
 
             ElseIf DrawingParams.can_Select Then
                 Model.clearSelection()
@@ -1646,6 +1632,22 @@ Public Class UserControl1
 
 #Region "Flags"
     Private Sub Flags_ActionCanceled() Handles Flags.ActionCanceled
+        ' A cancelled mode, by Escape or by its menu or toolbar, leaves no partial pan,
+        ' dimension-line or label edit behind.
+        panStartPointDefined = False
+
+        FirstPointSpecified_dimLine = False
+        SecondPointSpecified_dimLine = False
+        ThirdPointSpecified_dimLine = False
+
+        ModifyingDimensionLine = False
+        DimensionLineBeingModified = Nothing
+
+        LabelBeingModified = Nothing
+
+        ModifyingLabelLocation_Label = False
+        ModifyingArrowLocation_Label = False
+
         ' Hides both prompts whichever was open. ShowUserInfo with an empty string clears the
         ' status text.
         inputform1.Visible = False
