@@ -775,6 +775,9 @@ Partial Class Form1
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(70, 25)
+        ' Mono lays a tool strip's items out at their preferred size, whatever AutoSize says: the
+        ' box's own minimum keeps it 70 px wide there.
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(70, 0)
         Me.ToolStripTextBox1.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'ToolStripLabel2
