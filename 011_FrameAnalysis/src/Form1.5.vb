@@ -149,23 +149,17 @@ Partial Public Class Form1
     Private Sub ToolStripTextBox1_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles ToolStripTextBox1.Validating
         ' Cancelling keeps focus in the box until the value is valid. Non-numeric text is rejected
         ' before any CDbl call could throw.
-        If Not IsNumeric(ToolStripTextBox1.Text) Then
-            e.Cancel = True
-            Exit Sub
-        End If
-        If CDbl(ToolStripTextBox1.Text) <= 0 Then
-            e.Cancel = True
-            Exit Sub
-        Else
-            ' The spacing must be above 1 mm and at most 100 m, whatever the display unit. With
-            ' metres as the unit, 0.001 (1 mm) and 150 are rejected and 0.5 is accepted.
-            If UnitsConverter.ConvertLength(CDbl(ToolStripTextBox1.Text), Model.units.Length, UnitsEnums.Length.mm) <= 1 OrElse _
-            UnitsConverter.ConvertLength(CDbl(ToolStripTextBox1.Text), Model.units.Length, UnitsEnums.Length.m) > 100 Then
-                e.Cancel = True
-                Exit Sub
-            End If
-        End If
+        If Not IsNumeric(ToolStripTextBox1.Text) OrElse Not GridDistanceIsValid(CDbl(ToolStripTextBox1.Text), Model.units.Length) Then e.Cancel = True
     End Sub
+
+    ''' <summary>
+    ''' The grid distance rule of the toolbar box and the preferences: the spacing must be above
+    ''' 1 mm and at most 100 m, whatever the display unit. With metres as the unit, 0.001 (1 mm)
+    ''' and 150 are rejected and 0.5 is accepted.
+    ''' </summary>
+    Friend Shared Function GridDistanceIsValid(value As Double, unit As UnitsEnums.Length) As Boolean
+        Return UnitsConverter.ConvertLength(value, unit, UnitsEnums.Length.mm) > 1 AndAlso UnitsConverter.ConvertLength(value, unit, UnitsEnums.Length.m) <= 100
+    End Function
 
     Private Sub Control1_MouseCoordinates(x As Double, y As Double) Handles UserControl11.CordsChanged
         WriteMouseCords(x, y)

@@ -70,7 +70,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ViewOptionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewOptionsToolStripMenuItem.Click, ToolStripButton52.Click
-        Using form As New PreferencesForm(Model.UserViewOptions)
+        Using form As New PreferencesForm(Model.UserViewOptions, Model.units.Length)
             If form.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             Model.UserViewOptions = form.Options
         End Using

@@ -126,10 +126,14 @@ Public Class SettingsScenarios
         AnalysedTruss(form)
         Answer(Of PreferencesForm)(Sub(f)
                                        f.Options.Grid_Color = Color.Red
+                                       f.Options.GridDistance = -1
+                                       f.OKButton.PerformClick()
+                                       Say("grid distance -1: " & f.ErrorLabel.Text & " open " & (f.DialogResult = DialogResult.None))
+                                       f.Options.GridDistance = 2
                                        f.OKButton.PerformClick()
                                    End Sub)
         form.ViewOptionsToolStripMenuItem.PerformClick()
-        Say("grid colour: " & form.Model.UserViewOptions.Grid_Color.Name)
+        Say("grid colour: " & form.Model.UserViewOptions.Grid_Color.Name & ", distance " & form.Model.UserViewOptions.GridDistance)
         AnswerMessage("Yes")
         form.ResetToFactoryDefaultSettingsToolStripMenuItem.PerformClick()
         Say("after reset: " & form.Model.UserViewOptions.Grid_Color.ToArgb.ToString("X") & ", results " & form.Model.AnalysisComplete)

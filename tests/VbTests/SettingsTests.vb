@@ -54,9 +54,10 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub Preferences_GridColour_ThenFactoryDefaultsBringBackTheDefault()
+    Public Sub Preferences_GridColour_ANegativeGridDistanceRefused_ThenFactoryDefaultsBringBackTheDefault()
         Dim output = Run("GridColourAndFactoryDefaults")
-        Assert.Contains("grid colour: Red", output)
+        Assert.Contains("grid distance -1: Grid distance should be above 1 mm and at most 100 m! open True", output)
+        Assert.Contains("grid colour: Red, distance 2", output)
         Assert.Contains("message: Reset will delete all user settings", output)
         Assert.Contains("after reset: FFCDCDCD, results True", output)
     End Sub
