@@ -33,6 +33,11 @@ Partial Public Class Form1
         SetLicenseType(License_Type.GlobalNetwork, "NetworkGlobal")
     End Sub
 
+    ''' <summary>Leaving the global network licence releases its seat.</summary>
+    Private Sub NetworkglobalToolStripMenuItem_CheckedChanged(sender As Object, e As EventArgs) Handles NetworkglobalToolStripMenuItem.CheckedChanged
+        If Not NetworkglobalToolStripMenuItem.Checked Then ClearGlobalNetworkLicenseData()
+    End Sub
+
     ''' <summary>
     ''' Keeps the choice under License/LicenseType with the string Form1_Load reads, moves the check
     ''' mark and checks the licence again.

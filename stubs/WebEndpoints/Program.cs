@@ -1,7 +1,8 @@
 // Stand-in for the maker's web endpoints that 011_FrameAnalysis calls (update check, start-up
 // messages, usage report, global licences): a small HTTP server on this machine. It serves the
-// files of its folder (Downloads/version.txt, Downloads/popups.dat ...), appends each usage report
-// to usage.log there, and always refuses a global licence. The program finds it through its
+// files of its folder to GET requests (Downloads/version.txt, Downloads/popups.dat ...), appends
+// each usage report to usage.log there, answers it and a licence clean-up with an empty body, and
+// always refuses a global licence. The program finds it through its
 // WebBaseAddress setting. Start: mono WebEndpoints.exe [base address] [folder]
 // (defaults http://127.0.0.1:8642/ and the folder "www" beside the exe).
 using System;
@@ -33,16 +34,16 @@ static class WebEndpoints
                 if (path == "global_licenses/check")
                     reply = Encoding.UTF8.GetBytes("refused");
                 else if (path == "global_licenses/clean_unused_global_licenses.php")
-                    reply = Encoding.UTF8.GetBytes("ok");
+                    reply = new byte[0];
                 else if (path == "usage/report")
                 {
                     File.AppendAllText(Path.Combine(folder, "usage.log"), DateTime.Now.ToString("s") + " " + body + Environment.NewLine);
-                    reply = Encoding.UTF8.GetBytes("ok");
+                    reply = new byte[0];
                 }
                 else
                 {
                     string file = Path.GetFullPath(Path.Combine(folder, path));
-                    if (file.StartsWith(folder) && File.Exists(file))
+                    if (context.Request.HttpMethod == "GET" && file.StartsWith(folder) && File.Exists(file))
                         reply = File.ReadAllBytes(file);
                     else
                     {

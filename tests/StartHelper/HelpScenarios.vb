@@ -28,7 +28,7 @@ Public Class HelpScenarios
 
     ''' <summary>The web stand-in offers a newer version, then this one.</summary>
     Public Shared Sub CheckForUpdates(form As Form1)
-        FrameAnalysis.My.MySettings.Default.WebBaseAddress = Environment.GetEnvironmentVariable("HELP_WEB_ADDRESS")
+        FrameAnalysis.My.MySettings.Default("WebBaseAddress") = Environment.GetEnvironmentVariable("HELP_WEB_ADDRESS")
         Dim versionFile = Path.Combine(Environment.GetEnvironmentVariable("HELP_WEB_FOLDER"), "Downloads", "version.txt")
         Dim current = Assembly.GetEntryAssembly().GetName().Version
         For Each offered In {New Version(current.Major + 1, 0), current}
@@ -68,14 +68,23 @@ Public Class HelpScenarios
         form.NetworkLicenseSettingsToolStripMenuItem.PerformClick()
     End Sub
 
-    ''' <summary>A customer ID, then Network (global) against the web stand-in.</summary>
+    ''' <summary>
+    ''' A customer ID, then Network (global) against the web stand-in, back to standalone, and
+    ''' Network (global) again with a base address whose check lands on the usage report.
+    ''' </summary>
     Public Shared Sub GlobalLicence(form As Form1)
-        FrameAnalysis.My.MySettings.Default.WebBaseAddress = Environment.GetEnvironmentVariable("HELP_WEB_ADDRESS")
+        FrameAnalysis.My.MySettings.Default("WebBaseAddress") = Environment.GetEnvironmentVariable("HELP_WEB_ADDRESS")
         Answer(Of GlobalNetworkLicenseSettingsForm)(Sub(f)
                                                         f.TextBox1.Text = "Customer 7"
                                                         f.DialogResult = DialogResult.OK
                                                     End Sub)
         form.GlobalNetworkLicenseSettingsToolStripMenuItem.PerformClick()
+        AnswerMessage("OK")
+        form.NetworkglobalToolStripMenuItem.PerformClick()
+        SayLicence(form)
+        form.StandaloneToolStripMenuItem.PerformClick()
+        SayLicence(form)
+        FrameAnalysis.My.MySettings.Default("WebBaseAddress") = Environment.GetEnvironmentVariable("HELP_WEB_ADDRESS") & "usage/report?"
         AnswerMessage("OK")
         form.NetworkglobalToolStripMenuItem.PerformClick()
         SayLicence(form)

@@ -92,11 +92,14 @@ Public Class HelpTests
     End Sub
 
     <Fact>
-    Public Sub GlobalLicence_CustomerIdSentAndRefused_DemoMode()
+    Public Sub GlobalLicence_CustomerIdSentAndRefused_SeatReleasedOnLeaving_RefusedThroughTheUsageReport()
         Dim run = RunWithWeb("HelpScenarios.GlobalLicence")
         Assert.Contains("POST /global_licenses/check Customer=Customer 7&&", run.log)
-        Assert.Contains("message: No global network license is available for this machine.", run.output)
-        Assert.Contains("licence: type NetworkGlobal, ok False, activate shown False, remove shown False", run.output)
+        Assert.Single(Regex.Matches(run.log, "POST /global_licenses/clean_unused_global_licenses.php Customer=Customer 7&&"))
+        Assert.Contains("POST /usage/report Customer=Customer 7&&", run.log)
+        Assert.Equal(2, Regex.Matches(run.output, "message: No global network license is available for this machine\.").Count)
+        Assert.Equal(2, Regex.Matches(run.output, "licence: type NetworkGlobal, ok False, activate shown False, remove shown False").Count)
+        Assert.Contains("licence: type Standalone, ok False, activate shown True, remove shown False", run.output)
     End Sub
 
     <Fact>

@@ -18,39 +18,30 @@ Namespace My
 
         'Base address of the web endpoints (update check, start-up messages, usage report, global
         'licences), ending with "/".
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8642/")>
-        Public Property WebBaseAddress() As String
+        Public ReadOnly Property WebBaseAddress() As String
             Get
                 Return CType(Me("WebBaseAddress"), String)
             End Get
-            Set
-                Me("WebBaseAddress") = Value
-            End Set
         End Property
 
         'Host of the network licence server.
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>
-        Public Property LicenseServerHost() As String
+        Public ReadOnly Property LicenseServerHost() As String
             Get
                 Return CType(Me("LicenseServerHost"), String)
             End Get
-            Set
-                Me("LicenseServerHost") = Value
-            End Set
         End Property
 
         'Port of the network licence server.
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("11000")>
-        Public Property LicenseServerPort() As Integer
+        Public ReadOnly Property LicenseServerPort() As Integer
             Get
                 Return CType(Me("LicenseServerPort"), Integer)
             End Get
-            Set
-                Me("LicenseServerPort") = Value
-            End Set
         End Property
     End Class
 End Namespace
