@@ -115,6 +115,18 @@ Partial Public Class Form1
         System.Diagnostics.Process.Start("https://www.lantarex.com/Downloads/2D Frame Analysis - Worked Examples.pdf")
     End Sub
 
+    Private Sub ToolStripMenuItem42_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem42.Click
+        System.Diagnostics.Process.Start("https://www.facebook.com")
+    End Sub
+
+    Private Sub ToolStripMenuItem47_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem47.Click
+        System.Diagnostics.Process.Start("https://www.youtube.com")
+    End Sub
+
+    Private Sub ToolStripMenuItem48_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem48.Click
+        System.Diagnostics.Process.Start("https://twitter.com")
+    End Sub
+
     Private Sub ToolStripButton10_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton10.Click
         ' Applies only to the canvas returned by GetActiveControl. The other canvas keeps its own
         ' setting.

@@ -106,27 +106,29 @@ Public Class HelpScenarios
     End Sub
 
     ''' <summary>
-    ''' Puts the stand-in URL opener first on PATH and clicks "Go to website". Mono 6.8 runs an
-    ''' address only as a file of that path on PATH, so the address the handler holds (the string
-    ''' in its code) is linked to the opener too.
+    ''' Puts the stand-in URL opener first on PATH and clicks "Go to website" and the three social
+    ''' links. Mono 6.8 runs an address only as a file of that path on PATH, so the address each
+    ''' handler holds (the string in its code) is linked to the opener too.
     ''' </summary>
     Public Shared Sub WebLink(form As Form1)
         Dim folder = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "url-opener")
         Dim opener = Environment.GetEnvironmentVariable("HELP_URL_OPENER")
-        Dim handler = GetType(Form1).GetMethod("ToolStripMenuItem52_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim il = handler.GetMethodBody().GetILAsByteArray()
-        Dim address = handler.Module.ResolveString(BitConverter.ToInt32(il, Array.IndexOf(il, CByte(&H72)) + 1))
-        Dim link = Path.Combine(folder, address)
-        Directory.CreateDirectory(Path.GetDirectoryName(link))
-        For Each name In {Path.Combine(folder, "xdg-open"), link}
-            Process.Start("ln", "-s """ & opener & """ """ & name & """").WaitForExit()
-        Next
-        Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
-        Say("handler's address: " & address)
-        form.ToolStripMenuItem52.PerformClick()
         Dim log = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "opened-urls.txt")
-        WaitUntil(Function() File.Exists(log), 10000)
-        Say("opener got: " & File.ReadAllText(log).Trim)
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        For Each item In {form.ToolStripMenuItem52, form.ToolStripMenuItem42, form.ToolStripMenuItem47, form.ToolStripMenuItem48}
+            Dim handler = GetType(Form1).GetMethod(item.Name & "_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim il = handler.GetMethodBody().GetILAsByteArray()
+            Dim address = handler.Module.ResolveString(BitConverter.ToInt32(il, Array.IndexOf(il, CByte(&H72)) + 1))
+            Dim link = Path.Combine(folder, address)
+            Directory.CreateDirectory(Path.GetDirectoryName(link))
+            For Each name In {Path.Combine(folder, "xdg-open"), link}
+                Process.Start("ln", "-sf """ & opener & """ """ & name & """").WaitForExit()
+            Next
+            Say(item.Text & ", handler's address: " & address)
+            item.PerformClick()
+            WaitUntil(Function() File.Exists(log) AndAlso File.ReadAllText(log).Contains(address), 10000)
+        Next
+        Say("opener got: " & File.ReadAllText(log).Trim.Replace(vbLf, " "))
     End Sub
 
 End Class

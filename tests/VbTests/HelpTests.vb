@@ -112,12 +112,15 @@ Public Class HelpTests
     End Sub
 
     <Fact>
-    Public Sub WebLink_OpensTheHandlersAddressThroughTheUrlOpener()
+    Public Sub WebLinks_OpenTheHandlersAddressesThroughTheUrlOpener()
         Environment.SetEnvironmentVariable("HELP_URL_OPENER", Path.Combine(Root, "stubs", "UrlOpener", "xdg-open"))
         Dim output = RunScenario("HelpScenarios.WebLink")
-        Dim address = Regex.Match(output, "handler's address: (https?://\S+)").Groups(1).Value
-        Assert.NotEqual("", address)
-        Assert.Contains("opener got: " & address, output)
+        Dim addresses = Regex.Matches(output, "handler's address: (https?://\S+)").Cast(Of Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal(4, addresses.Count)
+        Assert.Contains("Find on facebook, handler's address: https://www.facebook.com" & vbLf, output)
+        Assert.Contains("YouTube channel, handler's address: https://www.youtube.com" & vbLf, output)
+        Assert.Contains("Follow on Twitter, handler's address: https://twitter.com" & vbLf, output)
+        Assert.Contains("opener got: " & String.Join(" ", addresses), output)
     End Sub
 
 End Class
