@@ -161,19 +161,36 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub AddLinearStaticCase(sender As Object, e As EventArgs) Handles LinearStaticToolStripMenuItem.Click, ToolStripMenuItem8.Click, ToolStripMenuItem22.Click
+    ''' <summary>
+    ''' The Add new button's menu: each item adds its type of case. The menu closes first, as it is
+    ''' still open when an item is clicked, and would stay open over the dialog.
+    ''' </summary>
+    Private Sub ContextMenuStrip2_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip2.ItemClicked
+        ContextMenuStrip2.Close()
+        If e.ClickedItem Is ToolStripMenuItem8 Then
+            AddLinearStaticCase(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem56 Then
+            AddNonLinearStaticCase(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem57 Then
+            AddResponseSpectrumCase(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem58 Then
+            AddTimeHistoryCase(sender, e)
+        End If
+    End Sub
+
+    Private Sub AddLinearStaticCase(sender As Object, e As EventArgs) Handles LinearStaticToolStripMenuItem.Click, ToolStripMenuItem22.Click
         AddLoadCase(New LinearStatic_case)
     End Sub
 
-    Private Sub AddNonLinearStaticCase(sender As Object, e As EventArgs) Handles NonlinearStaticToolStripMenuItem.Click, ToolStripMenuItem56.Click, ToolStripMenuItem69.Click
+    Private Sub AddNonLinearStaticCase(sender As Object, e As EventArgs) Handles NonlinearStaticToolStripMenuItem.Click, ToolStripMenuItem69.Click
         AddLoadCase(New NonLinearStatic_case)
     End Sub
 
-    Private Sub AddResponseSpectrumCase(sender As Object, e As EventArgs) Handles ResponseSpectrumToolStripMenuItem.Click, ToolStripMenuItem57.Click, ToolStripMenuItem70.Click
+    Private Sub AddResponseSpectrumCase(sender As Object, e As EventArgs) Handles ResponseSpectrumToolStripMenuItem.Click, ToolStripMenuItem70.Click
         AddLoadCase(New ResponseSpectrum_case)
     End Sub
 
-    Private Sub AddTimeHistoryCase(sender As Object, e As EventArgs) Handles TimeHistoryToolStripMenuItem1.Click, ToolStripMenuItem58.Click, TimeHistoryToolStripMenuItem.Click
+    Private Sub AddTimeHistoryCase(sender As Object, e As EventArgs) Handles TimeHistoryToolStripMenuItem1.Click, TimeHistoryToolStripMenuItem.Click
         AddLoadCase(New TimeHistory_case)
     End Sub
 
@@ -286,31 +303,51 @@ Partial Public Class Form1
         End Select
     End Function
 
-    Private Sub RampToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RampToolStripMenuItem.Click, ToolStripMenuItem63.Click
+    ''' <summary>The Add new button's menu of time-history functions.</summary>
+    Private Sub ContextMenuStrip3_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip3.ItemClicked
+        ContextMenuStrip3.Close()
+        If e.ClickedItem Is ToolStripMenuItem63 Then
+            RampToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is TriangularToolStripMenuItem Then
+            TriangularToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is SawtoothToolStripMenuItem Then
+            SawtoothToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem62 Then
+            SineToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem61 Then
+            CosineToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem64 Then
+            FromFileToolStripMenuItem_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem60 Then
+            UserDefinedToolStripMenuItem_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub RampToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RampToolStripMenuItem.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.Ramp))
     End Sub
 
-    Private Sub TriangularToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TriangularToolStripMenuItem1.Click, TriangularToolStripMenuItem.Click
+    Private Sub TriangularToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TriangularToolStripMenuItem1.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.Triangular))
     End Sub
 
-    Private Sub SawtoothToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SawtoothToolStripMenuItem1.Click, SawtoothToolStripMenuItem.Click
+    Private Sub SawtoothToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SawtoothToolStripMenuItem1.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.SawTooth))
     End Sub
 
-    Private Sub SineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SineToolStripMenuItem.Click, ToolStripMenuItem62.Click
+    Private Sub SineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SineToolStripMenuItem.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.Sine))
     End Sub
 
-    Private Sub CosineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CosineToolStripMenuItem.Click, ToolStripMenuItem61.Click
+    Private Sub CosineToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CosineToolStripMenuItem.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.Cosine))
     End Sub
 
-    Private Sub FromFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FromFileToolStripMenuItem.Click, ToolStripMenuItem64.Click
+    Private Sub FromFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FromFileToolStripMenuItem.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.FromFile))
     End Sub
 
-    Private Sub UserDefinedToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserDefinedToolStripMenuItem.Click, ToolStripMenuItem60.Click
+    Private Sub UserDefinedToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserDefinedToolStripMenuItem.Click
         AddTimeHistoryFunction(NewTimeHistoryFunctionForm(FunctionType.UserDefined))
     End Sub
 
@@ -356,15 +393,27 @@ Partial Public Class Form1
         PossibleModelChange()
     End Sub
 
-    Private Sub StandardToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles StandardToolStripMenuItem1.Click, ToolStripMenuItem65.Click
+    ''' <summary>The Add new button's menu of response-spectrum functions.</summary>
+    Private Sub ContextMenuStrip4_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ContextMenuStrip4.ItemClicked
+        ContextMenuStrip4.Close()
+        If e.ClickedItem Is ToolStripMenuItem65 Then
+            StandardToolStripMenuItem1_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem67 Then
+            FromFileToolStripMenuItem1_Click(sender, e)
+        ElseIf e.ClickedItem Is ToolStripMenuItem68 Then
+            UserDefinedToolStripMenuItem1_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub StandardToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles StandardToolStripMenuItem1.Click
         AddResponseSpectrumFunction(New ResponseSpectrumFunctionStandardForm(Model.units))
     End Sub
 
-    Private Sub FromFileToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles FromFileToolStripMenuItem1.Click, ToolStripMenuItem67.Click
+    Private Sub FromFileToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles FromFileToolStripMenuItem1.Click
         AddResponseSpectrumFunction(New ResponseSpectrumFunctionFromFileForm(Model.units))
     End Sub
 
-    Private Sub UserDefinedToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles UserDefinedToolStripMenuItem1.Click, ToolStripMenuItem68.Click
+    Private Sub UserDefinedToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles UserDefinedToolStripMenuItem1.Click
         AddResponseSpectrumFunction(New ResponseSpectrumFunctionUserDefinedForm(Model.units))
     End Sub
 

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports FrameAnalysis
 Imports StructuralModel
 
@@ -16,6 +17,18 @@ Public Class ProjectDataScenarios
     Private Shared Sub SelectRow(grid As DataGridView, text As String)
         grid.ClearSelection()
         grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = text).Selected = True
+    End Sub
+
+    ''' <summary>
+    ''' Clicks an item of an Add new button's menu as the mouse does: the left button goes down on
+    ''' the button, which shows the menu, then moves onto the item and is released there.
+    ''' </summary>
+    Private Shared Sub ClickInMenu(button As Button, item As ToolStripItem)
+        Dim mouse = Sub(c As Control, name As String, x As Integer, y As Integer) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        mouse(button, "OnMouseDown", 0, 0)
+        Dim b = item.Bounds
+        mouse(item.Owner, "OnMouseMove", b.X + b.Width \ 2, b.Y + b.Height \ 2)
+        mouse(item.Owner, "OnMouseUp", b.X + b.Width \ 2, b.Y + b.Height \ 2)
     End Sub
 
     ''' <summary>
@@ -162,7 +175,8 @@ Public Class ProjectDataScenarios
                 row.Cells(3).Value = "1.5"
                 f.OKButton.PerformClick()
             End Sub)
-        form.NonlinearStaticToolStripMenuItem.PerformClick()
+        form.TabControl1.SelectedIndex = 2
+        ClickInMenu(form.Button10, form.ToolStripMenuItem56)
         Say("cases: " & Rows(form.DataGridView6))
         Dim pDelta = DirectCast(form.Model.AnalysisCases.Find(Function(c) c.Name = "P-Delta"), NonLinearStatic_case)
         Say("P-Delta applies: " & pDelta.LoadsApplied.Details)
@@ -203,7 +217,7 @@ Public Class ProjectDataScenarios
 
     ''' <summary>
     ''' The truss edition hides the dynamic items and the Dynamic Data tab; the scenario shows the
-    ''' tab, as the dynamic edition does, and uses the Add new buttons' menus.
+    ''' tab, as the dynamic edition does, and clicks in the Add new buttons' menus.
     ''' </summary>
     Public Shared Sub Functions(form As Form1)
         form.TabControl1.TabPages.Add(form.TabPage6)
@@ -217,7 +231,7 @@ Public Class ProjectDataScenarios
                 Say("sine chart: " & chart(f.ZedGraphControl1))
                 f.Button3.PerformClick()
             End Sub)
-        form.ToolStripMenuItem62.PerformClick()
+        ClickInMenu(form.Button17, form.ToolStripMenuItem62)
         Answer(Of TimeHistoryFunctionUserDefinedForm)(
             Sub(f)
                 For Each p In {"0|0", "1|2", "2|0", "3|-1", "4|0"}
@@ -228,13 +242,13 @@ Public Class ProjectDataScenarios
                 Say("user-defined chart: " & chart(f.ZedGraphControl1))
                 f.Button3.PerformClick()
             End Sub)
-        form.ToolStripMenuItem60.PerformClick()
+        ClickInMenu(form.Button17, form.ToolStripMenuItem60)
         Answer(Of ResponseSpectrumFunctionStandardForm)(
             Sub(f)
                 Say("spectrum chart: " & f.ZedGraphControl1.GraphPane.CurveList(0).Points.Count & " points")
                 f.Button3.PerformClick()
             End Sub)
-        form.ToolStripMenuItem65.PerformClick()
+        ClickInMenu(form.Button22, form.ToolStripMenuItem65)
         Say("time history: " & Rows(form.DataGridView4))
         Say("spectrum: " & Rows(form.DataGridView5) & ", points " & String.Join(" ", form.Model.ResponseSpectrumFunctions(0).Points.Select(Function(p) "(" & p.Period & ";" & p.Acceleration & ")")))
         ' Edit the sine's amplitude, then delete the user-defined function.
