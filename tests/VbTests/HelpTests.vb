@@ -92,11 +92,14 @@ Public Class HelpTests
     End Sub
 
     <Fact>
-    Public Sub GlobalLicence_CustomerIdSentAndRefused_DemoMode()
+    Public Sub GlobalLicence_CustomerIdSentAndRefused_SeatReleasedOnLeaving_RefusedThroughTheUsageReport()
         Dim run = RunWithWeb("HelpScenarios.GlobalLicence")
         Assert.Contains("POST /global_licenses/check Customer=Customer 7&&", run.log)
-        Assert.Contains("message: No global network license is available for this machine.", run.output)
-        Assert.Contains("licence: type NetworkGlobal, ok False, activate shown False, remove shown False", run.output)
+        Assert.Single(Regex.Matches(run.log, "POST /global_licenses/clean_unused_global_licenses.php Customer=Customer 7&&"))
+        Assert.Contains("POST /usage/report Customer=Customer 7&&", run.log)
+        Assert.Equal(2, Regex.Matches(run.output, "message: No global network license is available for this machine\.").Count)
+        Assert.Equal(2, Regex.Matches(run.output, "licence: type NetworkGlobal, ok False, activate shown False, remove shown False").Count)
+        Assert.Contains("licence: type Standalone, ok False, activate shown True, remove shown False", run.output)
     End Sub
 
     <Fact>
@@ -109,12 +112,15 @@ Public Class HelpTests
     End Sub
 
     <Fact>
-    Public Sub WebLink_OpensTheHandlersAddressThroughTheUrlOpener()
+    Public Sub WebLinks_OpenTheHandlersAddressesThroughTheUrlOpener()
         Environment.SetEnvironmentVariable("HELP_URL_OPENER", Path.Combine(Root, "stubs", "UrlOpener", "xdg-open"))
         Dim output = RunScenario("HelpScenarios.WebLink")
-        Dim address = Regex.Match(output, "handler's address: (https?://\S+)").Groups(1).Value
-        Assert.NotEqual("", address)
-        Assert.Contains("opener got: " & address, output)
+        Dim addresses = Regex.Matches(output, "handler's address: (https?://\S+)").Cast(Of Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal(4, addresses.Count)
+        Assert.Contains("Find on facebook, handler's address: https://www.facebook.com" & vbLf, output)
+        Assert.Contains("YouTube channel, handler's address: https://www.youtube.com" & vbLf, output)
+        Assert.Contains("Follow on Twitter, handler's address: https://twitter.com" & vbLf, output)
+        Assert.Contains("opener got: " & String.Join(" ", addresses), output)
     End Sub
 
 End Class
