@@ -17,8 +17,12 @@ Public Module ProgramHost
             info.EnvironmentVariables("MONO_IOMAP") = "all"
             info.EnvironmentVariables("FRAMEANALYSIS_SCENARIO") = scenario
             Using p = Process.Start(info)
-                Dim output = p.StandardOutput.ReadToEnd()
-                Assert.True(p.WaitForExit(180000), scenario & " did not end")
+                ' Read while waiting, so that a scenario left hanging on a dialog is ended at the limit.
+                Dim reading = p.StandardOutput.ReadToEndAsync()
+                Dim ended = p.WaitForExit(180000)
+                If Not ended Then p.Kill()
+                Dim output = reading.Result
+                Assert.True(ended, scenario & " did not end: " & output)
                 Assert.True(output.Contains("SCENARIO OK"), output)
                 Return output
             End Using
