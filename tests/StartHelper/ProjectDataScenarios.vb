@@ -104,6 +104,25 @@ Public Class ProjectDataScenarios
         Say("materials: " & String.Join("|", form.Model.Materials.Select(Function(m) m.Name)))
     End Sub
 
+    ' Adds a cross section from the library list and section that pick chooses, and writes its values.
+    Private Shared Sub InsertFromLibrary(form As Form1, title As String, pick As Action(Of LibrarySectionForm))
+        Answer(Of CrossSectionForm)(
+            Sub(f)
+                Answer(Of LibrarySectionForm)(
+                    Sub(library)
+                        pick(library)
+                        library.Button1.PerformClick()
+                    End Sub)
+                f.BeginInvoke(Sub()
+                                  f.LibraryButton.PerformClick()
+                                  Say(title & ": " & f.NameBox.Text & ", " & f.TypeBox.Text & ", h=" & f.Dimensions("h").Text & ", b=" & f.Dimensions("b").Text &
+                                      ", tf=" & f.Dimensions("tf").Text & ", A=" & f.ABox.Text & ", Iy=" & f.IyBox.Text & ", Wely=" & f.WelyBox.Text)
+                                  f.OKButton.PerformClick()
+                              End Sub)
+            End Sub)
+        form.CrossSectionsToolStripMenuItem.PerformClick()
+    End Sub
+
     Public Shared Sub Sections(form As Form1)
         Answer(Of CrossSectionForm)(
             Sub(f)
@@ -117,26 +136,13 @@ Public Class ProjectDataScenarios
             End Sub)
         form.Button6.PerformClick()
         ' From the library: the second channel of the European shapes.
-        Answer(Of CrossSectionForm)(
-            Sub(f)
-                Answer(Of LibrarySectionForm)(
-                    Sub(library)
-                        library.RadioButton4.Checked = True
-                        library.ComboBox2.SelectedIndex = 1
-                        library.Button1.PerformClick()
-                    End Sub)
-                f.BeginInvoke(Sub()
-                                  f.LibraryButton.PerformClick()
-                                  Say("from library: " & f.NameBox.Text & ", " & f.TypeBox.Text & ", h=" & f.Dimensions("h").Text & ", b=" & f.Dimensions("b").Text &
-                                      ", A=" & f.ABox.Text & ", Iy=" & f.IyBox.Text)
-                                  f.OKButton.PerformClick()
-                              End Sub)
-            End Sub)
-        form.CrossSectionsToolStripMenuItem.PerformClick()
+        InsertFromLibrary(form, "from library",
+                          Sub(library)
+                              library.RadioButton4.Checked = True
+                              library.ComboBox2.SelectedIndex = 1
+                          End Sub)
         ' Every list's count of each shape family, then the first wide flange of the AISC v13 shapes.
-        Answer(Of CrossSectionForm)(
-            Sub(f)
-                Answer(Of LibrarySectionForm)(
+        InsertFromLibrary(form, "from AISC",
                     Sub(library)
                         Dim families = {library.RadioButton1, library.RadioButton4, library.RadioButton5, library.RadioButton6, library.RadioButton7, library.RadioButton8}
                         For i = 0 To library.ComboBox1.Items.Count - 1
@@ -149,16 +155,7 @@ Public Class ProjectDataScenarios
                         library.ComboBox1.SelectedItem = "AISC shapes v13 (in)"
                         library.RadioButton1.Checked = True
                         library.ComboBox2.SelectedIndex = 0
-                        library.Button1.PerformClick()
                     End Sub)
-                f.BeginInvoke(Sub()
-                                  f.LibraryButton.PerformClick()
-                                  Say("from AISC: " & f.NameBox.Text & ", " & f.TypeBox.Text & ", h=" & f.Dimensions("h").Text & ", b=" & f.Dimensions("b").Text &
-                                      ", tf=" & f.Dimensions("tf").Text & ", A=" & f.ABox.Text & ", Iy=" & f.IyBox.Text & ", Wely=" & f.WelyBox.Text)
-                                  f.OKButton.PerformClick()
-                              End Sub)
-            End Sub)
-        form.CrossSectionsToolStripMenuItem.PerformClick()
         ' Edit: the rectangle becomes a circle.
         Answer(Of CrossSectionForm)(
             Sub(f)
