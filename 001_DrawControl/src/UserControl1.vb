@@ -819,6 +819,8 @@ Public Class UserControl1
     ''' results form.
     ''' </summary>
     Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' A click gives the canvas the keyboard, for Escape, Delete and Ctrl+A (Mono does not).
+        Me.Focus()
         If Model Is Nothing Then Exit Sub
         MouseSnap(e)
         HitTest(CurrentPointNoSnap)

@@ -122,12 +122,15 @@ Public Class ModellingScenarios
     End Sub
 
     ''' <summary>
-    ''' A horizontal dimension line from (1, 1) to (5, 3), a label "Rafter" pointing at (3, 2), then
+    ''' A horizontal dimension line from (1, 1) to (5, 3) (its first click gives the canvas the
+    ''' keyboard, which the toolbar's material box had), a label "Rafter" pointing at (3, 2), then
     ''' its text changed to "Top chord".
     ''' </summary>
     Public Shared Sub DimensionLineAndLabel(form As Form1)
         form.DrawLinearDimensionLineToolStripMenuItem.PerformClick()
+        form.ToolStripComboBox1.Focus()
         ClickAt(form, 1, 1)
+        Say("a click gives the canvas the keyboard: " & form.UserControl11.Focused)
         ClickAt(form, 5, 3)
         ClickAt(form, 3, 0)
         For Each d In form.Model.DimensionLines

@@ -40,6 +40,7 @@ Public Class ModellingTests
     <Fact>
     Public Sub DimensionLineAndLabel_DrawnThenLabelTextModified()
         Dim output = Run("DimensionLineAndLabel")
+        Assert.Contains("a click gives the canvas the keyboard: True", output)
         Assert.Contains("dimension line: Linear_Hor 4.000", output)
         Assert.Contains("label: Rafter at 4,1 to 3,2", output)
         Assert.Contains("labels: Top chord" & vbLf, output)
