@@ -59,6 +59,8 @@ Partial Public Class Form1
     ''' list starts again from it.
     ''' </summary>
     Private Sub ShowModel(m As StructuralModel.StructuralModel, fileName As String)
+        ' An action in progress on the old model (a box selection, say) ends, as Escape ends it.
+        UserControl11.Flags.CancelActions()
         Model = m
         ActionsAfterLoadingModel()
         Model.SyncFramesCablesAndNodesWithLoads()

@@ -167,8 +167,8 @@ Public Class FileScenarios
     End Sub
 
     ''' <summary>
-    ''' Captures the canvas as a bitmap; the picture shows the frame where the canvas shows it. Saved and opened again, a
-    ''' click on the canvas selects the frame there.
+    ''' Captures the canvas as a bitmap; the picture shows the frame where the canvas shows it. Saved, then New with a box
+    ''' selection begun, and opened again, a click on the canvas selects the frame there.
     ''' </summary>
     Public Shared Sub CapturePicture(form As Form1)
         MakeTruss(form)
@@ -189,6 +189,9 @@ Public Class FileScenarios
         Dim project = Path.Combine(ProjectsFolder(form), "truss.2df")
         AnswerFileDialog(form.SaveFileDialog1, project)
         form.SaveToolStripMenuItem.PerformClick()
+        ' The roller tool off, a click on an empty spot starts a box selection, which New ends.
+        form.ToolStripButton18.PerformClick()
+        ClickCanvasAt(form, 0.5, 1.5)
         form.NewToolStripMenuItem.PerformClick()
         AnswerFileDialog(form.OpenFileDialog1, project)
         form.OpenToolStripMenuItem.PerformClick()
