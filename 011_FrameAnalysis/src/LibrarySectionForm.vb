@@ -147,7 +147,9 @@ Public Class LibrarySectionForm
 
     Private Sub FillSectionsList()
         If CurrentSectionList IsNot Nothing Then
-
+            ' A new list each time: its binding starts at its first section, where the old list's
+            ' position could lie past the end of the new one.
+            subList = New List(Of LibSection)
             If RadioButton1.Checked Then
                 subList.Clear()
                 subList.AddRange(CurrentSectionList.FindAll(New Predicate(Of LibSection)(AddressOf Find_IwideFlange)))
@@ -174,10 +176,7 @@ Public Class LibrarySectionForm
             ComboBox2.DisplayMember = "LABEL"
 
             m_CurrencyManager = Me.BindingContext(subList)
-            If m_CurrencyManager IsNot Nothing Then
-                m_CurrencyManager.Position = ComboBox2.SelectedIndex
-                m_CurrencyManager.Refresh()
-            End If
+            If m_CurrencyManager IsNot Nothing Then RefreshCurrentSection()
         End If
 
         Button1.Enabled = (subList.Count > 0)
@@ -226,12 +225,19 @@ Public Class LibrarySectionForm
     Private refreshingList As Boolean
 
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
-        If m_CurrencyManager IsNot Nothing And Not refreshingList Then
-            refreshingList = True
-            m_CurrencyManager.Position = ComboBox2.SelectedIndex
-            m_CurrencyManager.Refresh()
-            refreshingList = False
-        End If
+        If m_CurrencyManager IsNot Nothing And Not refreshingList Then RefreshCurrentSection()
+    End Sub
+
+    ''' <summary>
+    ''' Makes the box's section the current one. Mono empties the box's selection on Refresh, so the
+    ''' box is then set back to the current section.
+    ''' </summary>
+    Private Sub RefreshCurrentSection()
+        refreshingList = True
+        m_CurrencyManager.Position = ComboBox2.SelectedIndex
+        m_CurrencyManager.Refresh()
+        ComboBox2.SelectedIndex = m_CurrencyManager.Position
+        refreshingList = False
     End Sub
 
     Public Sub New(ByVal _units As CommonClasses.Units)

@@ -135,11 +135,13 @@ Public Class ProjectDataScenarios
                 f.OKButton.PerformClick()
             End Sub)
         form.Button6.PerformClick()
-        ' From the library: the second channel of the European shapes.
+        ' From the library: the second channel of the European shapes; the box shows the section.
         InsertFromLibrary(form, "from library",
                           Sub(library)
+                              Dim opening = library.ComboBox2.Text
                               library.RadioButton4.Checked = True
                               library.ComboBox2.SelectedIndex = 1
+                              Say("section box: " & opening & ", then " & library.ComboBox2.Text)
                           End Sub)
         ' Every list's count of each shape family, then the first wide flange of the AISC v13 shapes.
         InsertFromLibrary(form, "from AISC",

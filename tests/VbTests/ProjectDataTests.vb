@@ -24,6 +24,7 @@ Public Class ProjectDataTests
     Public Sub Sections_ByHandFromLibraryEditDelete_UsedSectionKept()
         Dim output = ProgramHost.RunScenario("ProjectDataScenarios.Sections")
         ' The shipped European table, installed at the start, in the model's mm and cm units.
+        Assert.Contains("section box: IPE 200, then UPN 200", output)
         Assert.Contains("from library: UPN 200, Channel, h=200, b=75, tf=11.5, A=32.2, Iy=1910, Wely=191", output)
         ' Every list shows sections of each family (I, channel, tee, angle, box, pipe); W12X26 of the
         ' AISC table in inches: 12.2 in deep, 0.380 in flange, A 7.65 in2, Ix 204 in4, Sx 33.4 in3.
