@@ -170,8 +170,6 @@ Public Class LibrarySectionForm
                 subList.AddRange(CurrentSectionList.FindAll(New Predicate(Of LibSection)(AddressOf Find_Pipe)))
             End If
 
-            ' The list is the same object filled anew; Mono shows its new items only when it is bound anew.
-            ComboBox2.DataSource = Nothing
             ComboBox2.DataSource = subList
             ComboBox2.DisplayMember = "LABEL"
 
