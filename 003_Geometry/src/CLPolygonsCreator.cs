@@ -223,6 +223,7 @@ namespace Geometry
                 CreateFromOnePolygon(i);
             }
             CLPolygons = new List<CurviLinearPolygon>();
+            PointsY.Clear();
             for (int i = 1; i <= n; i++)
             {
                 foreach (CurviLinearPolygon cl in TempCLPolygons[i - 1])
@@ -230,7 +231,7 @@ namespace Geometry
                     cl.IsReinforcementAndHandleAsConcLoad = Polygons[i - 1].IsReinforcement ? HandleReinforcementsAsPoints : false;
                 }
                 CLPolygons.AddRange(TempCLPolygons[i - 1]);
-                // PointsY is not cleared here, so heights from earlier calls stay in the list.
+                // PointsY is cleared above, so only heights from this call are in the list.
                 PointsY.AddRange(TempPointsY[i - 1]);
             }
         }
