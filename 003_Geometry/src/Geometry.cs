@@ -108,16 +108,17 @@ namespace Geometry
         // to place the object in the same bucket as the "equal" object
         int IEqualityComparer<Point>.GetHashCode(Point p)
         {
-            return p.y.GetHashCode();
+            return 0;
         }
 
         public static int ComparePointsByYCordinate(Point p1, Point p2)
         {
             // This returns 0 only when the whole point matches within tolerance. Otherwise the
-            // order is decided by y alone.
+            // order is decided by y, and by x when y is the same.
             if (p1.Equals(p2)) return 0;
             if (p1.y > p2.y) return 1;
-            return -1;
+            if (p1.y < p2.y) return -1;
+            return p1.x.CompareTo(p2.x);
         }
     }
     public class _PointCordYComparer : IEqualityComparer<Point>
@@ -141,7 +142,8 @@ namespace Geometry
         {
             if (p1.Equals(p2)) return 0;
             if (p1.y > p2.y) return 1;
-            return -1;
+            if (p1.y < p2.y) return -1;
+            return p1.x.CompareTo(p2.x);
         }
     }
 
@@ -161,16 +163,17 @@ namespace Geometry
 
         int IEqualityComparer<Geometry.Point>.GetHashCode(Geometry.Point p)
         {
-            return p.x.GetHashCode();
+            return 0;
         }
 
         public static int ComparePointsByXCordinate(Point p1, Point p2)
         {
             // This returns 0 only when the whole point matches within tolerance. Otherwise the
-            // order is decided by x alone.
+            // order is decided by x, and by y when x is the same.
             if (p1.Equals(p2)) return 0;
             if (p1.x > p2.x) return 1;
-            return -1;
+            if (p1.x < p2.x) return -1;
+            return p1.y.CompareTo(p2.y);
         }
     }
 
