@@ -489,20 +489,29 @@ namespace Geometry
         public void TranslateOrigin2(double _x, double _y)
         {
             // Moves the existing point objects themselves, so any other segment or polygon sharing
-            // a point also moves. A point shared by two segments of this polygon is shifted once
-            // for each segment.
+            // a point also moves. A point shared by two segments of this polygon is shifted only
+            // once.
+            List<Point> Moved = new List<Point>();
             foreach (Segment s in this.Segments)
             {
-                s.P1.x -= _x;
-                s.P1.y -= _y;
-                s.P2.x -= _x;
-                s.P2.y -= _y;
+                ShiftOnce(s.P1, _x, _y, Moved);
+                ShiftOnce(s.P2, _x, _y, Moved);
                 if (s.Type == SegmentType.CircleArc)
                 {
-                    s.ArcCenter.x -= _x;
-                    s.ArcCenter.y -= _y;
+                    ShiftOnce(s.ArcCenter, _x, _y, Moved);
                 }
             }
+        }
+
+        private static void ShiftOnce(Point p, double _x, double _y, List<Point> Moved)
+        {
+            if (Moved.Any(m => ReferenceEquals(m, p)))
+            {
+                return;
+            }
+            Moved.Add(p);
+            p.x -= _x;
+            p.y -= _y;
         }
         /// <summary>
         /// Two polygons are considered equal if their segments are the same. They can have different materials or references and still be equal.
