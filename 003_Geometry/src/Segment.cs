@@ -130,7 +130,7 @@ namespace Geometry
         {
             // The 360 here is what TotalAngle == 360 tests elsewhere rely on to spot a full
             // circle.
-            if (Math.Abs(theta1 - theta) < GeometricParameters.ZeroDist / Radius) return 360;
+            if (Math.Abs(theta1 - theta) < GeometricParameters.ZeroDist / Radius * 180 / Math.PI) return 360;
             double alpha = theta - theta1;
             if (alpha < 0) return 360 + alpha;
             return alpha;
