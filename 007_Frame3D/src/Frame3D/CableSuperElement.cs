@@ -192,12 +192,11 @@ namespace Frame3D
                 {
                     double _tmpMin, _tmpMax, _tmpminDisps, _tmpmaxDisps;
                     this.GetElementDeformationForLoadCombination(Loc, ((LoadCombinationWithFactor)item).LoadCombination, out _tmpMin, out _tmpMax, out _tmpminDisps, out _tmpmaxDisps, dof);
-                    // A nested combination is added with factor 1, so any factor on that item does
-                    // not scale the deformations.
-                    _Mindisps.Add(1 * _tmpminDisps);
-                    _Maxdisps.Add(1 * _tmpmaxDisps);
-                    _MinValues.Add(1 * _tmpMin);
-                    _MaxValues.Add(1 * _tmpMax);
+                    // A nested combination is scaled by the factor on that item.
+                    _Mindisps.Add(((LoadCombinationWithFactor)item).Factor * _tmpminDisps);
+                    _Maxdisps.Add(((LoadCombinationWithFactor)item).Factor * _tmpmaxDisps);
+                    _MinValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMin);
+                    _MaxValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMax);
 
                 }
             }
