@@ -256,11 +256,12 @@ namespace Frame3D
                     // Each load case item is read at its own maxStep, not at a step shared across
                     // the whole combination.
                     GetNodalDisplacementsForLoadCase(itemWithType.LoadCaseName, out dummyArrayMin, out dummyArrayMax, itemWithType.maxStep);
-                    // The factor is applied after the min and max are taken, so a negative factor
-                    // turns the case minimum into the lower side of the combination values; the
-                    // min and max lists are not swapped.
-                    ValuesMin.Add(itemWithType.Factor * dummyArrayMin[dof - 1]);
-                    ValuesMax.Add(itemWithType.Factor * dummyArrayMax[dof - 1]);
+                    // The factor is applied after the min and max are taken, and the scaled pair
+                    // is reordered so that a negative factor keeps the lower value in the min list.
+                    double scaledMin = itemWithType.Factor * dummyArrayMin[dof - 1];
+                    double scaledMax = itemWithType.Factor * dummyArrayMax[dof - 1];
+                    ValuesMin.Add(Math.Min(scaledMin, scaledMax));
+                    ValuesMax.Add(Math.Max(scaledMin, scaledMax));
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
