@@ -377,13 +377,13 @@ namespace Frame3D
                         // and Fx = 10 the master moment drops by 30.
                         Matrix1d _tmp = MatrixCreation.CreateLsf(node.Ls).Transpose() * node.FinalNodalActions[step - 1];
 
-                        _Ff[node.GlobalDOFIndex[0]] = _Ff[node.GlobalDOFIndex[0]] + node.FinalNodalActions[step - 1].matrix[0];
-                        _Ff[node.GlobalDOFIndex[1]] = _Ff[node.GlobalDOFIndex[1]] + node.FinalNodalActions[step - 1].matrix[1];
+                        _Ff[node.GlobalDOFIndex[0]] = _Ff[node.GlobalDOFIndex[0]] + _tmp.matrix[0];
+                        _Ff[node.GlobalDOFIndex[1]] = _Ff[node.GlobalDOFIndex[1]] + _tmp.matrix[1];
                         _Ff[node.GlobalDOFIndex[5]] = _Ff[node.GlobalDOFIndex[5]] + _tmp.matrix[5] - node.yi * _tmp.matrix[0] + node.xi * _tmp.matrix[1];
 
-                        // Only DOFs 2 to 5 are handled by the loop; x and rz were already routed
+                        // Only DOFs 3 to 5 are handled by the loop; x, y and rz were already routed
                         // to the master DOFs above.
-                        for (int i = 2; i <= 5; i++)
+                        for (int i = 3; i <= 5; i++)
                         {
                             if (node.ConstraintDOF(i) == true)
                             {
