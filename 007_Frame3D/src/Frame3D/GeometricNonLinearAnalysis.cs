@@ -362,7 +362,7 @@ namespace Frame3D
                 }
 
                 // This is raised once per load step, whether or not the step converged.
-                this.IncrementProgressBarForLoadStep();
+                this.OnIncrementProgressBarForLoadStep();
             }
 
             return analysis_converged;
