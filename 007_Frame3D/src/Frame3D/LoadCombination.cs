@@ -35,7 +35,7 @@ namespace Frame3D
             get
             {
                 // Flattens nested combinations into one list; the factor of a nested combination
-                // is not applied to its cases here.
+                // is applied to each of its cases.
                 var loadCasesAll = new List<LoadCaseWithFactor>();
                 foreach (var item in Items)
                 {
@@ -44,7 +44,7 @@ namespace Frame3D
                         var lcomboitem = (LoadCombinationWithFactor)item;
                         foreach (var lf in lcomboitem.LoadCombination.LoadCasesWithFactor)
                         {
-                            loadCasesAll.Add(lf);                            
+                            loadCasesAll.Add(new LoadCaseWithFactor(lf.LoadCaseName, lf.Factor * lcomboitem.Factor) { maxStep = lf.maxStep });
                         }
                         continue;
                     }
