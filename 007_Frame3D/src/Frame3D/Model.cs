@@ -2999,9 +2999,9 @@ namespace Frame3D
                     node.GlobalDOFIndex[1] = NewLabels[node.GlobalDOFIndex[1]] - 1;
                     node.GlobalDOFIndex[5] = NewLabels[node.GlobalDOFIndex[5]] - 1;
 
-                    node.Diaphragm.newLabels[0] = NewLabels[node.GlobalDOFIndex[0]] - 1;
-                    node.Diaphragm.newLabels[1] = NewLabels[node.GlobalDOFIndex[1]] - 1;
-                    node.Diaphragm.newLabels[2] = NewLabels[node.GlobalDOFIndex[5]] - 1;
+                    node.Diaphragm.newLabels[0] = node.GlobalDOFIndex[0];
+                    node.Diaphragm.newLabels[1] = node.GlobalDOFIndex[1];
+                    node.Diaphragm.newLabels[2] = node.GlobalDOFIndex[5];
                     for (int j = 3; j <= 5; j++)
                         if (!node.ConstraintDOF(j))
                             node.GlobalDOFIndex[j - 1] = NewLabels[node.GlobalDOFIndex[j - 1]] - 1;
