@@ -48,8 +48,7 @@ namespace MathLib
         }
 
         /// <summary>
-        /// Zero values are skipped, so setting an existing entry to 0 leaves its old value in
-        /// place.
+        /// Zero values are not stored; setting an existing entry to 0 without adding removes it.
         /// </summary>
         public void SetValue(Int32 row, Int32 col, double val, bool AddtoCurrent)
         {
@@ -71,6 +70,10 @@ namespace MathLib
                 {
                     A.Add(index, val);
                 }
+            }
+            else if (!AddtoCurrent)
+            {
+                A.Remove(GetIndex(row, col));
             }
         }
 
