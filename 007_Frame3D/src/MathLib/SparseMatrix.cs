@@ -221,14 +221,16 @@ namespace MathLib
 
         /// <summary>
         /// Works on a clone, so this matrix keeps its values; column i of the result solves against
-        /// the i-th unit vector. The factor result is not checked, so a non-positive pivot stops
-        /// factoring partway.
+        /// the i-th unit vector. A non-positive pivot stops factoring and throws.
         /// </summary>
         public Matrix2d Inverse()
         {
             Matrix2d A1 = new Matrix2d(new double[TotalRows, 0]);
             SparseMatrix K1 = (SparseMatrix)Clone();
-            K1.LDLDecomposition(0);
+            if (!K1.LDLDecomposition(0))
+            {
+                throw new Exception("Matrix is not positive definite");
+            }
             for (int i = 1; i <= TotalRows; i++)
             {
                 Matrix1d X1 = new Matrix1d(new double[TotalRows]);
