@@ -27,7 +27,7 @@ namespace SectionAnalysis
 
             // CGOLD = (3 - sqrt 5) / 2, about 0.381966. On [0, 10] the first probe is at 3.81966.
             double CGOLD = 0.5 * (3 - Math.Sqrt(5));
-            double EPS = Math.Sqrt(double.Epsilon);
+            double EPS = Math.Sqrt(Math.Pow(2, -52));
             double a_init = leftEnd;
             double b_init = rightEnd;
 
@@ -79,7 +79,7 @@ namespace SectionAnalysis
                 //The above conditions determine the acceptability of the parabolic fit. Here we
                 //take the golden section step into the larger of the two segments.
                 if (Math.Abs(p) >= Math.Abs(0.5 * q * r) ||
-                       p >= q * (a_init - minLoc) ||
+                       p <= q * (a_init - minLoc) ||
                        p >= q * (b_init - minLoc))
                 {
                     // The golden step goes into the larger of the two parts of the bracket,
@@ -158,7 +158,7 @@ namespace SectionAnalysis
             double a, b, d, e, u, v, w, x;
 
             double CGOLD = 0.5 * (3 - Math.Sqrt(5));
-            double EPS = Math.Sqrt(double.Epsilon);
+            double EPS = Math.Sqrt(Math.Pow(2, -52));
             double a_init = leftEnd;
             double b_init = rightEnd;
 
@@ -205,7 +205,7 @@ namespace SectionAnalysis
                 //The above conditions determine the acceptability of the parabolic fit. Here we
                 //take the golden section step into the larger of the two segments.
                 if (Math.Abs(p) >= Math.Abs(0.5 * q * r) ||
-                       p >= q * (a_init - minLoc) ||
+                       p <= q * (a_init - minLoc) ||
                        p >= q * (b_init - minLoc))
                 {
                     e = (minLoc < x ? b_init : a_init) - minLoc;
