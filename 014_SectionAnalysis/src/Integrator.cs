@@ -212,6 +212,14 @@ namespace SectionAnalysis
                 Integrations[0, 3] = CLPol.Integrations[0, 3];
             }
 
+            // Cached bending values likewise overwrite their skipped (zero) entries.
+            if (!OnlyAxialForce && CLPol.IntegrCalculatedForAll)
+            {
+                Integrations[0, 4] = CLPol.Integrations[0, 4];
+                for (int j = 0; j < 5; j++)
+                    Integrations[1, j] = CLPol.Integrations[1, j];
+            }
+
             // Marks the piece as done. A later axial-only call clears IntegrCalculatedForAll, so
             // the bending terms are computed again on the next full call.
             CLPol.IntegrCalculatedForAxial = true;
