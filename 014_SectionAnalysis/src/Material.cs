@@ -496,7 +496,7 @@ namespace SectionAnalysis
         {
             int[] Ns = new int[StressStrainCurve.Count];
 
-            Ns[0] = 0;
+            if (Ns.Length > 0) Ns[0] = 0;
             for (int i = 1; i < StressStrainCurve.Count; i++)
             {
 
