@@ -363,12 +363,10 @@ namespace SectionAnalysis
             RatioPlaced = (reinfArea_PostedByDesigner + reinfArea_LastIter) / concreteArea;
 
             // Checks the reinforcement at its current scale (delta 1).
-            Interaction(1);
+            double momentRatio = Interaction(1);
 
 
             double edNorm = Math.Sqrt(Ned * Ned + Myed*Myed + Mzed*Mzed);
-            // Ned appears in both norms, so the ratio compares the full N-My-Mz vectors.
-            double resNorm = Math.Sqrt(Ned * Ned + My_inter * My_inter + Mz_inter * Mz_inter);
 
             if (edNorm == 0)
             {
@@ -376,7 +374,7 @@ namespace SectionAnalysis
             }
             else
             {
-                res.Ratio = edNorm / resNorm;
+                res.Ratio = momentRatio;
             }
 
             if (outside_axial_force_limits)
