@@ -31,9 +31,7 @@ namespace SectionAnalysis
         {
             // c is the squared inverse of the golden ratio 
             double c = 0.5 * (3 - Math.Sqrt(5));
-            // Double.Epsilon is the smallest positive subnormal, so this relative term is about
-            // 2.2e-162 and in practice only the absolute epsilon controls tol.
-            double sqrtEpsilon = Math.Sqrt(Double.Epsilon);
+            double sqrtEpsilon = Math.Sqrt(Math.Pow(2, -52));
 
             double a = leftEnd;
             double b = rightEnd;
@@ -87,7 +85,7 @@ namespace SectionAnalysis
                 // The parabolic step is taken only if it lies inside (a, b) and is shorter than
                 // half the step before the last; otherwise a golden-section step is used.
                 if (Math.Abs(p) < Math.Abs(0.5 * q * r) &&
-                    p < q * (a - minLoc) && p < q * (b - minLoc))
+                    p > q * (a - minLoc) && p < q * (b - minLoc))
                 {   // parabolic interpolation step
                     d = p / q;
                     u = minLoc + d;  // f must not be evaluated too close to ax or bx
