@@ -193,10 +193,8 @@ namespace Frame3D
                     double _tmpMin, _tmpMax, _tmpminDisps, _tmpmaxDisps;
                     this.GetElementDeformationForLoadCombination(Loc, ((LoadCombinationWithFactor)item).LoadCombination, out _tmpMin, out _tmpMax, out _tmpminDisps, out _tmpmaxDisps, dof);
                     // A nested combination is scaled by the factor on that item.
-                    _Mindisps.Add(((LoadCombinationWithFactor)item).Factor * _tmpminDisps);
-                    _Maxdisps.Add(((LoadCombinationWithFactor)item).Factor * _tmpmaxDisps);
-                    _MinValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMin);
-                    _MaxValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMax);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, _tmpminDisps, _tmpmaxDisps, _Mindisps, _Maxdisps);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, _tmpMin, _tmpMax, _MinValues, _MaxValues);
 
                 }
             }
@@ -278,17 +276,14 @@ namespace Frame3D
                     double tmpMin, tmpMax;
                     GetAxialForceForLoadCase(Loc, load.LoadCaseName, out tmpMin, out tmpMax, load.maxStep);
                     // The factor is applied after the query because GetAxialForceForLoadCase takes
-                    // no factor. A negative factor swaps which entry is really the smaller one,
-                    // but both are still fed into Superposition.
-                    _MinValues.Add(load.Factor * tmpMin);
-                    _MaxValues.Add(load.Factor * tmpMax);
+                    // no factor; a negative factor swaps the min and max.
+                    GeneralLibrary.AddFactored(load.Factor, tmpMin, tmpMax, _MinValues, _MaxValues);
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double _tmpMin, _tmpMax;
                     this.GetAxialForceForLoadCombination(Loc, ((LoadCombinationWithFactor)item).LoadCombination, out _tmpMin, out _tmpMax);
-                    _MinValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMin);
-                    _MaxValues.Add(((LoadCombinationWithFactor)item).Factor * _tmpMax);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, _tmpMin, _tmpMax, _MinValues, _MaxValues);
                 }
             }
 

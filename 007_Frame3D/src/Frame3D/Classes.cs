@@ -256,19 +256,15 @@ namespace Frame3D
                     // Each load case item is read at its own maxStep, not at a step shared across
                     // the whole combination.
                     GetNodalDisplacementsForLoadCase(itemWithType.LoadCaseName, out dummyArrayMin, out dummyArrayMax, itemWithType.maxStep);
-                    // The factor is applied after the min and max are taken, and the scaled pair
-                    // is reordered so that a negative factor keeps the lower value in the min list.
-                    double scaledMin = itemWithType.Factor * dummyArrayMin[dof - 1];
-                    double scaledMax = itemWithType.Factor * dummyArrayMax[dof - 1];
-                    ValuesMin.Add(Math.Min(scaledMin, scaledMax));
-                    ValuesMax.Add(Math.Max(scaledMin, scaledMax));
+                    // The factor is applied after the min and max are taken; a negative factor
+                    // swaps them.
+                    GeneralLibrary.AddFactored(itemWithType.Factor, dummyArrayMin[dof - 1], dummyArrayMax[dof - 1], ValuesMin, ValuesMax);
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double dummyMax, dummyMin;
                     GetNodalDisplacementsForLoadCombination(((LoadCombinationWithFactor)item).LoadCombination, out dummyMin, out dummyMax, dof);
-                    ValuesMin.Add(((LoadCombinationWithFactor)item).Factor * dummyMin);
-                    ValuesMax.Add(((LoadCombinationWithFactor)item).Factor * dummyMax);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, dummyMin, dummyMax, ValuesMin, ValuesMax);
                 }
             }
             // The minimum list and the maximum list are superposed separately; only the lower
@@ -372,15 +368,13 @@ namespace Frame3D
                 {
                     LoadCaseWithFactor itemWithType = (LoadCaseWithFactor)item;
                     GetReactionsForLoadCase(itemWithType.LoadCaseName, out dummyArrayMin, out dummyArrayMax, itemWithType.maxStep);
-                    ValuesMin.Add(itemWithType.Factor * dummyArrayMin[dof - 1]);
-                    ValuesMax.Add(itemWithType.Factor * dummyArrayMax[dof - 1]);
+                    GeneralLibrary.AddFactored(itemWithType.Factor, dummyArrayMin[dof - 1], dummyArrayMax[dof - 1], ValuesMin, ValuesMax);
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double dummyMax, dummyMin;
                     GetReactionsForLoadCombination(((LoadCombinationWithFactor)item).LoadCombination, out dummyMin, out dummyMax, dof);
-                    ValuesMin.Add(((LoadCombinationWithFactor)item).Factor * dummyMin);
-                    ValuesMax.Add(((LoadCombinationWithFactor)item).Factor * dummyMax);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, dummyMin, dummyMax, ValuesMin, ValuesMax);
                 }
             }
             GeneralLibrary.Superposition(comb.Type, ValuesMin, out dummy, out MinValue);
@@ -470,15 +464,13 @@ namespace Frame3D
                 {
                     LoadCaseWithFactor itemWithType = (LoadCaseWithFactor)item;
                     GetSpringReactionsForLoadCase(itemWithType.LoadCaseName, out dummyArrayMin, out dummyArrayMax, itemWithType.maxStep);
-                    ValuesMin.Add(itemWithType.Factor * dummyArrayMin[dof - 1]);
-                    ValuesMax.Add(itemWithType.Factor * dummyArrayMax[dof - 1]);
+                    GeneralLibrary.AddFactored(itemWithType.Factor, dummyArrayMin[dof - 1], dummyArrayMax[dof - 1], ValuesMin, ValuesMax);
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double dummyMax, dummyMin;
                     GetSpringReactionsForLoadCombination(((LoadCombinationWithFactor)item).LoadCombination, out dummyMin, out dummyMax, dof);
-                    ValuesMin.Add(((LoadCombinationWithFactor)item).Factor * dummyMin);
-                    ValuesMax.Add(((LoadCombinationWithFactor)item).Factor * dummyMax);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, dummyMin, dummyMax, ValuesMin, ValuesMax);
                 }
             }
             GeneralLibrary.Superposition(comb.Type, ValuesMin, out dummy, out MinValue);

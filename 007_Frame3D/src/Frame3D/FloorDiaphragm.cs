@@ -200,15 +200,13 @@ namespace Frame3D
                     GetDisplacementsForLoadCase(lcombitem.LoadCaseName, out MinVals, out MaxVals, lcombitem.maxStep);
                     // Minima and maxima are kept in separate lists so the combination type is
                     // applied to each bound on its own.
-                    disps_for_comb.Add(lcombitem.Factor * MinVals[dof - 1]);
-                    disps_for_comb2.Add(lcombitem.Factor * MaxVals[dof - 1]);
+                    GeneralLibrary.AddFactored(lcombitem.Factor, MinVals[dof - 1], MaxVals[dof - 1], disps_for_comb, disps_for_comb2);
                 }
                 else if (item.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double v1, v2;
                     GetDisplacementsForLoadCombination(((LoadCombinationWithFactor)item).LoadCombination, out v1, out v2, dof);
-                    disps_for_comb.Add((((LoadCombinationWithFactor)item).Factor) * v1);
-                    disps_for_comb2.Add((((LoadCombinationWithFactor)item).Factor) * v2);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)item).Factor, v1, v2, disps_for_comb, disps_for_comb2);
                 }                    
 
             }

@@ -616,11 +616,8 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetDisplacementsForLoadCase(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    // The factor is applied to the item min and max as they are. A negative factor
-                    // turns an item's minimum into a larger value, and the superposition takes
-                    // care of the ordering.
-                    MaxVal.Add(LCF.Factor * LCMinDisplacements[dof - 1]);
-                    MinVal.Add(LCF.Factor * LCMaxDisplacements[dof - 1]);
+                    // A negative factor swaps the item's min and max.
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
@@ -628,8 +625,7 @@ namespace Frame3D
                     // A nested combination is evaluated for the same DOF and scaled by its own
                     // factor.
                     this.GetDisplacementsForLoadCombination(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    MaxVal.Add(((LoadCombinationWithFactor)var).Factor * res1);
-                    MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
                 }
             }
             double rrr;
@@ -750,15 +746,13 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetInternalForcesForLoadCase(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    MaxVal.Add(LCF.Factor * LCMinDisplacements[dof - 1]);
-                    MinVal.Add(LCF.Factor * LCMaxDisplacements[dof - 1]);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetInternalForcesForLoadCombination(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    MaxVal.Add(((LoadCombinationWithFactor)var).Factor * res1);
-                    MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
                 }
             }
             double rrr;
@@ -900,15 +894,13 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetDisplacementsForLoadCase_2DFA(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    MaxVal.Add(LCF.Factor * LCMinDisplacements[dof - 1]);
-                    MinVal.Add(LCF.Factor * LCMaxDisplacements[dof - 1]);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetDisplacementsForLoadCombination_2DFA(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    MaxVal.Add(((LoadCombinationWithFactor)var).Factor * res1);
-                    MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
                 }
             }
             double rrr;
@@ -1024,15 +1016,13 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetInternalForcesForLoadCase_2DFA(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    MaxVal.Add(LCF.Factor * LCMinDisplacements[dof - 1]);
-                    MinVal.Add(LCF.Factor * LCMaxDisplacements[dof - 1]);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetInternalForcesForLoadCombination_2DFA(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    MaxVal.Add(((LoadCombinationWithFactor)var).Factor * res1);
-                    MinVal.Add(((LoadCombinationWithFactor)var).Factor * res2);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
                 }
             }
             double rrr;

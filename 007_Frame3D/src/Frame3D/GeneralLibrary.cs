@@ -114,6 +114,16 @@ namespace Frame3D
 		/// MinValue/MaxValue for ENVE. Example: {3,-4} gives ABS ±7, ADD 3/-1 as Max=Min=-1, SRSS
 		/// ±5, ENVE max 3 and min -4.
 		/// </summary>
+		/// <summary>
+		/// Adds an item's min and max, times its factor, to the lists of minima and maxima. A
+		/// negative factor swaps them, so the list of minima keeps the lower value.
+		/// </summary>
+		internal static void AddFactored(double Factor, double Min, double Max, List<double> Mins, List<double> Maxs)
+		{
+			Mins.Add(Math.Min(Factor * Min, Factor * Max));
+			Maxs.Add(Math.Max(Factor * Min, Factor * Max));
+		}
+
 		internal static void Superposition(ComboType Type, List<double> L, out double Max, out double Min)
 		{
 			Max = 0;
