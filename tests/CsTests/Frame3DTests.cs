@@ -288,6 +288,15 @@ public class Frame3DTests
         f.GetInternalForcesForLoadCombination_2DFA(L / 2, Combination(ComboType.Envelope, ("G", 1), ("Q", 1)), out min, out max);
         AssertClose(Math.Min(Forces(f, L / 2, "G")[4], Forces(f, L / 2, "Q")[4]), min[4]);
         AssertClose(Math.Max(Forces(f, L / 2, "G")[4], Forces(f, L / 2, "Q")[4]), max[4]);
+
+        // A nested envelope taken -2 times: its maximum, reversed and doubled, is the minimum.
+        var reversed = new LoadCombination("R", ComboType.ADD);
+        reversed.Items.Add(new LoadCombinationWithFactor(Combination(ComboType.Envelope, ("G", 1), ("Q", 1)), -2));
+        mid.GetNodalDisplacementsForLoadCombination(reversed, out min, out max);
+        AssertClose(-2 * Math.Max(Displacements(mid, "G")[1], Displacements(mid, "Q")[1]), min[1]);
+        f.GetInternalForcesForLoadCombination_2DFA(L / 2, reversed, out min, out max);
+        AssertClose(-2 * Math.Max(Forces(f, L / 2, "G")[4], Forces(f, L / 2, "Q")[4]), min[4]);
+        Assert.Equal(-2, reversed.LoadCasesWithFactor[0].Factor);
     }
 
     [Fact]

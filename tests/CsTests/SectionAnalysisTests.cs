@@ -162,6 +162,10 @@ public class SectionAnalysisTests
 
         check = rc.Check(new LoadCaseNMM { Name = "over", _My = MRd * 1.2 }, out _);
         Assert.False(check.adequate);
+        // Under a large axial force the ratio is still the moment over the capacity at that force.
+        double MRdN = new Solver { analysisModel = model }.Interaction_RCcodeBased_MM(-1000).My_values[0];
+        check = rc.Check(new LoadCaseNMM { Name = "N", N = -1000, _My = MRdN * 1.2 }, out _);
+        Assert.Equal(1.2, check.Ratio, 2);
     }
 
     [Fact]
