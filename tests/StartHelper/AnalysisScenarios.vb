@@ -3,7 +3,7 @@ Imports FrameAnalysis
 Imports StructuralModel
 
 ''' <summary>
-''' Scenarios of the Analysis menu and the results view (issue 12), each from the program's start.
+''' Scenarios of the Analysis menu and the results view, each from the program's start.
 ''' The model is built through the model's API as the canvas builds it (a truss's members are
 ''' frames released at both ends); the second load case, the non-linear static case and the
 ''' combinations are put into the model as the load-case and combination dialogs would.

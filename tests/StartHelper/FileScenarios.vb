@@ -6,8 +6,7 @@ Imports StructuralModel
 
 ''' <summary>
 ''' The File menu and undo/redo, worked through the main window's own menu items. The model is made
-''' on the canvas with the toolbar's frame and support tools; the canvas's PossibleModelChange event
-''' is joined to Form1's as the modelling issue joins it.
+''' on the canvas with the toolbar's frame and support tools.
 ''' </summary>
 Public Class FileScenarios
 

@@ -40,7 +40,6 @@ Public Class HelpScenarios
 
     ''' <summary>
     ''' Network (local) against the stand-in licence server, an analysis, and back to standalone.
-    ''' Run Analysis is joined by another issue, so Calculate is called as it would call it.
     ''' </summary>
     Public Shared Sub NetworkLicence(form As Form1)
         Answer(Of NetworkLicenseSettingsForm)(Sub(f)

@@ -4,9 +4,8 @@ Imports StructuralModel
 
 ''' <summary>
 ''' The project-data jobs, each worked through Form1's menus, grid buttons and dialogs from the
-''' program's start (ProjectDataTests runs them). A frame drawn with the mouse belongs to the
-''' modelling issue: where a job needs a frame that uses a material or a section, the scenario adds
-''' it to the model directly.
+''' program's start (ProjectDataTests runs them). Where a job needs a frame that uses a material or
+''' a section, the scenario adds it to the model directly.
 ''' </summary>
 Public Class ProjectDataScenarios
 

@@ -5,7 +5,7 @@ Imports CrystalDecisions.Windows.Forms
 Imports FrameAnalysis
 
 ''' <summary>
-''' The calculation report and the Settings jobs (issue 13), each from the program's start on a
+''' The calculation report and the Settings jobs, each from the program's start on a
 ''' truss drawn on the canvas and analysed with Run Analysis: members (0,0)-(2,0), (2,0)-(4,0),
 ''' (0,0)-(2,2), (2,2)-(4,0), (2,0)-(2,2), a hinge at (0,0), a roller at (4,0), 10 kN down at (2,2).
 ''' SettingsTests runs them.
