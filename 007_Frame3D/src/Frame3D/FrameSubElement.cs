@@ -115,9 +115,9 @@ namespace Frame3D
 		internal void InitialCalculations()
 		{			   
 			this.Length = Math.Sqrt(Math.Pow(EndingNode.x - StartingNode.x, 2) + Math.Pow(EndingNode.y - StartingNode.y, 2) + Math.Pow(EndingNode.z - StartingNode.z, 2));			   
-			// Rounds to as many decimals as DistEpsilon resolves plus one. For example,
-			// DistEpsilon = 0.001 gives Log10 = -3, so the length is rounded to 4 decimals and
-			// tiny coordinate noise does not leak into the matrices.
+			// Rounds to one decimal fewer than DistEpsilon resolves, as the super element's
+			// Length() does. For example, DistEpsilon = 0.001 gives Log10 = -3, so the length is
+			// rounded to 2 decimals and tiny coordinate noise does not leak into the matrices.
 			this.Length=Math.Round(Length,-(int)Math.Log10(GeneralData.DistEpsilon) - 1);       
 			
 			//Calculate Released and Free DOFs
