@@ -598,15 +598,14 @@ namespace Frame3D
         }
         /// <summary>
         /// Combines one DOF (1 to 6) over the items of a combination, recursing into nested
-        /// combinations. Each factored item minimum goes into the list named MaxVal, and each
-        /// factored item maximum into MinVal. The two calls after the loop then take the minimum of
-        /// the first list and the maximum of the second. Keep the pairing between lists and outputs
-        /// if either side is changed.
+        /// combinations. Each factored item minimum goes into MinVal, and each factored item maximum
+        /// into MaxVal. The two calls after the loop then take the minimum of the first list and the
+        /// maximum of the second.
         /// </summary>
         private void GetDisplacementsForLoadCombination(Double Loc, LoadCombination comb, out double MinValue, out double MaxValue, int dof)
         {
-            List<double> MaxVal = new List<double>();
             List<double> MinVal = new List<double>();
+            List<double> MaxVal = new List<double>();
 
             foreach (LoadCombinationItem var in comb.Items)
             {
@@ -617,7 +616,7 @@ namespace Frame3D
                     this.GetDisplacementsForLoadCase(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
                     // A negative factor swaps the item's min and max.
-                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MinVal, MaxVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
@@ -625,13 +624,12 @@ namespace Frame3D
                     // A nested combination is evaluated for the same DOF and scaled by its own
                     // factor.
                     this.GetDisplacementsForLoadCombination(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MinVal, MaxVal);
                 }
             }
-            double rrr;
-            // rrr collects the unused half of each superposition result.
-            GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
-            GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
+            double unused;
+            GeneralLibrary.Superposition(comb.Type, MinVal, out unused, out MinValue);
+            GeneralLibrary.Superposition(comb.Type, MaxVal, out MaxValue, out unused);
         }
         /// <summary>
         /// Runs the single-DOF combination once per component. dof is 1-based, while the arrays are
@@ -731,12 +729,12 @@ namespace Frame3D
         }
         /// <summary>
         /// Same min/max pairing as in the displacement combination: factored item minima go into
-        /// MaxVal, factored maxima into MinVal.
+        /// MinVal, factored maxima into MaxVal.
         /// </summary>
         private void GetInternalForcesForLoadCombination(Double Loc, LoadCombination comb, out double MinValue, out double MaxValue, int dof)
         {
-            List<double> MaxVal = new List<double>();
             List<double> MinVal = new List<double>();
+            List<double> MaxVal = new List<double>();
 
             foreach (LoadCombinationItem var in comb.Items)
             {
@@ -746,18 +744,18 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetInternalForcesForLoadCase(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MinVal, MaxVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetInternalForcesForLoadCombination(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MinVal, MaxVal);
                 }
             }
-            double rrr;
-            GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
-            GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
+            double unused;
+            GeneralLibrary.Superposition(comb.Type, MinVal, out unused, out MinValue);
+            GeneralLibrary.Superposition(comb.Type, MaxVal, out MaxValue, out unused);
         }
         public void GetInternalForcesForLoadCombination(Double Loc, LoadCombination comb, out double[] MinValues, out double[] MaxValues)
         {
@@ -883,8 +881,8 @@ namespace Frame3D
         /// </summary>
         private void GetDisplacementsForLoadCombination_2DFA(Double Loc, LoadCombination comb, out double MinValue, out double MaxValue, int dof)
         {
-            List<double> MaxVal = new List<double>();
             List<double> MinVal = new List<double>();
+            List<double> MaxVal = new List<double>();
 
             foreach (LoadCombinationItem var in comb.Items)
             {
@@ -894,18 +892,18 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetDisplacementsForLoadCase_2DFA(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MinVal, MaxVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetDisplacementsForLoadCombination_2DFA(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MinVal, MaxVal);
                 }
             }
-            double rrr;
-            GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
-            GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
+            double unused;
+            GeneralLibrary.Superposition(comb.Type, MinVal, out unused, out MinValue);
+            GeneralLibrary.Superposition(comb.Type, MaxVal, out MaxValue, out unused);
         }
         /// <summary>
         /// Fills all six components of the 2D combination result, one DOF at a time.
@@ -1005,8 +1003,8 @@ namespace Frame3D
         /// </summary>
         private void GetInternalForcesForLoadCombination_2DFA(Double Loc, LoadCombination comb, out double MinValue, out double MaxValue, int dof)
         {
-            List<double> MaxVal = new List<double>();
             List<double> MinVal = new List<double>();
+            List<double> MaxVal = new List<double>();
 
             foreach (LoadCombinationItem var in comb.Items)
             {
@@ -1016,18 +1014,18 @@ namespace Frame3D
                     double[] LCMinDisplacements, LCMaxDisplacements;
                     this.GetInternalForcesForLoadCase_2DFA(Loc, LCF.LoadCaseName, out LCMinDisplacements, out LCMaxDisplacements, LCF.maxStep);
 
-                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(LCF.Factor, LCMinDisplacements[dof - 1], LCMaxDisplacements[dof - 1], MinVal, MaxVal);
                 }
                 else if (var.type == LoadCombinationItem_Type.LoadCombo)
                 {
                     double res1 = 0, res2 = 0;
                     this.GetInternalForcesForLoadCombination_2DFA(Loc, ((LoadCombinationWithFactor)var).LoadCombination, out res1, out res2, dof);
-                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MaxVal, MinVal);
+                    GeneralLibrary.AddFactored(((LoadCombinationWithFactor)var).Factor, res1, res2, MinVal, MaxVal);
                 }
             }
-            double rrr;
-            GeneralLibrary.Superposition(comb.Type, MaxVal, out rrr, out MinValue);
-            GeneralLibrary.Superposition(comb.Type, MinVal, out MaxValue, out rrr);
+            double unused;
+            GeneralLibrary.Superposition(comb.Type, MinVal, out unused, out MinValue);
+            GeneralLibrary.Superposition(comb.Type, MaxVal, out MaxValue, out unused);
         }
         public void GetInternalForcesForLoadCombination_2DFA(Double Loc, LoadCombination comb, out double[] MinValues, out double[] MaxValues)
         {
