@@ -509,7 +509,7 @@ namespace SectionAnalysis
             }
             List<StressStrainSegment> newStressStrainCurve = new List<StressStrainSegment>();
             int ii = 1;
-            int iii = 0;
+            int newIndex = 0;
 
             double new_eStart = 0, new_sStart = 0, new_eEnd = 0, new_sEnd = 0;
             while (ii <= StressStrainCurve.Count)
@@ -539,10 +539,10 @@ namespace SectionAnalysis
 
                 // The interior points of the first segment still define the polynomial, so the
                 // merged span keeps the same curve.
-                StressStrainSegment new_ss = new StressStrainSegment(iii, ss1.BelongsToMaterial, new_eStart, new_sStart, new_eEnd, new_sEnd, ss1.e3, ss1.s3, ss1.e4, ss1.s4, ss1.Type);
+                StressStrainSegment new_ss = new StressStrainSegment(newIndex, ss1.BelongsToMaterial, new_eStart, new_sStart, new_eEnd, new_sEnd, ss1.e3, ss1.s3, ss1.e4, ss1.s4, ss1.Type);
                 new_ss.dummyZeroStress = ss1.dummyZeroStress;
                 new_ss.dummyHardStiffness = ss1.dummyHardStiffness;
-                iii++;// index counter
+                newIndex++;// index counter
 
 
                 newStressStrainCurve.Add(new_ss);

@@ -172,10 +172,10 @@ namespace Frame3D
                 // One period per analysis, in the same order as the value lists, because the modal
                 // combination pairs each value with its own period and damping ratio.
                 double[] T = new double[analysesToCover.Count];
-                int iii = 0;
+                int periodIndex = 0;
                 foreach (var item in analysesToCover)
                 {
-                    T[iii++] = LoadCases[item - 1].T;
+                    T[periodIndex++] = LoadCases[item - 1].T;
                 }
                 // Each DOF is combined on its own, so the six outputs are independent values and
                 // need not come from the same instant or mode pattern.
@@ -333,10 +333,10 @@ namespace Frame3D
             else
             {
                 double[] T = new double[analysesToCover.Count];
-                int iii = 0;
+                int periodIndex = 0;
                 foreach (var item in analysesToCover)
                 {
-                    T[iii++] = LoadCases[item - 1].T;
+                    T[periodIndex++] = LoadCases[item - 1].T;
                 }
                 GeneralLibrary.ModalSuperposition(loadCaseToCover.ModalCombinationType, forces_x, T, loadCaseToCover.zeta, out MaxValues[0], out MinValues[0]);
                 GeneralLibrary.ModalSuperposition(loadCaseToCover.ModalCombinationType, forces_y, T, loadCaseToCover.zeta, out MaxValues[1], out MinValues[1]);
@@ -429,10 +429,10 @@ namespace Frame3D
             else
             {
                 double[] T = new double[analysesToCover.Count];
-                int iii = 0;
+                int periodIndex = 0;
                 foreach (var item in analysesToCover)
                 {
-                    T[iii++] = LoadCases[item - 1].T;
+                    T[periodIndex++] = LoadCases[item - 1].T;
                 }
                 GeneralLibrary.ModalSuperposition(loadCaseToCover.ModalCombinationType, forces_x, T, loadCaseToCover.zeta, out MaxValues[0], out MinValues[0]);
                 GeneralLibrary.ModalSuperposition(loadCaseToCover.ModalCombinationType, forces_y, T, loadCaseToCover.zeta, out MaxValues[1], out MinValues[1]);
