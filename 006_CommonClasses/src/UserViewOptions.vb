@@ -482,10 +482,9 @@ Public Class UserViewOptions
         RulerUnitsFont = New Drawing.Font("Arial Narrow", 9.0!)
         SupportsFont = New Drawing.Font("Arial", 10.0!)
 
-        ' CInt on an Integer literal is only a conversion to the same type. The thicknesses become
-        ' 2 regardless of their previous values.
-        DeformedShapeThickness = CInt(2)
-        ForceDiagramThickness = CInt(2)
+        ' The thicknesses become 2 regardless of their previous values.
+        DeformedShapeThickness = 2
+        ForceDiagramThickness = 2
     End Sub
 
     Public Property DimensionLineTextFont() As Drawing.Font
