@@ -268,14 +268,15 @@ Public Class Flags
     End Function
 
     ''' <summary>
-    ''' Resets every flag that ActionHasStarted reads, plus the rubber band and the copy source
-    ''' flags.
+    ''' Resets every flag that ActionHasStarted reads, plus the move flag, the rubber band and the
+    ''' copy source flags.
     ''' </summary>
     Public Sub CancelActions()
         bPan = False
         bDelete = False
         ZoomWindow = False
 
+        bMove = False
         bAddingCable = False
         bAddingCable_FirstPointSpecified = False
         bAddingFrameFixed = False

@@ -1634,9 +1634,10 @@ Public Class UserControl1
 
 #Region "Flags"
     Private Sub Flags_ActionCanceled() Handles Flags.ActionCanceled
-        ' A cancelled mode, by Escape or by its menu or toolbar, leaves no partial pan,
+        ' A cancelled mode, by Escape or by its menu or toolbar, leaves no partial pan, move,
         ' dimension-line or label edit behind.
         panStartPointDefined = False
+        MoveStartingPointSpecified = False
 
         FirstPointSpecified_dimLine = False
         SecondPointSpecified_dimLine = False
