@@ -53,6 +53,7 @@ Imports Geometry
             Call g.Transform.TransformPoints(p)
             Dim gs As Drawing2D.GraphicsState
             gs = g.Save
+            Try
             Call g.ResetTransform()
             If Seg.Type = SegmentType.Line Then
                 Call g.DrawLine(Pen, p(0), p(1))
@@ -69,7 +70,9 @@ Imports Geometry
                 End If
 
             End If
-            Call g.Restore(gs)
+            Finally
+                Call g.Restore(gs)
+            End Try
         Catch
         End Try
     End Sub
