@@ -43,6 +43,7 @@ Public Class Transformations
         a(0).Y = p.Y
         ' Transform.
         m.TransformPoints(a)
+        m.Dispose()
 
         'Return the result
         Return New System.Drawing.PointF(a(0).X, a(0).Y)
@@ -93,6 +94,7 @@ Public Class Transformations
         a(0).Y = p.Y
         ' Transform.
         m.TransformPoints(a)
+        m.Dispose()
 
         'Return the result
         Try
