@@ -523,6 +523,7 @@ Public Class UserControl1
 
         'draw image
         Me.draw(G)
+        G.Dispose()
 
 
         ' The bounds are restored explicitly after the clone, because FullZoom(False) moved them.
@@ -560,6 +561,7 @@ Public Class UserControl1
         Catch ex As Exception
             MessageBox.Show("Error saving picture to file! " & ex.Message, "Error saving picture", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        bmp.Dispose()
 
     End Sub
 #End Region
