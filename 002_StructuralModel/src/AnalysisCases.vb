@@ -310,6 +310,7 @@ Public Class TimeHistory_case
         If vC.steps <> Me.steps Then Return False
         ' dt uses an absolute tolerance of 1e-10, while steps must match exactly.
         If Not (Math.Abs(vC.dt - Me.dt) < Precision) Then Return False
+        If Not vC.Units.DeepEquals(Me.Units) Then Return False
 
         Return True
     End Function
