@@ -76,6 +76,7 @@ Public Class Cable
         Dim x, loadFactor1, loadFactor2 As Single
         pr = New System.Drawing.Pen(System.Drawing.Color.Green, 2)
         labelBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
+        Dim labelFont As New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel)
         ' Every translation and rotation below builds up on g. Restoring this state at the end
         ' hands the caller back its own transform.
         gs = g.Save()
@@ -91,14 +92,14 @@ Public Class Cable
         ' set, to 30 px.
         If (Math.Abs(p1) < Math.Abs(p2)) Then
             If p1 = 0 Then
-                p2 = scale
+                p2 = Math.Sign(p2) * scale
             Else
                 p2 = Math.Sign(p2) * Math.Abs(p2 / p1) * scale
                 p1 = Math.Sign(p1) * scale
             End If
         Else
             If p2 = 0 Then
-                p1 = scale
+                p1 = Math.Sign(p1) * scale
             Else
                 p1 = Math.Sign(p1) * Math.Abs(p1 / p2) * scale
                 p2 = Math.Sign(p2) * scale
@@ -137,19 +138,19 @@ Public Class Cable
                     ' which is drawn at Angle + 90. Drawing at -size.Width makes the text end
                     ' there, so the measured text and font must match the drawn ones.
                     If i = 0 Then
-                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel))
+                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont)
                         g.RotateTransform(Angle())
                         g.TranslateTransform(0, p1)
-                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel), labelBrush, -size.Width, 0)
+                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont, labelBrush, -size.Width, 0)
                         g.TranslateTransform(0, -p1)
                         g.RotateTransform(-Angle())
                     ElseIf (i = i_max) And (Not (p1 = p2)) Then
                         ' The end value is labelled only when the two ends differ, so a uniform
                         ' load gets one label.
-                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel))
+                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont)
                         g.RotateTransform(Me.Angle())
                         g.TranslateTransform(0, p2)
-                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel), labelBrush, -size.Width, 0)
+                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont, labelBrush, -size.Width, 0)
                         g.TranslateTransform(0, -p2)
                         g.RotateTransform(-Angle)
                     End If
@@ -172,19 +173,19 @@ Public Class Cable
                     g.RotateTransform(-arrowAngle)
 
                     If i = 0 Then
-                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel))
+                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont)
                         g.RotateTransform(Angle())
                         ' With arrows at Angle + 180, the tail lies at -p along the x axis rotated
                         ' by Angle.
                         g.TranslateTransform(-p1, 0)
-                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel), labelBrush, -size.Width, 0)
+                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor1), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont, labelBrush, -size.Width, 0)
                         g.TranslateTransform(p1, 0)
                         g.RotateTransform(-Angle())
                     ElseIf (i = i_max) And (Not (p1 = p2)) Then
-                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel))
+                        Dim size As SizeF = g.MeasureString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont)
                         g.RotateTransform(Angle())
                         g.TranslateTransform(-p2, 0)
-                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, New System.Drawing.Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Pixel), labelBrush, -size.Width, 0)
+                        g.DrawString(Units.ConvertToString(Math.Abs(loadFactor2), CommonClasses.Units.ValueType.Fz) & " " & Units.Force_string & "/" & Units.Length_string, labelFont, labelBrush, -size.Width, 0)
                         g.TranslateTransform(p2, 0)
                         g.RotateTransform(-Angle)
                     End If
@@ -193,6 +194,9 @@ Public Class Cable
             Next
         End If
         g.Restore(gs)
+        labelFont.Dispose()
+        labelBrush.Dispose()
+        pr.Dispose()
     End Sub
 
     ''' <summary>
