@@ -319,6 +319,8 @@ Imports GeneralTools
             .Selected = Selected
             .showStartArrow = showStartArrow
             .showEndArrow = showEndArrow
+            .Units = Units.Clone
+            .TextRotationDegrees = TextRotationDegrees
         End With
         Return v
     End Function
