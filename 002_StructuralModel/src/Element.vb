@@ -281,7 +281,7 @@ Public MustInherit Class Element
     End Property
     ''' <summary>
     ''' A vertical element is checked by horizontal distance and its y range padded by delta. Any
-    ''' other element uses point-to-line distance plus its x range padded by delta, so points beyond
+    ''' other element uses point-to-line distance plus its x and y ranges padded by delta, so points beyond
     ''' the ends are rejected.
     ''' </summary>
     Public Overrides Function HitTest(ByVal p As PointF, delta As Double) As Boolean
@@ -294,7 +294,9 @@ Public MustInherit Class Element
         Dim distance As Double = Geometry.Tools.DistanceBetweenPointAndLine(New Geometry.Point(p.X, p.Y), Me.startingNode.getPoint, Me.endingNode.getPoint)
         Return distance <= delta And
                 p.X + delta >= Math.Min(startingNode.x, endingNode.x) And
-                p.X - delta <= Math.Max(startingNode.x, endingNode.x)
+                p.X - delta <= Math.Max(startingNode.x, endingNode.x) And
+                p.Y + delta >= Math.Min(startingNode.y, endingNode.y) And
+                p.Y - delta <= Math.Max(startingNode.y, endingNode.y)
     End Function
 
 #End Region
