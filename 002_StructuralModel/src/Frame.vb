@@ -1121,7 +1121,7 @@ Partial Public Class Frame
                     Dim length_g As Double = Math.Abs(endingNode.x - startingNode.x)
                     ' A member with no horizontal extent has no projected length, so nothing is
                     ' drawn. The state must be restored before returning.
-                    If (length_g = 0) Then g.Restore(memberstate) : Return 'length_g is zero, do not draw the load
+                    If (length_g = 0) Then g.Restore(memberstate) : loadarrow.Dispose() : br.Dispose() : Return 'length_g is zero, do not draw the load
                     ' Projected intensities are scaled by |Δx|/Length and then rescaled to pixels
                     ' again.
                     p1 = p1 * length_g / Me.Length
@@ -1129,14 +1129,14 @@ Partial Public Class Frame
 
                     If (Math.Abs(p1) < Math.Abs(p2)) Then  'rescale to 30 pixels (max load value)
                         If (p1 = 0) Then
-                            p2 = maxslope
+                            p2 = Math.Sign(p2) * maxslope
                         Else
                             p2 = Math.Sign(p2) * (Math.Abs(p2 / p1) * maxslope)
                             p1 = Math.Sign(p1) * maxslope
                         End If
                     Else
                         If (p2 = 0) Then
-                            p1 = maxslope
+                            p1 = Math.Sign(p1) * maxslope
                         Else
                             p1 = Math.Sign(p1) * (Math.Abs(p1 / p2) * maxslope)
                             p2 = Math.Sign(p2) * maxslope
@@ -1189,20 +1189,20 @@ Partial Public Class Frame
                 If (type = Load_Type._GlobalProjected) Then
                     'convert to global projected length
                     Dim length_g As Double = Math.Abs(endingNode.y - startingNode.y)
-                    If (length_g = 0) Then g.Restore(memberstate) : Return 'length_g is zero, do not draw the load
+                    If (length_g = 0) Then g.Restore(memberstate) : loadarrow.Dispose() : br.Dispose() : Return 'length_g is zero, do not draw the load
                     p1 = p1 * length_g / Me.Length
                     p2 = p2 * length_g / Me.Length
 
                     If (Math.Abs(p1) < Math.Abs(p2)) Then  'rescale to 30 pixels (max load value)
                         If (p1 = 0) Then
-                            p2 = maxslope
+                            p2 = Math.Sign(p2) * maxslope
                         Else
                             p2 = Math.Sign(p2) * (Math.Abs(p2 / p1) * maxslope)
                             p1 = Math.Sign(p1) * maxslope
                         End If
                     Else
                         If (p2 = 0) Then
-                            p1 = maxslope
+                            p1 = Math.Sign(p1) * maxslope
                         Else
                             p1 = Math.Sign(p1) * (Math.Abs(p1 / p2) * maxslope)
                             p2 = Math.Sign(p2) * maxslope
@@ -1251,6 +1251,8 @@ Partial Public Class Frame
             End If
         End If
         g.Restore(memberstate)
+        loadarrow.Dispose()
+        br.Dispose()
     End Sub
 #End Region
 
