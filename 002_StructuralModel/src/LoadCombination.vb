@@ -41,7 +41,7 @@ Public Class LoadCombination
                     res = "ABS{"
                     For Each e In Cases
                         Dim x = ""
-                        If i > 1 And e.factor > 0 Then x = ";"
+                        If i > 1 Then x = ";"
                         res += x + "(" + CommonClasses.Number.ConvertToStringFixedDecimals(e.factor, 2) + ")" + e.Name
                         i += 1
                     Next
@@ -51,7 +51,7 @@ Public Class LoadCombination
                     res = "ENV{"
                     For Each e In Cases
                         Dim x = ""
-                        If i > 1 And e.factor > 0 Then x = ";"
+                        If i > 1 Then x = ";"
                         res += x + "(" + CommonClasses.Number.ConvertToStringFixedDecimals(e.factor, 2) + ")" + e.Name
                         i += 1
                     Next
@@ -61,7 +61,7 @@ Public Class LoadCombination
                     res = "SRSS{"
                     For Each e In Cases
                         Dim x = ""
-                        If i > 1 And e.factor > 0 Then x = ";"
+                        If i > 1 Then x = ";"
                         res += x + "(" + CommonClasses.Number.ConvertToStringFixedDecimals(e.factor, 2) + ")" + e.Name
                         i += 1
                     Next
