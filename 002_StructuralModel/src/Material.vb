@@ -47,7 +47,7 @@ Public Class Material
         Get
             Return "E= " & Units.ConvertToString(E, CommonClasses.Units.ValueType.ElastisityModulus) & " " & Units.ElastisityModulus_string & _
                                    ", G= " & Units.ConvertToString(G, CommonClasses.Units.ValueType.ElastisityModulus) & " " & Units.ElastisityModulus_string & _
-                                   ", γ= " & Units.ConvertToString(gama, CommonClasses.Units.ValueType.ElastisityModulus) & " " & Units.SpecificWeight_string
+                                   ", γ= " & Units.ConvertToString(gama, CommonClasses.Units.ValueType.SpecificWeight) & " " & Units.SpecificWeight_string
         End Get
     End Property
     Public Property aTemp() As Double

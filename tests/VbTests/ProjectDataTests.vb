@@ -14,7 +14,7 @@ Public Class ProjectDataTests
         Dim output = ProgramHost.RunScenario("ProjectDataScenarios.Materials")
         Assert.Contains("E empty: None, Elasticity modulus E is invalid!", output)
         Assert.Contains("library sets: European|ASTM", output)
-        Assert.Contains("|Timber C24=E= 11.000 GPa, G= 0.690 GPa, γ= 4.200 kN/m3|S355=E= 210.000 GPa, G= 81.000 GPa, γ= 78.500 kN/m3", output)
+        Assert.Contains("|Timber C24=E= 11.000 GPa, G= 0.690 GPa, γ= 4.20 kN/m3|S355=E= 210.000 GPa, G= 81.000 GPa, γ= 78.50 kN/m3", output)
         Assert.Contains("timber E: 12", output)
         Assert.Contains("message: Material Steel cannot be deleted as it is used in the model.", output)
         Assert.Contains("materials: Steel|Timber C24|S355", output)
