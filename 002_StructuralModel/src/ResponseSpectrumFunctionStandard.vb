@@ -25,6 +25,8 @@ Imports GeneralTools
         ' Values are rescaled from the oldUnits argument, not from Me.Units, and Units is
         ' replaced last so a later call starts from newUnits.
         Me.AccelerationPoint1 = CommonClasses.UnitsConverter.ConvertAcceleration(Me.AccelerationPoint1, oldUnits.Acceleration, newUnits.Acceleration)
+        Me.AccelerationPlateau = CommonClasses.UnitsConverter.ConvertAcceleration(Me.AccelerationPlateau, oldUnits.Acceleration, newUnits.Acceleration)
+        Me.AccelerationEnd = CommonClasses.UnitsConverter.ConvertAcceleration(Me.AccelerationEnd, oldUnits.Acceleration, newUnits.Acceleration)
         For i = 1 To Me.Points.Count
             Me.Points(i - 1).Acceleration = CommonClasses.UnitsConverter.ConvertAcceleration(Me.Points(i - 1).Acceleration, oldUnits.Acceleration, newUnits.Acceleration)
         Next
