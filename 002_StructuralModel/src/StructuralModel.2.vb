@@ -35,9 +35,9 @@ Partial Public Class StructuralModel
         ConvertAnalysisModelDataOnly(Me.units, consistentUnits)
 
         Frame3D.GeneralData.WeightPerMass = Parameters.GravityAcceleration
-        ' Self weight and nodal additional masses are excluded here. Self weight reaches the mass
+        ' Self weight is excluded here. Self weight reaches the mass
         ' source only through the generated self weight case added to MassSourceCombination below.
-        Frame3D.GeneralData.IncludeAdditionalMassesInMassSource = False
+        Frame3D.GeneralData.IncludeAdditionalMassesInMassSource = True
         Frame3D.GeneralData.IncludeLoadsInMassSource = True
         Frame3D.GeneralData.IncludeSelfWeightInMassSource = False
         Frame3D.GeneralData.RigidMultiplier = Parameters.RigidMultiplier
@@ -281,9 +281,13 @@ Partial Public Class StructuralModel
 
                             ' moments
                             Dim mz As New Frame3D.SuperPointLoad(spanLoad.distance, spanLoad.Mz, distType, cordinateSystem)
-                            ' The plane moment Mz is stored as a moment about Y in both coordinate
-                            ' systems.
-                            FloadCase.PointLoad.PointMomentsAboutY.Add(mz)
+                            ' The plane moment Mz is stored as a moment about local Y, or about
+                            ' global Z in the global coordinate system.
+                            If spanLoad.loadType = Load_Type._Local Then
+                                FloadCase.PointLoad.PointMomentsAboutY.Add(mz)
+                            Else
+                                FloadCase.PointLoad.PointMomentsAboutZ.Add(mz)
+                            End If
                         Next
 
 

@@ -159,6 +159,39 @@ Public Class StructuralModelTests
         Assert.Equal(-10, f.Loads(0).UniformLoad.load)
     End Sub
 
+    <Fact>
+    Public Sub Calculate_SpanMomentInGlobalAxes_IsCarriedByACouple()
+        ' 60 kNm in the plane at mid span of the 6 m beam, without its uniform load: ±60 / 6 = 10 kN
+        Dim m = Beam()
+        Dim f = DirectCast(m.Elements(0), Frame)
+        f.Loads(0).UniformLoad.load = 0
+        f.Loads(0).SpanLoads.Add(New SpanLoad With {.distance = 0.5, .distanceType = distance_Type.Relative, .loadType = Load_Type._Global, .Mz = 60})
+        Analyse(m)
+        Dim rMin(), rStart(), rEnd() As Double
+        f.startingNode.AnalysisModelNode.GetReactionsForLoadCase("Load case 1", rMin, rStart, 1)
+        f.endingNode.AnalysisModelNode.GetReactionsForLoadCase("Load case 1", rMin, rEnd, 1)
+        Assert.Equal(10, Math.Abs(rStart(1)), 6)
+        Assert.Equal(-rStart(1), rEnd(1), 6)
+    End Sub
+
+    <Fact>
+    Public Sub Calculate_NodeMassOnACantilever_GivesThePeriodOfItsSpring()
+        ' a 3 m column fixed at its foot with 10 t at its top and no load as mass: T = 2π√(m·L³/(3EI))
+        Dim m As New StructuralModel.StructuralModel
+        m.AddDefaultData()
+        Dim f = AddFrame(m, AddNode(m, 0, 0), AddNode(m, 0, 3))
+        With f.startingNode.Supports : .supportTx = True : .supportTy = True : .supportRz = True : End With
+        f.endingNode.MassHorizontal = 10
+        f.endingNode.MassVertical = 10
+        m.Parameters.MassSource = ParametersData.Mass_Source.SpecifiedLoadsOnly
+        Dim spectrum As New ResponseSpectrumFunctionUserDefined With {.Name = "Sa"}
+        spectrum.Points.Add(New ResponseSpectrumPoint(0, 1))
+        spectrum.Points.Add(New ResponseSpectrumPoint(10, 1))
+        m.AnalysisCases.Add(New ResponseSpectrum_case With {.Name = "RS", .ResponseSpectrumFunction = spectrum})
+        Analyse(m)
+        Assert.Equal(2 * Math.PI * Math.Sqrt(10 * 27 / (3 * 210000000.0 * 0.000037126)), m.AnalysisModel.Periods(0), 3)
+    End Sub
+
     ' The beam with a trapezoidal load from 1 to 4 m, a point load, an end release and a nodal load.
     Private Shared Function LoadedBeam() As StructuralModel.StructuralModel
         Dim m = Beam()
