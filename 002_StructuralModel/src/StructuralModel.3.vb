@@ -545,13 +545,13 @@ Partial Public Class StructuralModel
 
 
                 Dim elF = DirectCast(el, Frame)
-                ' Length is not divided by scaleDisp here, so stations are 0.5 apart in the units
-                ' of Length itself, and t is passed in those units.
-                Dim noOfPts As Integer = Math.Max(elF.Length / 0.5, 3)
+                ' Length is divided by scaleDisp here, so stations are about 0.5 m apart and t is
+                ' passed in metres.
+                Dim noOfPts As Integer = Math.Max(elF.Length / scaleDisp / 0.5, 3)
 
                 For i As Integer = 0 To noOfPts
 
-                    Dim t = i / noOfPts * elF.Length
+                    Dim t = i / noOfPts * elF.Length / scaleDisp
                     Dim disps(), rots() As Double
 
                     elF.AnalysisModelFrame.GetModalDisplacements(t, disps, rots, mode)
@@ -565,11 +565,11 @@ Partial Public Class StructuralModel
             Else
 
                 Dim elC = DirectCast(el, Cable)
-                Dim noOfPts As Integer = Math.Max(elC.Length / 0.5, 3)
+                Dim noOfPts As Integer = Math.Max(elC.Length / scaleDisp / 0.5, 3)
 
                 For i As Integer = 0 To noOfPts
 
-                    Dim t = i / noOfPts * elC.Length
+                    Dim t = i / noOfPts * elC.Length / scaleDisp
                     Dim disps(), rots(), modalDisps() As Double
 
                     elC.AnalysisModelCable.GetModalDisplacements(t, disps, rots, mode, modalDisps)
