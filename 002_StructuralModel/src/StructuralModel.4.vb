@@ -410,8 +410,8 @@ Partial Class StructuralModel
         For i = 1 To other.Elements.Count
             ' Each element is cast to Frame and paired with the element at the same index in this
             ' model. This depends on the element comparison above having passed. An element that
-            ' is not a Frame throws InvalidCastException here.
-            If Not (Tools.CompareLists_ofDouble(CType(other.Elements(i - 1), Frame).Stations_User_consistentUnits, CType(Me.Elements(i - 1), Frame).Stations_User_consistentUnits)) Then
+            ' is not a Frame is skipped here.
+            If other.Elements(i - 1).Type = ElementType.Frame AndAlso Not (Tools.CompareLists_ofDouble(CType(other.Elements(i - 1), Frame).Stations_User_consistentUnits, CType(Me.Elements(i - 1), Frame).Stations_User_consistentUnits)) Then
                 occuredChangeInModel = occuredChange.UserStationsFrames
                 Return False
             End If

@@ -243,6 +243,10 @@ Public Class StructuralModelTests
         Dim f2 = AddFrame(m, m.Nodes(1), AddNode(m, 6, 3))
         f2.Material = m.Materials(1)
         f2.Section = m.ElementSections(1)
+        ' and a cable, which has no frame stations to compare
+        m.Elements.Add(New Cable With {.startingNode = f2.endingNode, .endingNode = AddNode(m, 8, 3), .Units = m.units, .ID = m.Elements.Count + 1,
+                                       .Material = m.Materials(0), .Section = m.ElementSections(0)})
+        m.SyncFramesCablesAndNodesWithLoads()
         Dim c = m.Clone()
         Assert.True(c.DeepEquals(m))
         Assert.Same(c.Materials(1), c.Elements(1).Material)
