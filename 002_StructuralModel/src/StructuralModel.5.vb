@@ -253,12 +253,14 @@ Partial Public Class StructuralModel
         End RemoveHandler
 
         RaiseEvent(ByVal msg As String)
-            ' Non-serializable handlers run first. A throwing handler or a Nothing list ends
-            ' the loop, the exception is discarded, and the remaining handlers are not called.
+            ' Non-serializable handlers run first. A throwing handler ends the loop, the
+            ' exception is discarded, and the remaining handlers are not called.
             Try
-                For Each handler As delegate1 In mNonSerializableHandlers1
-                    handler.Invoke(msg)
-                Next
+                If mNonSerializableHandlers1 IsNot Nothing Then
+                    For Each handler As delegate1 In mNonSerializableHandlers1
+                        handler.Invoke(msg)
+                    Next
+                End If
                 For Each handler As delegate1 In mSerializableHandlers1
                     handler.Invoke(msg)
                 Next
@@ -289,11 +291,13 @@ Partial Public Class StructuralModel
 
         RaiseEvent(ByVal msg As String)
             Try
-                For Each handler As delegate2 In mNonSerializableHandlers2
-                    ' CInt of text that is not a number throws. The Catch discards that error,
-                    ' and no handler is called.
-                    handler.Invoke(CInt(msg))
-                Next
+                If mNonSerializableHandlers2 IsNot Nothing Then
+                    For Each handler As delegate2 In mNonSerializableHandlers2
+                        ' CInt of text that is not a number throws. The Catch discards that error,
+                        ' and no handler is called.
+                        handler.Invoke(CInt(msg))
+                    Next
+                End If
                 For Each handler As delegate2 In mSerializableHandlers2
                     handler.Invoke(CInt(msg))
                 Next
