@@ -26,6 +26,7 @@ Partial Public Class StructuralModel
         ' File.CreateText overwrites an existing file of the same name. It throws if the folder
         ' does not exist or the path cannot be written, and in that case nothing is written.
         Dim stream As StreamWriter = System.IO.File.CreateText(fname)
+        Try
         stream.WriteLine("LANTAREX LTD - 2D FRAME ANALYSIS")
         stream.WriteLine("Version: " & fileVersion)
         stream.WriteLine("")
@@ -488,9 +489,11 @@ Partial Public Class StructuralModel
         Next
         stream.WriteLine("******FRAMES - END******")
         stream.WriteLine("END OF FILE")
+        Finally
         ' Closing the writer flushes the buffered text, so the file on disk is only complete after
         ' this line has run.
         stream.Close()
+        End Try
     End Sub
 
 
