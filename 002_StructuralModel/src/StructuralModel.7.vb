@@ -29,7 +29,7 @@ Partial Public Class StructuralModel
 
         ' StreamReader opens the file by path and detects its encoding from a byte order mark,
         ' otherwise it reads UTF-8.
-        Dim Stream As New StreamReader(fname)
+        Using Stream As New StreamReader(fname)
 
         ' The first line is skipped, the second holds the version, and the third and fourth are
         ' skipped.
@@ -968,6 +968,7 @@ Partial Public Class StructuralModel
                 Throw New Exception("Invalid geometry imported, please check model!")
             End If
         Next
+        End Using
 
     End Sub
 
