@@ -77,16 +77,16 @@ Public Parameters As New ParametersData
             If AnalysisCases.Find(Function(ac As AnalysisCase) ac.Name = lcCase.LoadCaseName).Type = AnalysisCase.AnalysisCaseType.TimeHistory Or AnalysisCases.Find(Function(ac As AnalysisCase) ac.Name = lcCase.LoadCaseName).Type = AnalysisCase.AnalysisCaseType.ResponseSpectrum Then
                 res = True
             End If
-            If res = False Then
-                For Each lcCombo As Frame3D.LoadCombination In lc.CreateFrame3D_LoadCombination.LoadCombinations
-                    ' Any nested combination of one of these user-combo types counts as a
-                    ' match, regardless of its own cases.
-                    If lcCombo.Type = Frame3D.ComboType.LinearAddition_UserComboName Or lcCombo.Type = Frame3D.ComboType.EnvelopeAddition_UserComboName Or lcCombo.Type = Frame3D.ComboType.AbsoluteAddition_UserComboName Then
-                        res = True
-                    End If
-                Next
-            End If
         Next
+        If res = False Then
+            For Each lcCombo As Frame3D.LoadCombination In lc.CreateFrame3D_LoadCombination.LoadCombinations
+                ' Any nested combination of one of these user-combo types counts as a
+                ' match, regardless of its own cases.
+                If lcCombo.Type = Frame3D.ComboType.LinearAddition_UserComboName Or lcCombo.Type = Frame3D.ComboType.EnvelopeAddition_UserComboName Or lcCombo.Type = Frame3D.ComboType.AbsoluteAddition_UserComboName Then
+                    res = True
+                End If
+            Next
+        End If
         Return res
     End Function
 
