@@ -63,14 +63,18 @@ Public Class ModelDataCreator
         drawingControl.Model = Model.Clone(False)
         ' Width and height are set first so FullZoom fits the drawing to the image size. The
         ' bitmap is taken only after the zoom.
-        drawingControl.draw(drawingControl.CreateGraphics)
+        Using g As Graphics = drawingControl.CreateGraphics
+            drawingControl.draw(g)
+        End Using
         drawingControl.Refresh()
         drawingControl.FullZoom(True)
         Model.UserViewOptions.BackgroundColor1 = old_color1
         Model.UserViewOptions.BackgroundColor2 = old_color2
 
 
-        Return drawingControl.CreateScreenBmp(True)
+        Dim bmp As Bitmap = drawingControl.CreateScreenBmp(True)
+        drawingControl.Dispose()
+        Return bmp
     End Function
 
 
@@ -112,6 +116,7 @@ Public Class ModelDataCreator
             .showFrameTooltips = False
 
             .showDeformedShape = True
+            .showAxialForceDiagram = False
             .showModes = False
             .showMomentDiagram = False
             .showShearForceDiagram = False
@@ -141,10 +146,14 @@ Public Class ModelDataCreator
 
         drawingControl.DrawingParams.MomentDiagramScale_estimation = drawingControl.DrawingParams.MomentDiagramScale
 
-        drawingControl.draw(drawingControl.CreateGraphics)
+        Using g As Graphics = drawingControl.CreateGraphics
+            drawingControl.draw(g)
+        End Using
         drawingControl.Refresh()
         drawingControl.FullZoom(True)
-        Return drawingControl.CreateScreenBmp(True)
+        Dim bmp As Bitmap = drawingControl.CreateScreenBmp(True)
+        drawingControl.Dispose()
+        Return bmp
     End Function
 
     ''' <summary>
@@ -226,9 +235,13 @@ Public Class ModelDataCreator
         ' the True set in the block above.
         drawingControl.DrawingParams.showValuesElementResultDiagrams = Model.reportParameters.show_ValuesOnDiagrams
         drawingControl.DrawingParams.showCurrentLocationResultDiagrams = False
-        drawingControl.draw(drawingControl.CreateGraphics)
+        Using g As Graphics = drawingControl.CreateGraphics
+            drawingControl.draw(g)
+        End Using
         drawingControl.Refresh()
         drawingControl.FullZoom(True)
-        Return drawingControl.CreateScreenBmp(True)
+        Dim bmp As Bitmap = drawingControl.CreateScreenBmp(True)
+        drawingControl.Dispose()
+        Return bmp
     End Function
 End Class
