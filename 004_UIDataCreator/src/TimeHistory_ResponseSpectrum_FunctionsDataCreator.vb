@@ -33,6 +33,8 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
 
         ' Tick labels come from the two format handlers below, not from ZedGraph's default
         ' formatting.
+        RemoveHandler ZedGraphControl_local.GraphPane.XAxis.ScaleFormatEvent, AddressOf XScaleFormatEvent
+        RemoveHandler ZedGraphControl_local.GraphPane.YAxis.ScaleFormatEvent, AddressOf YScaleFormatEvent
         AddHandler ZedGraphControl_local.GraphPane.XAxis.ScaleFormatEvent, AddressOf XScaleFormatEvent
         AddHandler ZedGraphControl_local.GraphPane.YAxis.ScaleFormatEvent, AddressOf YScaleFormatEvent
 
@@ -108,7 +110,9 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
         ZedGraphControl_local.Invalidate()
 
         If forReport = True Then
-            Return ZedGraphControl_local.GetImage()
+            Dim reportImage As Bitmap = ZedGraphControl_local.GetImage()
+            ZedGraphControl_local.Dispose()
+            Return reportImage
         End If
 
         Return Nothing
@@ -129,6 +133,8 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
             ZedGraphControl_local = ZedGraphControl1
         End If
 
+        RemoveHandler ZedGraphControl_local.GraphPane.XAxis.ScaleFormatEvent, AddressOf XScaleFormatEvent
+        RemoveHandler ZedGraphControl_local.GraphPane.YAxis.ScaleFormatEvent, AddressOf YScaleFormatEvent
         AddHandler ZedGraphControl_local.GraphPane.XAxis.ScaleFormatEvent, AddressOf XScaleFormatEvent
         AddHandler ZedGraphControl_local.GraphPane.YAxis.ScaleFormatEvent, AddressOf YScaleFormatEvent
 
@@ -194,7 +200,9 @@ Public Class TimeHistory_ResponseSpectrum_FunctionsDataCreator
         ZedGraphControl_local.Invalidate()
 
         If forReport = True Then
-            Return ZedGraphControl_local.GetImage()
+            Dim reportImage As Bitmap = ZedGraphControl_local.GetImage()
+            ZedGraphControl_local.Dispose()
+            Return reportImage
         End If
 
         Return Nothing
