@@ -12,22 +12,19 @@ Public Class selectLoadCasesForm
     ''' </summary>
     Public UnSelectedLoadCasesCombos As New List(Of String)
     Public SelectedLoadCasesCombos As New List(Of String)
+    Private moveButtonsToolTip As New ToolTip
     Private Sub Button1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.MouseHover
-        Dim tooltip As New ToolTip
-        tooltip.SetToolTip(sender, "Include selected load cases")
+        moveButtonsToolTip.SetToolTip(sender, "Include selected load cases")
     End Sub
 
     Private Sub Button3_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.MouseHover
-        Dim tooltip As New ToolTip
-        tooltip.SetToolTip(sender, "Include all load cases")
+        moveButtonsToolTip.SetToolTip(sender, "Include all load cases")
     End Sub
     Private Sub Button2_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.MouseHover
-        Dim tooltip As New ToolTip
-        tooltip.SetToolTip(sender, "Remove selected load cases")
+        moveButtonsToolTip.SetToolTip(sender, "Remove selected load cases")
     End Sub
     Private Sub Button4_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.MouseHover
-        Dim tooltip As New ToolTip
-        tooltip.SetToolTip(sender, "Remove all load cases")
+        moveButtonsToolTip.SetToolTip(sender, "Remove all load cases")
     End Sub
 
     Private Sub selectLoadCasesForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
