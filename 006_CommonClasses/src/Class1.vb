@@ -107,7 +107,9 @@ Public Class Class1
         ' A circle of diameter 5 whose top-left corner, not its centre, is at the anchor.
         g.DrawArc(PenSupport, 0, 0, 5, 5, 0, 360)
         ' The offset (-20, -15) is in rotated pixels, so the mark turns with the support.
-        g.DrawString("*", Font, New Drawing.SolidBrush(PenSupport.Color), -20, -15)
+        Using textBrush As New Drawing.SolidBrush(PenSupport.Color)
+            g.DrawString("*", Font, textBrush, -20, -15)
+        End Using
         'draw a "pin"
         g.DrawLine(PenSupport, -13, 3, 13, 3)
 
@@ -208,7 +210,9 @@ Public Class Class1
 
             Dim size As SizeF
             size = g.MeasureString(Text, font)
-            g.DrawString(Text, font, New SolidBrush(color), New Drawing.Point(-size.Width, 0))
+            Using textBrush As New SolidBrush(color)
+                g.DrawString(Text, font, textBrush, New Drawing.Point(-size.Width, 0))
+            End Using
         End If
 
         'restore graphics state
@@ -344,6 +348,7 @@ Public Class Class1
         g.DrawLine(PenForce, x1, 0, x1 + 5, 4)
 
         g.DrawLine(PenForce, -12, 17, 12, 17)
+        PenForce.Dispose()
 
         'restore graphics state
         g.Restore(state)
@@ -384,6 +389,7 @@ Public Class Class1
         g.DrawLine(PenForce, x1, 0, x1 + 17, 0)
         g.DrawLine(PenForce, x1, 0, x1 + 5, -5)
         g.DrawLine(PenForce, x1, 0, x1 + 5, +5)
+        PenForce.Dispose()
 
 
         'restore graphics state
@@ -408,7 +414,9 @@ Public Class Class1
         g.Transform = myMatrix
 
         'write text
-        g.DrawString("*", Font, New Drawing.SolidBrush(c), -8, -15)
+        Using textBrush As New Drawing.SolidBrush(c)
+            g.DrawString("*", Font, textBrush, -8, -15)
+        End Using
 
 
         'restore graphics state
