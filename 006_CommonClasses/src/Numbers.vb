@@ -164,8 +164,10 @@ Public Class Number_Formatter
     End Function
 
     Public Function Format(ByVal fmt As String, ByVal arg As Object, ByVal formatProvider As System.IFormatProvider) As String Implements System.ICustomFormatter.Format
+        If arg Is Nothing Then Return String.Empty
         If Not IsNumeric(arg) Then
-            Throw New FormatException(String.Format("The format of '{0}' is invalid.", fmt))
+            If TypeOf arg Is IFormattable Then Return CType(arg, IFormattable).ToString(fmt, System.Globalization.CultureInfo.CurrentCulture)
+            Return arg.ToString()
         End If
         ' The format string is ignored; every numeric argument gets 5 significant digits.
         Return Number.ConvertToString(CType(arg, Double))
