@@ -817,6 +817,7 @@ Public Class UserViewOptions
             .GridDistance = GridDistance
             .SnapCircleRadiusPixels = SnapCircleRadiusPixels
             .ZoomStep_pixels = ZoomStep_pixels
+            .EPSILON_Pixels = EPSILON_Pixels
             ' Fonts are reference objects, so each one is cloned. The copy then does not share a
             ' Font with this instance, and disposing one leaves the other's font intact. If any
             ' font property is Nothing, Clone throws NullReferenceException on that line.
