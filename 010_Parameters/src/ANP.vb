@@ -196,11 +196,9 @@ Public MustInherit Class AnalysisParameters
                 End If
             ElseIf code = ReinforcedConcreteCode.CP_65_1999 Then
                 ecu = -0.0035
-                ' ec2 is derived from the gama_c held before this call, because the SLS/ULS reset
-                ' of gama_c comes after it. With minFc_concrete = 30 MPa and gama_c = 1.5: 30 /
+                ' ec2 is derived from the gama_c that the SLS/ULS reset below assigns, so it follows
+                ' that reset. With minFc_concrete = 30 MPa and gama_c = 1.5: 30 /
                 ' 1.5 = 20, sqrt = 4.47, so ec2 = -0.00024 * 4.47 = -0.00107.
-                Dim c As Double = DirectCast(Me, ANP_CP_65_1999).gama_c
-                ec2 = -0.00024 * Math.Sqrt(UnitsConverter.ConvertStress(minFc_concrete, Units.Stress, UnitsEnums.getStress_MPa) / c)
                 If Me.Name = "SLS" Then
                     DirectCast(Me, ANP_CP_65_1999).gama_c = 1
                     DirectCast(Me, ANP_CP_65_1999).gama_s = 1
@@ -208,12 +206,12 @@ Public MustInherit Class AnalysisParameters
                     DirectCast(Me, ANP_CP_65_1999).gama_c = 1.5
                     DirectCast(Me, ANP_CP_65_1999).gama_s = 1.15
                 End If
+                Dim c As Double = DirectCast(Me, ANP_CP_65_1999).gama_c
+                ec2 = -0.00024 * Math.Sqrt(UnitsConverter.ConvertStress(minFc_concrete, Units.Stress, UnitsEnums.getStress_MPa) / c)
             ElseIf code = ReinforcedConcreteCode.BS_8110_97 Then
                 ecu = -0.0035
-                ' Same order rule as CP 65: ec2 reads gama_c before it is reset below. The
+                ' Same order rule as CP 65: ec2 reads gama_c after the reset below. The
                 ' strength is converted to MPa first because the coefficient applies to MPa.
-                Dim c As Double = DirectCast(Me, ANP_BS_8110_97).gama_c
-                ec2 = -0.00024 * Math.Sqrt(UnitsConverter.ConvertStress(minFc_concrete, Units.Stress, UnitsEnums.getStress_MPa) / c)
                 If Me.Name = "SLS" Then
                     DirectCast(Me, ANP_BS_8110_97).gama_c = 1
                     DirectCast(Me, ANP_BS_8110_97).gama_s = 1
@@ -221,6 +219,8 @@ Public MustInherit Class AnalysisParameters
                     DirectCast(Me, ANP_BS_8110_97).gama_c = 1.5
                     DirectCast(Me, ANP_BS_8110_97).gama_s = 1.15
                 End If
+                Dim c As Double = DirectCast(Me, ANP_BS_8110_97).gama_c
+                ec2 = -0.00024 * Math.Sqrt(UnitsConverter.ConvertStress(minFc_concrete, Units.Stress, UnitsEnums.getStress_MPa) / c)
             ElseIf code = ReinforcedConcreteCode.AS_3600_01 Then
                 ecu = -0.003
                 ec2 = -0.0025
@@ -264,10 +264,10 @@ Public MustInherit Class AnalysisParameters
                     DirectCast(Me, ANP_NZS_3101_95).phi_Compression = 0.85
                 End If
             End If
-            ' ec1 is capped at 2.8 per mille, so it never falls below -0.0028. Unlike the ec2
-            ' formulas above, minFc_concrete is used as passed, without unit conversion. For
-            ' minFc_concrete = 30000: 30^0.31 = 2.87, * 0.7 = 2.01, so ec1 = -0.00201.
-            Me.AnalysisParams_ConcreteData.ec1 = -Math.Min(0.7 * (minFc_concrete / 1000) ^ 0.31, 2.8) / 1000
+            ' ec1 is capped at 2.8 per mille, so it never falls below -0.0028. Like the ec2
+            ' formulas above, minFc_concrete is converted to MPa first. For
+            ' minFc_concrete = 30 MPa: 30^0.31 = 2.87, * 0.7 = 2.01, so ec1 = -0.00201.
+            Me.AnalysisParams_ConcreteData.ec1 = -Math.Min(0.7 * UnitsConverter.ConvertStress(minFc_concrete, Units.Stress, UnitsEnums.getStress_MPa) ^ 0.31, 2.8) / 1000
             Me.AnalysisParams_ConcreteData.ec2 = ec2
             Me.AnalysisParams_ConcreteData.ecu = ecu
             Me.AnalysisParams_ConcreteData.lamda = lamda
