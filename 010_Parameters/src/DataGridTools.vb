@@ -31,6 +31,7 @@
                 Else
                     control(NameColumnIndex, counter).ErrorText = "Rebar name cannot be empty"
                 End If
+                proceed = False
             Else
                 ' FindIndex returns the first row holding this name, so j differs from counter
                 ' only for a later repeat, and both rows get marked. Example: names A, B, A mark
@@ -54,7 +55,7 @@
             counter += 1
         Next
 
-        ' False once any non-empty name repeats.
+        ' False once any name is empty or any non-empty name repeats.
         Return proceed
     End Function
 
