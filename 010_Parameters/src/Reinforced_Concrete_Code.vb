@@ -122,6 +122,8 @@ End Class
     Public Overrides Function Clone() As Parameters.ReinforcedConcreteRegulation
         Dim rc As New Parameters.RCC_None
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .ReinforcementRatioLimitsType = Me.ReinforcementRatioLimitsType
             .UserDefined_MaxReinfRatio = Me.UserDefined_MaxReinfRatio
@@ -197,6 +199,8 @@ End Class
 
         Dim rc As New Parameters.RCC_AASHTO_LRFD_1997
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             ' New already sets Regulation. Copying it keeps any value changed after construction.
             .Regulation = Me.Regulation
             ' These copies replace the pair that New created for the clone.
@@ -290,6 +294,8 @@ End Class
 
         Dim rc As New Parameters.RCC_UBC_97
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -362,6 +368,8 @@ End Class
 
         Dim rc As New Parameters.RCC_AS_3600_01
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -432,6 +440,8 @@ End Class
 
         Dim rc As New Parameters.RCC_IS_456_2000
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -518,6 +528,8 @@ End Class
 
         Dim rc As New Parameters.RCC_ACI_318_05
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -572,6 +584,8 @@ End Class
 
         Dim rc As New Parameters.RCC_BS_8110_97
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -654,6 +668,8 @@ End Class
 
         Dim rc As New Parameters.RCC_CSA_A233_04
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -710,6 +726,8 @@ End Class
 
         Dim rc As New Parameters.RCC_EUROCODE_2_2004
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
@@ -774,6 +792,8 @@ End Class
 
         Dim rc As New Parameters.RCC_NZS_3101_95
         With rc
+            .ConcreteList.AddRange(Me.ConcreteList)
+            .ReinforcementList.AddRange(Me.ReinforcementList)
             .Regulation = Me.Regulation
             .AnalysisParams_ULS = Me.AnalysisParams_ULS.Clone
             .AnalysisParams_SLS = Me.AnalysisParams_SLS.Clone
