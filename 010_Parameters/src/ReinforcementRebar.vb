@@ -52,6 +52,10 @@ Public Class ReinforcementRebar
         Return (TypeOf obj Is ReinforcementRebar) AndAlso (CType(obj, ReinforcementRebar).Name = Me.Name)
     End Function
 
+    Public Overrides Function GetHashCode() As Integer
+        Return If(Me.Name, String.Empty).GetHashCode()
+    End Function
+
     Public Overloads Function DeepEquals(vOther As ReinforcementRebar) As Boolean Implements IDeepEquals(Of ReinforcementRebar).DeepEquals
         ' Diameter is compared as an exact Double.
         If vOther.Name <> Me.Name OrElse vOther.Diameter <> Me.Diameter Then Return False
