@@ -681,14 +681,14 @@ Partial Public Class Form1
             ' Selects the row just above the old first selection, or row 0 when that selection was
             ' at the top.
             If selectedindex <> 0 Then
-                DataGridView1.Rows(selectedindex - 1).Selected = True
+                DataGridView1.Rows(Min(selectedindex - 1, DataGridView1.Rows.Count - 1)).Selected = True
                 DataGridView1.FirstDisplayedScrollingRowIndex = 0
             Else
                 DataGridView1.Rows(0).Selected = True
                 DataGridView1.FirstDisplayedScrollingRowIndex = 0
             End If
-            ' Puts back the scroll offset saved before deletion, overriding the reset to 0 above.
-            DataGridView1.FirstDisplayedScrollingRowIndex = selectedScrollingIndex
+            ' Puts back the scroll offset saved before deletion, capped at the last row, overriding the reset to 0 above.
+            DataGridView1.FirstDisplayedScrollingRowIndex = Min(selectedScrollingIndex, DataGridView1.Rows.Count - 1)
         End If
 
         PossibleModelChange()
@@ -773,14 +773,14 @@ Partial Public Class Form1
             ' Selects the row just above the old first selection, or row 0 when that selection was
             ' at the top.
             If selectedindex <> 0 Then
-                DataGridView3.Rows(selectedindex - 1).Selected = True
+                DataGridView3.Rows(Min(selectedindex - 1, DataGridView3.Rows.Count - 1)).Selected = True
                 DataGridView3.FirstDisplayedScrollingRowIndex = 0
             Else
                 DataGridView3.Rows(0).Selected = True
                 DataGridView3.FirstDisplayedScrollingRowIndex = 0
             End If
-            ' Puts back the scroll offset saved before deletion, overriding the reset to 0 above.
-            DataGridView3.FirstDisplayedScrollingRowIndex = selectedScrollingIndex
+            ' Puts back the scroll offset saved before deletion, capped at the last row, overriding the reset to 0 above.
+            DataGridView3.FirstDisplayedScrollingRowIndex = Min(selectedScrollingIndex, DataGridView3.Rows.Count - 1)
         End If
         PossibleModelChange()
     End Sub
