@@ -207,7 +207,7 @@ Partial Public Class Form1
             PossibleModelChange()
             ' The saved scroll row is only restored when rows remain in the grid.
             If DataGridView5.Rows.Count > 0 Then
-                DataGridView5.FirstDisplayedScrollingRowIndex = firstRowDisplayed
+                DataGridView5.FirstDisplayedScrollingRowIndex = Math.Min(firstRowDisplayed, DataGridView5.Rows.Count - 1)
             End If
             Dim msg As String
             Dim Caption As String
