@@ -90,6 +90,7 @@ Partial Public Class Form1
 
                             Dim form As New Form2
                             form.ShowDialog()
+                            form.Dispose()
                             ' The flag is set only when the dialog was actually shown.
                             userInformedAboutEnvelopes = True
 
@@ -562,6 +563,7 @@ Partial Public Class Form1
 
 
         nrform.ShowDialog()
+        nrform.Dispose()
         nrform = Nothing
 
 
@@ -588,6 +590,7 @@ Partial Public Class Form1
 
 
         nrform.ShowDialog()
+        nrform.Dispose()
         nrform = Nothing
 
 
