@@ -37,7 +37,7 @@ Public Class ToolStripLocationComparer
     ''' <param name="b">One of the toolstrips.</param>
     ''' <returns>
     ''' -1 if <paramref name="a"/> comes before <paramref name="b"/>;<br/>
-    ''' 1 otherwise.
+    ''' 1 if it comes after; 0 if both share the same location.
     ''' </returns>
     Public Function Compare(a As System.Windows.Forms.ToolStrip, b As System.Windows.Forms.ToolStrip) As Int32 Implements System.Collections.Generic.IComparer(Of System.Windows.Forms.ToolStrip).Compare
         ' Smaller Y is higher on screen, so a strip at Y=0 sorts before one at Y=25.
@@ -50,8 +50,10 @@ Public Class ToolStripLocationComparer
         ' sorts first.
         If a.Location.X < b.Location.X Then
             Return -1
-        Else
+        ElseIf a.Location.X > b.Location.X Then
             Return 1
+        Else
+            Return 0
         End If
     End Function ' Compare
 
