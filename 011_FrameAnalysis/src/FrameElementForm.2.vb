@@ -45,10 +45,10 @@ Partial Public Class FrameElementForm
                     (ComboBox4.SelectedIndex = 0 And SL.loadType = StructuralModel.Load_Type._Global) Or
                     (RadioButton3.Checked And SL.distanceType = StructuralModel.distance_Type.Relative) Or
                     (RadioButton4.Checked And SL.distanceType = StructuralModel.distance_Type.Absolute) Or
-                    (Math.Abs(CDbl(TextBox15.Text) - SL.Px) > minLoad) Or
-                    (Math.Abs(CDbl(TextBox16.Text) - SL.Py) > minLoad) Or
-                    (Math.Abs(CDbl(TextBox17.Text) - SL.Mz) > minMoment) Or
-                    (Math.Abs(CDbl(TextBox18.Text) - SL.distance) > minLength) Then
+                    (Not IsNumeric(TextBox15.Text) OrElse Math.Abs(CDbl(TextBox15.Text) - SL.Px) > minLoad) Or
+                    (Not IsNumeric(TextBox16.Text) OrElse Math.Abs(CDbl(TextBox16.Text) - SL.Py) > minLoad) Or
+                    (Not IsNumeric(TextBox17.Text) OrElse Math.Abs(CDbl(TextBox17.Text) - SL.Mz) > minMoment) Or
+                    (Not IsNumeric(TextBox18.Text) OrElse Math.Abs(CDbl(TextBox18.Text) - SL.distance) > minLength) Then
 
                     ' Answering No returns without closing, so the user can still commit the
                     ' span-load edit.
@@ -100,6 +100,7 @@ Partial Public Class FrameElementForm
             ' With 3 length display decimals this is 0.001.
             newNodes.uf = 10 ^ (-Model.units.LengthDisplay.DecimalPlaces)
 
+            Dim nodeCount As Integer = Model.Nodes.Count
             Dim nodeIndex As Integer = Model.Nodes.FindIndex(AddressOf newNodes.uh)
 
             ' A node found by the predicate is reused as the same instance, so frames that meet
@@ -138,6 +139,7 @@ Partial Public Class FrameElementForm
 
             If nodeIndex > -1 Then
 
+                Model.Nodes.RemoveRange(nodeCount, Model.Nodes.Count - nodeCount)
                 MessageBox.Show("Frame already exists!", "Coincident frame exists", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Exit Sub
 
@@ -149,6 +151,7 @@ Partial Public Class FrameElementForm
 
             If frameLength < Geometry.GeometricParameters.ZeroDist Then
 
+                Model.Nodes.RemoveRange(nodeCount, Model.Nodes.Count - nodeCount)
                 MessageBox.Show("Specified frame has zero length!", "Invalid data", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Exit Sub
 
@@ -166,6 +169,7 @@ Partial Public Class FrameElementForm
 
             Else
 
+                Model.Nodes.RemoveRange(nodeCount, Model.Nodes.Count - nodeCount)
                 MessageBox.Show("Frame is too big!", "Cannot add frame", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Exit Sub
 
