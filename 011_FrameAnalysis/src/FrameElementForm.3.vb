@@ -242,7 +242,7 @@ Partial Public Class FrameElementForm
     End Sub
 
     Private Sub TextBoxes15_16_17_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox15.TextChanged, TextBox16.TextChanged, TextBox17.TextChanged
-        Button3.Enabled = IsNumeric(TextBox15.Text) AndAlso CDbl(TextBox15.Text) <> 0 Or IsNumeric(TextBox16.Text) AndAlso CDbl(TextBox16.Text) <> 0 Or IsNumeric(TextBox17.Text) AndAlso CDbl(TextBox17.Text) <> 0
+        Button3.Enabled = IsNumeric(TextBox18.Text) AndAlso (IsNumeric(TextBox15.Text) AndAlso CDbl(TextBox15.Text) <> 0 Or IsNumeric(TextBox16.Text) AndAlso CDbl(TextBox16.Text) <> 0 Or IsNumeric(TextBox17.Text) AndAlso CDbl(TextBox17.Text) <> 0)
     End Sub
 
 #End Region
