@@ -116,6 +116,7 @@ Public Class LibrarySectionForm
                 fileStream.Flush()
                 fileStream.Close()
             Catch ex As Exception
+                fileStream.Close()
                 MessageBox.Show("Error opening standard sections file! " & ex.Message,
             "Error opening", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
