@@ -27,6 +27,7 @@ Public Class MaterialsLibraryForm
     Sub readMaterialList()
         Dim sr As StreamReader = New StreamReader(MaterialsListFile)
         Dim begin_reading As Boolean = False
+        Try
 
         Do Until sr.EndOfStream
             If begin_reading = False Then
@@ -44,7 +45,9 @@ Public Class MaterialsLibraryForm
                 materialSets.Add(mls)
             End If
         Loop
+        Finally
         sr.Close()
+        End Try
         For Each ms As LibraryMaterialSet In materialSets
             ChangeUnits(ms)
         Next
