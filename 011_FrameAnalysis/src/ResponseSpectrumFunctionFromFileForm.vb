@@ -153,9 +153,15 @@ Public Class ResponseSpectrumFunctionFromFileForm
             ' to them. The clone lets any failure restore the previous points.
             Dim rsf_backup As StructuralModel.ResponseSpectrumFunction = SpecificResponseSpectrumFunction.Clone
 
-            SpecificResponseSpectrumFunction.Points.Clear()
+            Dim sf As System.IO.StreamReader = Nothing
+            Try
+                sf = New System.IO.StreamReader(OpenFileDialog1.FileName)
+            Catch exc As Exception
+                MessageBox.Show("Error reading file! " & exc.Message, "Error reading file", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End Try
 
-            Dim sf As New System.IO.StreamReader(OpenFileDialog1.FileName)
+            SpecificResponseSpectrumFunction.Points.Clear()
 
             Try
 
