@@ -42,17 +42,17 @@ Public Class ResponseSpectrumFunctionStandardForm
             SpecificResponseSpectrumFunction = New StructuralModel.ResponseSpectrumFunctionStandard
             TextBox1.Text = Available_ResponseSpectrumFunction_Name
         Else
-            TextBox1.Text = SpecificResponseSpectrumFunction.Name
             FillGrid(SpecificResponseSpectrumFunction)
 
-            ' Each assignment fires TextChanged and rebuilds the points from a mix of stored and
-            ' default values. Only after the last line do all six boxes hold the stored values.
+            ' The name box is still empty here, so these assignments leave the model untouched.
+            ' The name is set last, when all six boxes hold the stored values.
             TextBox4.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.AccelerationPoint1, CommonClasses.Units.ValueType.Acceleration)
             TextBox3.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.PeriodPlateauStart, CommonClasses.Units.ValueType.UnitlessValues)
             TextBox2.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.AccelerationPlateau, CommonClasses.Units.ValueType.Acceleration)
             TextBox6.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.PeriodPlateauEnd, CommonClasses.Units.ValueType.UnitlessValues)
             TextBox7.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.PeriodEnd, CommonClasses.Units.ValueType.UnitlessValues)
             TextBox8.Text = Units.ConvertToString(SpecificResponseSpectrumFunction.AccelerationEnd, CommonClasses.Units.ValueType.Acceleration)
+            TextBox1.Text = SpecificResponseSpectrumFunction.Name
 
         End If
     End Sub
@@ -145,9 +145,8 @@ Public Class ResponseSpectrumFunctionStandardForm
     End Sub
 
     Private Sub ErrorProvider1_Changed(ByVal sender As Object, ByVal hasErrros As Boolean) Handles ErrorProvider1.Changed
-        ' Only the name error disables OK. Numeric errors leave the model with the points from the
-        ' last valid input.
-        Button3.Enabled = (ErrorProvider1.GetError(TextBox1) = "")
+        ' Any error disables OK, since the model keeps the points from the last valid input.
+        Button3.Enabled = (ErrorProvider1.HasErrors = False)
     End Sub
 
     Public Sub New(ByVal _units As CommonClasses.Units)
