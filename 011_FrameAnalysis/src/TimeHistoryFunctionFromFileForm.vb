@@ -163,10 +163,11 @@ Public Class TimeHistoryFunctionFromFileForm
 
             SpecificTimeHistoryFunction.Points.Clear()
 
-            'Create a new instance of the reader (read-only)
-            Dim myStream As StreamReader = New StreamReader(OpenFileDialog1.FileName)
+            Dim myStream As StreamReader = Nothing
 
             Try
+                'Create a new instance of the reader (read-only)
+                myStream = New StreamReader(OpenFileDialog1.FileName)
 
                 Dim line As String
                 Dim line_count As Integer = 1
@@ -203,7 +204,7 @@ Public Class TimeHistoryFunctionFromFileForm
                 MessageBox.Show("Error reading file! " & Exp.Message, "Error reading file", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 SpecificTimeHistoryFunction = potenialTimeHistoryFunction
             Finally
-                myStream.Close()
+                If myStream IsNot Nothing Then myStream.Close()
             End Try
 
             DrawGraph()
