@@ -43,11 +43,11 @@ Public Class TimeHistoryFunctionRampForm
             ' the new function and its points, grid and graph are built.
             TextBox1.Text = Available_TimeHistoryFunction_Name
         Else
-            TextBox1.Text = SpecificTimeHistoryFunction.Name
-            FillGrid(SpecificTimeHistoryFunction)
             TextBox2.Text = Units.ConvertToString(SpecificTimeHistoryFunction.RampTime, Units.ValueType.UnitlessValues)
             TextBox3.Text = Units.ConvertToString(SpecificTimeHistoryFunction.Amplitude, Units.ValueType.Acceleration)
             TextBox4.Text = Units.ConvertToString(SpecificTimeHistoryFunction.MaxTime, Units.ValueType.UnitlessValues)
+            TextBox1.Text = SpecificTimeHistoryFunction.Name
+            FillGrid(SpecificTimeHistoryFunction)
         End If
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
