@@ -31,6 +31,16 @@ Public Class TimeHistoryFunctionSineForm
   End Sub
   Private Sub TimeHistoryFunctionSineForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
+    ' The edited function's values are read before any box is set, because TextChanged may
+    ' overwrite them.
+    Dim amplitude, period, cycles, steps As Double
+    If Me.LoadingForSpecificTimeHistoryFunction Then
+      amplitude = CDbl(Me.SpecificTimeHistoryFunction.Amplitude)
+      period = CDbl(Me.SpecificTimeHistoryFunction.Period)
+      cycles = CDbl(Me.SpecificTimeHistoryFunction.NumberOfCycles)
+      steps = CDbl(Me.SpecificTimeHistoryFunction.NumberOfStepsPerCycle)
+    End If
+
     ' Setting each box raises TextChanged, which validates all boxes and may regenerate the
     ' points.
     Me.TextBox3.Text = Me.Units.ConvertToString(3.0, COMMON.Units.ValueType.Acceleration)
@@ -47,10 +57,10 @@ Public Class TimeHistoryFunctionSineForm
       Call Me.FillGrid(Me.SpecificTimeHistoryFunction)
 
       ' Each assignment raises TextChanged, which rebuilds the points from all four boxes.
-      Me.TextBox3.Text = Me.Units.ConvertToString(Me.SpecificTimeHistoryFunction.Amplitude, COMMON.Units.ValueType.Acceleration)
-      Me.TextBox4.Text = Me.Units.ConvertToString(Me.SpecificTimeHistoryFunction.Period, COMMON.Units.ValueType.UnitlessValues)
-      Me.TextBox5.Text = Me.Units.ConvertToStringInteger(CDbl(Me.SpecificTimeHistoryFunction.NumberOfCycles))
-      Me.TextBox2.Text = Me.Units.ConvertToStringInteger(CDbl(Me.SpecificTimeHistoryFunction.NumberOfStepsPerCycle))
+      Me.TextBox3.Text = Me.Units.ConvertToString(amplitude, COMMON.Units.ValueType.Acceleration)
+      Me.TextBox4.Text = Me.Units.ConvertToString(period, COMMON.Units.ValueType.UnitlessValues)
+      Me.TextBox5.Text = Me.Units.ConvertToStringInteger(cycles)
+      Me.TextBox2.Text = Me.Units.ConvertToStringInteger(steps)
 
     Else
       ' A new object is needed so TextChanged has a function to write the entered values into.

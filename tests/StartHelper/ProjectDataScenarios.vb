@@ -291,6 +291,10 @@ Public Class ProjectDataScenarios
         SelectRow(form.DataGridView4, "TH1")
         form.Button19.PerformClick()
         Say("sine peak: " & form.Model.TimeHistoryFunctions(0).Points.Max(Function(p) p.Acceleration))
+        ' Opened again and closed with OK, it keeps that amplitude.
+        Answer(Of TimeHistoryFunctionSineForm)(Sub(f) f.Button3.PerformClick())
+        SelectRow(form.DataGridView4, "TH1")
+        form.Button19.PerformClick()
         SelectRow(form.DataGridView4, "TH2")
         AnswerMessage("Yes")
         form.Button18.PerformClick()
