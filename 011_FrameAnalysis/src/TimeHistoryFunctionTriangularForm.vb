@@ -41,11 +41,11 @@ Public Class TimeHistoryFunctionTriangularForm
         Label7.Text = Units.Acceleration_string
         If LoadingForSpecificTimeHistoryFunction Then
             'fill controls with previously saved data
-            TextBox1.Text = SpecificTimeHistoryFunction.Name
             FillGrid(SpecificTimeHistoryFunction)
             TextBox3.Text = Units.ConvertToString(SpecificTimeHistoryFunction.Amplitude, ValueType.Acceleration)
             TextBox4.Text = Units.ConvertToString(SpecificTimeHistoryFunction.Period, ValueType.UnitlessValues)
             TextBox5.Text = Units.ConvertToStringInteger(SpecificTimeHistoryFunction.NumberOfCycles)
+            TextBox1.Text = SpecificTimeHistoryFunction.Name
         Else
             ' The function must exist before TextBox1 is filled. While the name is empty,
             ' TextChanged stops at the error check and never touches the function.
@@ -116,7 +116,7 @@ Public Class TimeHistoryFunctionTriangularForm
             ErrorProvider1.SetError(TextBox3, "Amplitude is invalid!")
         End If
 
-        If TextBox4.Text = "" OrElse Not IsNumeric(TextBox4.Text) OrElse CDbl(TextBox4.Text) < 0 Then
+        If TextBox4.Text = "" OrElse Not IsNumeric(TextBox4.Text) OrElse CDbl(TextBox4.Text) <= 0 Then
             ErrorProvider1.SetError(TextBox4, "Period is invalid!")
         End If
 
