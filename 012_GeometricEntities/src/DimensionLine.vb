@@ -201,7 +201,7 @@ Public Class DimensionLine
         ' A near-vertical line is tested by x distance, because its slope is unusable.
         If Math.Abs(Pstart_dimLine.x - Pend_dimLine.x) <= zeroDist Then
             Return Math.Abs(p.x - GetSegment_DimensionLine.P1.x) < zeroDist And _
-                    GetSegment_DimensionLine.P1.y + zeroDist >= GetSegment_DimensionLine.miny And _
+                    p.y + zeroDist >= GetSegment_DimensionLine.miny And _
                     p.y - zeroDist <= GetSegment_DimensionLine.maxy And _
                     hitMaxMin
         Else
@@ -215,7 +215,7 @@ Public Class DimensionLine
     ''' The Font reference is shared with the copy, not duplicated.
     ''' </summary>
     Public Function Clone() As Object Implements System.ICloneable.Clone
-        Dim d As New DimensionLine(xStart, yStart, xEnd, yEnd, DimensionText, LineColor, TextColor, SelectedLineColor, SelectedTextColor, PenWidthPixels, Font, capSize, Type, text_placement, text_rotation, ShowExtendLines, extendDistance, ExtendLineWidthPixels, 0)
+        Dim d As New DimensionLine(xStart, yStart, xEnd, yEnd, DimensionText, LineColor, TextColor, SelectedLineColor, SelectedTextColor, PenWidthPixels, Font, capSize, Type, text_placement, text_rotation, ShowExtendLines, extendDistance, ExtendLineWidthPixels, textOffsetPixels)
         With d
             ' Set after construction because the constructor puts the drawn line back on the
             ' measured points.
