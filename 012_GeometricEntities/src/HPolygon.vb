@@ -9,6 +9,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _h = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -20,6 +22,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _b = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -31,6 +35,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _tf = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -42,6 +48,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _tw = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -53,6 +61,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _r = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
