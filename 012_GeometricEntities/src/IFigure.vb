@@ -163,9 +163,10 @@ Imports SectionAnalysis
 
             For Each circ In ri.Circles
                 If me2.PointInside(circ.Center) Then
-                    Return False
+                    Return True
                 End If
             Next
+            Return False
 
         Else
             'Check if any of the polygons of the other figure is inside any of the polygons
