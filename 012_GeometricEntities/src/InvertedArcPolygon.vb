@@ -81,6 +81,7 @@ Partial Public Class InvertedArcPolygon
         Dim OtherArcPointBis As Point = OtherArcPointPrima.TranslateOrigin(-InvertedArcCenter.x, -InvertedArcCenter.y)
         ' Kept for Mirror, since a reflection swaps the arc's ends.
         _OtherArcPoint = OtherArcPointBis
+        If Direction = InvertedArcDirection.Clockwise Then _OtherArcPoint = InvertedArcPointAPrima
 
         Dim Segment1 As New Segment(InvertedArcPointAPrima, OtherArcPointBis, SegmentType.CircleSegment, InvertedArcCenter)
         Segments.Add(Segment1) : EdgeSegments.Add(Segment1)
