@@ -24,6 +24,7 @@ Partial Public Class LPolygon
         End Get
         Set(ByVal Value As Double)
             _h = Value
+            RebuildPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -33,6 +34,7 @@ Partial Public Class LPolygon
         End Get
         Set(ByVal Value As Double)
             _b = Value
+            RebuildPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -42,6 +44,7 @@ Partial Public Class LPolygon
         End Get
         Set(ByVal Value As Double)
             _t = Value
+            RebuildPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -51,6 +54,7 @@ Partial Public Class LPolygon
         End Get
         Set(ByVal Value As Double)
             _r = Value
+            RebuildPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -122,6 +126,24 @@ Partial Public Class LPolygon
             ' shift so that origin lands on the global cardinal point.
             Points(i - 1) = Points(i - 1).TranslateOrigin(CardinalPointLocal.x, CardinalPointLocal.y).RotateSystem(-RotationAngleDegrees / 180 * Math.PI).TranslateOrigin(-CardinalPointGlobal.x, -CardinalPointGlobal.y)
         Next
+    End Sub
+    ''' <summary>
+    ''' Recomputes Points from the current dimensions, keeping the placement, rotation and
+    ''' mirroring of the existing points.
+    ''' </summary>
+    Private Sub RebuildPoints()
+        If Points.Count = 0 Then Exit Sub
+        Dim origin As Point = Points(0)
+        Dim len As Double = DistanceBetweenPoints(Points(0), Points(5))
+        Dim ex As Double = (Points(5).x - origin.x) / len
+        Dim ey As Double = (Points(5).y - origin.y) / len
+        Dim s As Double = If(IsMirror(), -1.0, 1.0)
+        Dim unitShape As New LPolygon(h, b, t, r, New Point(0, 0), New Point(0, 0), 0)
+        Dim newPoints As New List(Of Point)
+        For Each p As Point In unitShape.Points
+            newPoints.Add(New Point(origin.x + p.x * ex - s * p.y * ey, origin.y + p.x * ey + s * p.y * ex))
+        Next
+        Points = newPoints
     End Sub
     Public Overrides Sub CreateSegmentsAndPolygons()
         If Points.Count = 0 Then Exit Sub
