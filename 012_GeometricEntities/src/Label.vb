@@ -43,11 +43,16 @@ Public Class Label
     ''' ignored.
     ''' </summary>
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
-        If obj.GetType Is GetType(Label) Then
+        If obj IsNot Nothing AndAlso obj.GetType Is GetType(Label) Then
             Dim L As Label = obj
-            Return Me.ArrowPoint.Equals(L.ArrowPoint) And Me.LabelCenterPoint.Equals(L.LabelCenterPoint)
+            Return PointsEqual(Me.ArrowPoint, L.ArrowPoint) And PointsEqual(Me.LabelCenterPoint, L.LabelCenterPoint)
         Else : Return False
         End If
+    End Function
+
+    Private Shared Function PointsEqual(ByVal a As Geometry.Point, ByVal b As Geometry.Point) As Boolean
+        If a Is Nothing OrElse b Is Nothing Then Return a Is b
+        Return a.Equals(b)
     End Function
 
     ''' <summary>
@@ -67,8 +72,8 @@ Public Class Label
     Public Function Clone() As Object Implements System.ICloneable.Clone
         ' The copy shares this Font instance, while both points are cloned.
         Dim lab As New Label(LabelText, LineColor, TextColor, SelectedLineColor, SelectedTextColor, Font)
-        lab.ArrowPoint = Me.ArrowPoint.Clone
-        lab.LabelCenterPoint = Me.LabelCenterPoint.Clone
+        If Me.ArrowPoint IsNot Nothing Then lab.ArrowPoint = Me.ArrowPoint.Clone
+        If Me.LabelCenterPoint IsNot Nothing Then lab.LabelCenterPoint = Me.LabelCenterPoint.Clone
         Return lab
     End Function
 
