@@ -175,6 +175,7 @@ Partial Public Class PointPolygon
         pointpol.OtherPoint = Me.OtherPoint.Clone
         pointpol.CenterPoint = Me.CenterPoint.Clone
         pointpol.RectangleSpecifiedUsing2Point = Me.RectangleSpecifiedUsing2Point
+        pointpol.DrawLastSegmentsWithDash = Me.DrawLastSegmentsWithDash
         pointpol.length = Me.length
         pointpol.width = Me.width
         Return pointpol
