@@ -441,14 +441,16 @@ Public Class RHSPolygon
 
     Public Overrides Function PointInside(ByVal p As Point) As Boolean
         'RHS OUTER CONTOUR
+        ' Arc endpoints are swapped for a mirrored shape, as in CreateSegmentsAndPolygons.
+        Dim m As Boolean = IsMirror()
         Dim outerPolygon As New Polygon
-        Dim o1 As Segment = New Segment(Points(4), Points(5), SegmentType.CurvedSegment, Points(24))
+        Dim o1 As Segment = If(m, New Segment(Points(5), Points(4), SegmentType.CurvedSegment, Points(24)), New Segment(Points(4), Points(5), SegmentType.CurvedSegment, Points(24)))
         Dim o2 As Segment = New Segment(Points(5), Points(10), SegmentType.LineSegment, Nothing)
-        Dim o3 As Segment = New Segment(Points(10), Points(11), SegmentType.CurvedSegment, Points(27))
+        Dim o3 As Segment = If(m, New Segment(Points(11), Points(10), SegmentType.CurvedSegment, Points(27)), New Segment(Points(10), Points(11), SegmentType.CurvedSegment, Points(27)))
         Dim o4 As Segment = New Segment(Points(11), Points(8), SegmentType.LineSegment, Nothing)
-        Dim o5 As Segment = New Segment(Points(8), Points(9), SegmentType.CurvedSegment, Points(26))
+        Dim o5 As Segment = If(m, New Segment(Points(9), Points(8), SegmentType.CurvedSegment, Points(26)), New Segment(Points(8), Points(9), SegmentType.CurvedSegment, Points(26)))
         Dim o6 As Segment = New Segment(Points(9), Points(6), SegmentType.LineSegment, Nothing)
-        Dim o7 As Segment = New Segment(Points(6), Points(7), SegmentType.CurvedSegment, Points(25))
+        Dim o7 As Segment = If(m, New Segment(Points(7), Points(6), SegmentType.CurvedSegment, Points(25)), New Segment(Points(6), Points(7), SegmentType.CurvedSegment, Points(25)))
         Dim o8 As Segment = New Segment(Points(7), Points(4), SegmentType.LineSegment, Nothing)
         outerPolygon.Type = PolygonType.Main
         outerPolygon.Segments.Add(o1)
@@ -462,13 +464,13 @@ Public Class RHSPolygon
 
         'RHS INNER CONTOUR (HOLE)
         Dim holePolygon As New Polygon
-        Dim i1 As Segment = New Segment(Points(16), Points(17), SegmentType.CurvedSegment, Points(28))
+        Dim i1 As Segment = If(m, New Segment(Points(17), Points(16), SegmentType.CurvedSegment, Points(28)), New Segment(Points(16), Points(17), SegmentType.CurvedSegment, Points(28)))
         Dim i2 As Segment = New Segment(Points(17), Points(22), SegmentType.LineSegment, Nothing)
-        Dim i3 As Segment = New Segment(Points(22), Points(23), SegmentType.CurvedSegment, Points(31))
+        Dim i3 As Segment = If(m, New Segment(Points(23), Points(22), SegmentType.CurvedSegment, Points(31)), New Segment(Points(22), Points(23), SegmentType.CurvedSegment, Points(31)))
         Dim i4 As Segment = New Segment(Points(23), Points(20), SegmentType.LineSegment, Nothing)
-        Dim i5 As Segment = New Segment(Points(20), Points(21), SegmentType.CurvedSegment, Points(30))
+        Dim i5 As Segment = If(m, New Segment(Points(21), Points(20), SegmentType.CurvedSegment, Points(30)), New Segment(Points(20), Points(21), SegmentType.CurvedSegment, Points(30)))
         Dim i6 As Segment = New Segment(Points(21), Points(18), SegmentType.LineSegment, Nothing)
-        Dim i7 As Segment = New Segment(Points(18), Points(19), SegmentType.CurvedSegment, Points(29))
+        Dim i7 As Segment = If(m, New Segment(Points(19), Points(18), SegmentType.CurvedSegment, Points(29)), New Segment(Points(18), Points(19), SegmentType.CurvedSegment, Points(29)))
         Dim i8 As Segment = New Segment(Points(19), Points(16), SegmentType.LineSegment, Nothing)
         holePolygon.Type = PolygonType.Main
         holePolygon.Segments.Add(i1)
@@ -537,7 +539,7 @@ Public Class RHSPolygon
         ' The constructor rebuilds the points from the dimensions, the cardinal points and the
         ' angle. Translate, Rotate and Mirror change only Points, so the current list replaces
         ' the rebuilt one to keep those moves.
-        Dim new_RHSPolygon As RHSPolygon = New RHSPolygon(Me.h, Me.b, Me.t, Me.r1, Me.r2, Me.CardinalPointGlobal.Clone, Me.CardinalPointLocal.Clone, Me.RotationAngleDegrees)
+        Dim new_RHSPolygon As RHSPolygon = New RHSPolygon(Me.h, Me.b, Me.t, Me.r1, Me.r2, If(Me.CardinalPointGlobal Is Nothing, Nothing, Me.CardinalPointGlobal.Clone), If(Me.CardinalPointLocal Is Nothing, Nothing, Me.CardinalPointLocal.Clone), Me.RotationAngleDegrees)
         new_RHSPolygon.MaterialIndexProperty = Me.MaterialIndexProperty
         ' The list is new, but it holds the same Point references as this shape.
         new_RHSPolygon.Points = New List(Of Point)(Me.Points)
