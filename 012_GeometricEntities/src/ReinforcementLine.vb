@@ -237,7 +237,7 @@ Public Class ReinforcementLine
             ' The first bar sits at s1Distance and the last at sLength - s2Distance. Example:
             ' sLength 1.0, s1 and s2 0.05 and RebarNr 4 give dx 0.3, with bars at 0.05, 0.35, 0.65
             ' and 0.95. A RebarNr of 0 or less gives no bars.
-            dx = (sLength - s1Distance - s2Distance) / (RebarNr - 1)
+            If RebarNr > 1 Then dx = (sLength - s1Distance - s2Distance) / (RebarNr - 1)
             x = s1Distance
             For i = 1 To RebarNr
                 ' t is the fraction of the edge length, mapped onto the offset line by linear
