@@ -335,7 +335,7 @@ Imports Parameters
             CircleCorner.DrawReinforcementScaled = DrawReinforcementScaled
             CircleCorner.UnscaledReinforcementDiameter = UnscaledReinforcementDiameter
             CircleCorner.KeepConstantDuringDesign = KeepConstantDuringDesign
-            CircleCorner.GrowFactor = GrowFactor
+            CircleCorner.GrowFactor = cornerGrowFactor
 
 
             ' Kreis 4: Oben Links
@@ -494,8 +494,8 @@ Imports Parameters
 
     ''' <summary>
     ''' Besides the bars themselves, this returns true anywhere within half of
-    ''' UnscaledReinforcementDiameter of the x of either side line or the y of the top or bottom
-    ''' line. With the default 0.01 that is a band of ±0.005 across the whole plane.
+    ''' UnscaledReinforcementDiameter of either side line or the top or bottom line, within the
+    ''' extent of those lines. With the default 0.01 that is a band of ±0.005 along each line.
     ''' </summary>
     Public Overrides Function PointInside(ByVal p As Geometry.Point) As Boolean
         Dim p1, p2 As Geometry.Point
@@ -510,10 +510,12 @@ Imports Parameters
         p2 = New Geometry.Point(ParallelSegment(1).Seg.P2.x, ParallelSegment(1).Seg.P2.y)
 
         ' Für jede Linie überprüfen ob Punkt nahe genug daran ist
-        If p.x > p1.x - UnscaledReinforcementDiameter / 2 And p.x < p1.x + UnscaledReinforcementDiameter / 2 Or _
-           p.x > p2.x - UnscaledReinforcementDiameter / 2 And p.x < p2.x + UnscaledReinforcementDiameter / 2 Or _
-           p.y > p1.y - UnscaledReinforcementDiameter / 2 And p.y < p1.y + UnscaledReinforcementDiameter / 2 Or _
-         p.y > p2.y - UnscaledReinforcementDiameter / 2 And p.y < p2.y + UnscaledReinforcementDiameter / 2 Then
+        If (p.x > p1.x - UnscaledReinforcementDiameter / 2 And p.x < p1.x + UnscaledReinforcementDiameter / 2 Or _
+           p.x > p2.x - UnscaledReinforcementDiameter / 2 And p.x < p2.x + UnscaledReinforcementDiameter / 2) And _
+           p.y > Math.Min(p1.y, p2.y) - UnscaledReinforcementDiameter / 2 And p.y < Math.Max(p1.y, p2.y) + UnscaledReinforcementDiameter / 2 Or _
+           (p.y > p1.y - UnscaledReinforcementDiameter / 2 And p.y < p1.y + UnscaledReinforcementDiameter / 2 Or _
+         p.y > p2.y - UnscaledReinforcementDiameter / 2 And p.y < p2.y + UnscaledReinforcementDiameter / 2) And _
+           p.x > Math.Min(p1.x, p2.x) - UnscaledReinforcementDiameter / 2 And p.x < Math.Max(p1.x, p2.x) + UnscaledReinforcementDiameter / 2 Then
             Return True
         End If
 
