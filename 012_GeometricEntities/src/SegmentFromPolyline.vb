@@ -50,7 +50,7 @@ Imports System.ComponentModel
                 If Pts(0).Equals(Pts(Pts.Count - 1)) Then _isClosed = True
             End If
         End If
-        If Pts.Count > 1 Then
+        If Pts IsNot Nothing AndAlso Pts.Count > 1 Then
 
             Dim distancefromCenterlineUp, distancefromCenterlineDown As Double
 
