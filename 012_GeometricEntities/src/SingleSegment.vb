@@ -56,6 +56,7 @@ Imports System.Drawing
             End Using
             Dim originalState As System.Drawing.Drawing2D.GraphicsState = g.Save()
             g.ResetTransform()
+            Try
 
 
             If Seg.Type = SegmentType.line Then
@@ -75,7 +76,9 @@ Imports System.Drawing
                 End If
             End If
 
-            g.Restore(originalState)
+            Finally
+                g.Restore(originalState)
+            End Try
         Catch
 
         End Try
