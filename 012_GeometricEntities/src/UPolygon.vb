@@ -291,7 +291,7 @@ Imports Geometry
     End Sub
 
     Public Overrides Function Clone() As Object
-        Dim obj = New UPolygon(h, b, tf, tw, r, Me.CardinalPointGlobal.Clone, Me.CardinalPointLocal.Clone, Me.RotationAngleDegrees)
+        Dim obj = New UPolygon(h, b, tf, tw, r, If(Me.CardinalPointGlobal Is Nothing, Nothing, Me.CardinalPointGlobal.Clone), If(Me.CardinalPointLocal Is Nothing, Nothing, Me.CardinalPointLocal.Clone), Me.RotationAngleDegrees)
         obj.MaterialIndexProperty = Me.MaterialIndexProperty
         ' The constructor rebuilt the points from the dimensions. Copying the current list carries
         ' over any move, rotation or mirror made since construction.
