@@ -24,8 +24,8 @@ Public Class RHSPolygon
         End Get
         Set(ByVal value As Double)
             _h = value
-            ' The rebuild reuses the current Points. They are built only in FillPoints and are
-            ' not recomputed here.
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -36,6 +36,8 @@ Public Class RHSPolygon
         End Get
         Set(ByVal value As Double)
             _b = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -46,6 +48,8 @@ Public Class RHSPolygon
         End Get
         Set(ByVal value As Double)
             _t = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -56,6 +60,8 @@ Public Class RHSPolygon
         End Get
         Set(ByVal value As Double)
             _r1 = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -66,6 +72,8 @@ Public Class RHSPolygon
         End Get
         Set(ByVal value As Double)
             _r2 = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property

@@ -29,6 +29,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _h = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -38,6 +40,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _b = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -47,6 +51,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _tf = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -56,6 +62,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _tw = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -65,6 +73,8 @@ Imports Geometry
         End Get
         Set(ByVal value As Double)
             _r = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property

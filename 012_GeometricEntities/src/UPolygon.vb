@@ -14,7 +14,8 @@ Imports Geometry
         End Get
         Set(value As Double)
             _h = value
-            ' The existing Points are reused here and are not regenerated from the new dimension.
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -24,6 +25,8 @@ Imports Geometry
         End Get
         Set(value As Double)
             _b = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -33,6 +36,8 @@ Imports Geometry
         End Get
         Set(value As Double)
             _tf = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -42,6 +47,8 @@ Imports Geometry
         End Get
         Set(value As Double)
             _tw = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
@@ -51,6 +58,8 @@ Imports Geometry
         End Get
         Set(value As Double)
             _r = value
+            Points.Clear()
+            FillPoints()
             CreateSegmentsAndPolygons()
         End Set
     End Property
