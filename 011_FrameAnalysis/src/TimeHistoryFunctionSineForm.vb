@@ -35,10 +35,10 @@ Public Class TimeHistoryFunctionSineForm
     ' overwrite them.
     Dim amplitude, period, cycles, steps As Double
     If Me.LoadingForSpecificTimeHistoryFunction Then
-      amplitude = CDbl(Me.SpecificTimeHistoryFunction.Amplitude)
-      period = CDbl(Me.SpecificTimeHistoryFunction.Period)
-      cycles = CDbl(Me.SpecificTimeHistoryFunction.NumberOfCycles)
-      steps = CDbl(Me.SpecificTimeHistoryFunction.NumberOfStepsPerCycle)
+      amplitude = Me.SpecificTimeHistoryFunction.Amplitude
+      period = Me.SpecificTimeHistoryFunction.Period
+      cycles = Me.SpecificTimeHistoryFunction.NumberOfCycles
+      steps = Me.SpecificTimeHistoryFunction.NumberOfStepsPerCycle
     End If
 
     ' Setting each box raises TextChanged, which validates all boxes and may regenerate the
