@@ -150,19 +150,16 @@ Imports SectionAnalysis
         ' True as soon as one bar centre lies inside the other figure.
         If TypeOf Me Is ReinforcementLine And Not TypeOf other Is ReinforcementLine Then
             Dim ri As ReinforcementLine = DirectCast(Me, ReinforcementLine)
-            Dim other2 = other
             For Each circ In ri.Circles
-                If other2.PointInside(circ.Center) Then
+                If other.PointInside(circ.Center) Then
                     Return True
                 End If
             Next
             Return False
         ElseIf Not TypeOf Me Is ReinforcementLine And TypeOf other Is ReinforcementLine Then
             Dim ri As ReinforcementLine = DirectCast(other, ReinforcementLine)
-            Dim me2 = Me
-
             For Each circ In ri.Circles
-                If me2.PointInside(circ.Center) Then
+                If Me.PointInside(circ.Center) Then
                     Return True
                 End If
             Next
