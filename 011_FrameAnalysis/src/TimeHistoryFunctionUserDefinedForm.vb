@@ -241,8 +241,8 @@ Public Class TimeHistoryFunctionUserDefinedForm
         If DataGridView1.Rows.Count > 0 Then
             ' Selects the row above the deleted one, or the first row when row 0 was removed.
             ' Deleting index 3 selects index 2.
-            DataGridView1.Rows(CInt(Math.Max(i - 1, 0))).Selected = True
-            DataGridView1.FirstDisplayedScrollingRowIndex = CInt(Math.Max(i - 1, 0))
+            DataGridView1.Rows(Math.Max(i - 1, 0)).Selected = True
+            DataGridView1.FirstDisplayedScrollingRowIndex = Math.Max(i - 1, 0)
             DataGridView1.Invalidate()
         End If
 
