@@ -45,14 +45,9 @@ Public Class Label
     Public Overrides Function Equals(ByVal obj As Object) As Boolean
         If obj IsNot Nothing AndAlso obj.GetType Is GetType(Label) Then
             Dim L As Label = obj
-            Return PointsEqual(Me.ArrowPoint, L.ArrowPoint) And PointsEqual(Me.LabelCenterPoint, L.LabelCenterPoint)
+            Return Object.Equals(Me.ArrowPoint, L.ArrowPoint) And Object.Equals(Me.LabelCenterPoint, L.LabelCenterPoint)
         Else : Return False
         End If
-    End Function
-
-    Private Shared Function PointsEqual(ByVal a As Geometry.Point, ByVal b As Geometry.Point) As Boolean
-        If a Is Nothing OrElse b Is Nothing Then Return a Is b
-        Return a.Equals(b)
     End Function
 
     ''' <summary>
