@@ -185,14 +185,16 @@ End Class
 
 
     ''' <summary>
-    ''' Area and second moments each have their own unit field, separate from the cross-section
-    ''' length unit used for h and b, so each value goes from its own old unit to its new one.
-    ''' Units is replaced last, after all values are converted.
+    ''' Area, second moments and section moduli each have their own unit field, separate from the
+    ''' cross-section length unit used for h and b, so each value goes from its own old unit to its
+    ''' new one. Units is replaced last, after all values are converted.
     ''' </summary>
     Public Overrides Sub ConvertData(oldUnits As Units, newUnits As Units)
         A = UnitsConverter.ConvertLength2(A, oldUnits.Area, newUnits.Area)
         Iy = UnitsConverter.ConvertLength4(Iy, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
         Iz = UnitsConverter.ConvertLength4(Iz, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
+        Wely = UnitsConverter.ConvertLength3(Wely, oldUnits.SectionModuli, newUnits.SectionModuli)
+        Welz = UnitsConverter.ConvertLength3(Welz, oldUnits.SectionModuli, newUnits.SectionModuli)
         h = UnitsConverter.ConvertLength(h, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)
         b = UnitsConverter.ConvertLength(b, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)
         Units = newUnits
@@ -280,6 +282,8 @@ End Class
         A = UnitsConverter.ConvertLength2(A, oldUnits.Area, newUnits.Area)
         Iy = UnitsConverter.ConvertLength4(Iy, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
         Iz = UnitsConverter.ConvertLength4(Iz, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
+        Wely = UnitsConverter.ConvertLength3(Wely, oldUnits.SectionModuli, newUnits.SectionModuli)
+        Welz = UnitsConverter.ConvertLength3(Welz, oldUnits.SectionModuli, newUnits.SectionModuli)
         D = UnitsConverter.ConvertLength(D, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)
         Units = newUnits
     End Sub
@@ -370,6 +374,8 @@ End Class
         A = UnitsConverter.ConvertLength2(A, oldUnits.Area, newUnits.Area)
         Iy = UnitsConverter.ConvertLength4(Iy, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
         Iz = UnitsConverter.ConvertLength4(Iz, oldUnits.SecondInertiaMoment, newUnits.SecondInertiaMoment)
+        Wely = UnitsConverter.ConvertLength3(Wely, oldUnits.SectionModuli, newUnits.SectionModuli)
+        Welz = UnitsConverter.ConvertLength3(Welz, oldUnits.SectionModuli, newUnits.SectionModuli)
         h = UnitsConverter.ConvertLength(h, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)
         b = UnitsConverter.ConvertLength(b, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)
         tf = UnitsConverter.ConvertLength(tf, oldUnits.Length_Cross_Sections, newUnits.Length_Cross_Sections)

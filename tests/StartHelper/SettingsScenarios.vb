@@ -77,6 +77,7 @@ Public Class SettingsScenarios
         Say("loaded node: " & n.Details & ", Py " & n.Loads.Find(Function(l) l.Py <> 0).Py.ToString("0.000") & " " & n.Units.Force_string)
         Say("nodes grid: " & String.Join(" ; ", form.DataGridView8.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value))))
         Say("results: " & form.Model.AnalysisComplete)
+        Say("Rect Section Wely: " & form.Model.ElementSections.Find(Function(s) s.Name = "Rect Section").Wely.ToString("0.00") & " " & form.Model.units.SectionModuli_string)
     End Sub
 
     Public Shared Sub UnitsUSAndBack(form As Form1)

@@ -29,11 +29,14 @@ Public Class SettingsTests
         Assert.Contains("Units: Default US / Default US / grid 3.28083989501312 ft", output)
         Assert.Contains("loaded node: x= 6.562 ft, y= 6.562 ft, Py -2.248 kip", output)
         Assert.Contains("nodes grid: x= 0.000 ft, y= 0.000 ft ; x= 6.562 ft, y= 0.000 ft ; x= 13.123 ft, y= 0.000 ft ; x= 6.562 ft, y= 6.562 ft", output)
+        ' 8000 cm3 = 488.19 in3
+        Assert.Contains("Rect Section Wely: 488.19 in3", output)
         ' 5 kN = 1.124 kip
         Assert.Contains("Node 1 results: Load case 1: Step 1 | 0.00 | 0.00 | 0.000000 | 0.00 | 1.12 | 0.00", output)
         Assert.Contains("Units: Default Metric / Default Metric / grid 1 m", output)
         Assert.Contains("loaded node: x= 2.000 m, y= 2.000 m, Py -10.000 kN", output)
         Assert.Contains("nodes grid: x= 0.000 m, y= 0.000 m ; x= 2.000 m, y= 0.000 m ; x= 4.000 m, y= 0.000 m ; x= 2.000 m, y= 2.000 m", output)
+        Assert.Contains("Rect Section Wely: 8000.00 cm3", output)
         Assert.DoesNotContain("results: False", output)
     End Sub
 
