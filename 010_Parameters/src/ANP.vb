@@ -286,12 +286,12 @@ Public Class ANP_AASHTO_LRFD_1997
     Implements IDeepEquals(Of ANP_AASHTO_LRFD_1997)
 
     ''' <summary>
-    ''' code is assigned while Name is still Nothing, so the code setter picks the non-SLS factor
-    ''' here even when _name is "SLS".
+    ''' Name is assigned before code, so the code setter picks the factor for this Name: 1 for
+    ''' "SLS".
     ''' </summary>
     Public Sub New(ByVal _name As String, ByVal _code As RCC_AASHTO_LRFD_1997)
-        code = _code
         Name = _name
+        code = _code
     End Sub
     ''' <summary>
     ''' The factors copied below overwrite whatever the code setter chose in the constructor, so the
@@ -380,12 +380,12 @@ Public Class ANP_UBC_97
     Inherits AnalysisParameters
     Implements IDeepEquals(Of ANP_UBC_97)
     ''' <summary>
-    ''' Same order as AASHTO: code is assigned before Name, so the axial compression factor is first
-    ''' set for a non-SLS name.
+    ''' Same order as AASHTO: Name is assigned before code, so the axial compression factor is set
+    ''' for this Name.
     ''' </summary>
     Public Sub New(ByVal _name As String, ByVal _code As RCC_UBC_97)
-        code = _code
         Name = _name
+        code = _code
     End Sub
     Public Overrides Function Clone() As AnalysisParameters
         Dim newParams As New ANP_UBC_97(Name, code)

@@ -60,10 +60,9 @@ Public Class ANP_ACI_318_05
 #End Region
 
     Public Sub New(ByVal _name As String, ByVal _code As RCC_ACI_318_05)
-        ' code is set before Name here, so the factor above is chosen from whatever Name holds
-        ' before this assignment.
-        code = _code
+        ' Name is set before code, so the code setter chooses the factor for this Name.
         Name = _name
+        code = _code
     End Sub
 
     Public Overrides Function Clone() As AnalysisParameters
