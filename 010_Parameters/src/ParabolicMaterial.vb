@@ -242,7 +242,14 @@ Imports GeneralTools
 
 
         If MyBase.DeepEquals(v) = False Then Return False
-
+        If v.isSymmetric <> Me.isSymmetric OrElse v.canTakeTension <> Me.canTakeTension OrElse
+           v.canTakeCompression <> Me.canTakeCompression Then Return False
+        If v.Einit_pos <> Me.Einit_pos OrElse
+           v.emax <> Me.emax OrElse
+           v.StressAt_emax <> Me.StressAt_emax OrElse
+           v.Einit_neg <> Me.Einit_neg OrElse
+           v.emin <> Me.emin OrElse
+           v.StressAt_emin <> Me.StressAt_emin Then Return False
         Return True
 
 
