@@ -42,15 +42,14 @@ Public Class TimeHistoryFunctionSawToothForm
             TextBox1.Text = Available_TimeHistoryFunction_Name
         Else
             With SpecificTimeHistoryFunction
-                ' Setting the name fires TextChanged with the default values still in the other
-                ' boxes, so points are rebuilt from them; the next four lines each fire it again,
-                ' leaving points that match the loaded values.
-                TextBox1.Text = .Name
+                ' The name is set last: until then the empty name box stops TextChanged, so the
+                ' loaded values reach their boxes before the points are rebuilt from them.
                 FillGrid(SpecificTimeHistoryFunction)
                 TextBox2.Text = Units.ConvertToString(.RampTime, Units.ValueType.UnitlessValues)
                 TextBox3.Text = Units.ConvertToString(.Amplitude, Units.ValueType.Acceleration)
                 TextBox4.Text = Units.ConvertToString(.Period, Units.ValueType.UnitlessValues)
                 TextBox5.Text = Units.ConvertToStringInteger(.NumberOfCycles)
+                TextBox1.Text = .Name
             End With
 
         End If
