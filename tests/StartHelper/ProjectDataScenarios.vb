@@ -306,6 +306,19 @@ Public Class ProjectDataScenarios
         Say("spectra after delete: " & form.Model.ResponseSpectrumFunctions.Count)
         form.UndoToolStripMenuItem.PerformClick()
         Say("after undo: time histories " & form.Model.TimeHistoryFunctions.Count & ", spectra " & form.Model.ResponseSpectrumFunctions.Count)
+        ' A saw tooth off its defaults, opened again and closed with OK.
+        Answer(Of TimeHistoryFunctionSawToothForm)(
+            Sub(f)
+                f.TextBox2.Text = "0.5"
+                f.TextBox3.Text = "2"
+                f.TextBox4.Text = "4"
+                f.Button3.PerformClick()
+            End Sub)
+        ClickInMenu(form.Button17, form.SawtoothToolStripMenuItem)
+        Answer(Of TimeHistoryFunctionSawToothForm)(Sub(f) f.Button3.PerformClick())
+        SelectRow(form.DataGridView4, "TH2")
+        form.Button19.PerformClick()
+        Say("saw tooth: " & Rows(form.DataGridView4))
     End Sub
 
 End Class

@@ -95,6 +95,11 @@ Public Class ParametersTests
         aciUls.ApplyDefaultValues(ReinforcedConcreteCode.ACI_318_11, 30, New Units)
         Assert.Equal(0.65, aciUls.phi_CompressionControlled)
         Assert.Equal(0.9, aciUls.phi_TensionControlled)
+
+        ' A new code's SLS parameters take the SLS factor 1 from the start.
+        Assert.Equal(1, DirectCast(aci.AnalysisParams_SLS, ANP_ACI_318_05).phi_CompressionControlled)
+        Assert.Equal(1, DirectCast(New RCC_AASHTO_LRFD_1997().AnalysisParams_SLS, ANP_AASHTO_LRFD_1997).phi_CompressionControlled)
+        Assert.Equal(1, DirectCast(New RCC_UBC_97().AnalysisParams_SLS, ANP_UBC_97).phi_AxialCompression_Or_AxialCompressionAndFlexure)
     End Sub
 
     <Fact>
@@ -121,6 +126,13 @@ Public Class ParametersTests
 
         copy = mats.Clone()
         copy.MaterialsLinear(0).isSymmetric = False
+        Assert.False(copy.DeepEquals(mats))
+
+        ' A parabolic material's own fields count too, even where its curve is the same.
+        mats.MaterialsParabolic.Add(New ParabolicMaterial With {.NameUI = "P", .Einit_pos = 30, .emax = 0.002, .StressAt_emax = 40})
+        copy = mats.Clone()
+        Assert.True(copy.DeepEquals(mats))
+        copy.MaterialsParabolic(0).isSymmetric = False
         Assert.False(copy.DeepEquals(mats))
     End Sub
 

@@ -68,7 +68,8 @@ Public Class ProjectDataTests
         Assert.Contains("spectrum: RS1=T1= 0.20 sec, T2= 0.40 sec, max. Acceleration= 2.40m/s2, points (0;0.96) (0.2;2.4) (0.4;2.4) (1;0.2)", output)
         Assert.Contains("sine peak: 4", output)
         Assert.Contains("left: TH1=Sine, with Amplitude=4.00m/s2", output)
-        Assert.DoesNotContain("TH2", output.Substring(output.IndexOf("left: ")))
+        Assert.DoesNotContain("TH2", output.Substring(output.IndexOf("left: "), output.IndexOf("saw tooth: ") - output.IndexOf("left: ")))
+        Assert.Contains("saw tooth: TH1=Sine, with Amplitude=4.00m/s2, Period=5.00s, number of cycles=4, number of steps per cycle=16|TH2=Saw tooth, with Ramp time=0.50s, Amplitude=2.00m/s2, Period=4s, number of cycles=4", output)
     End Sub
 
 End Class
